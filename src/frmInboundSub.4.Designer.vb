@@ -1,0 +1,49 @@
+Partial Class frmInboundSub
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnChkList As Button
+    Friend WithEvents btnTestExcelView As Button
+    Friend WithEvents btnPaste As Button
+    Friend WithEvents DGVChkList As DataGridView
+    Friend WithEvents pnlPreviewScroll As Panel
+    Friend WithEvents pbPanelPreview As PictureBox
+    Friend WithEvents lblPreviewNote As Label
+    Friend WithEvents btnPreviewRotate90 As Button
+    Friend WithEvents btnPreviewRotate180 As Button
+    Friend WithEvents btnPreviewRotate270 As Button
+    Friend WithEvents btnPreviewPrev As Button
+    Friend WithEvents btnPreviewNext As Button
+    Friend WithEvents BtnAddList As Button
+    Friend WithEvents Label40 As Label
+    Friend WithEvents txtckQty As TextBox
+    Friend WithEvents Label39 As Label
+    Friend WithEvents txtckItemName As TextBox
+    Friend WithEvents Label38 As Label
+    Friend WithEvents txtckItemCode As TextBox
+    Friend WithEvents Label37 As Label
+    Friend WithEvents txtckLot_No As TextBox
+    Friend WithEvents Label41 As Label
+    Friend WithEvents CMSckRightClick As ContextMenuStrip
+    Friend WithEvents DELETEToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CANCELToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DELETEToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents CANCELToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents txtTIHI As TextBox
+    Friend WithEvents Label42 As Label
+    Friend WithEvents RtxtckNote As RichTextBox
+    Friend WithEvents btnNewLotn As Button
+    Friend WithEvents CHECKLISTToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnNext As Button
+    Friend WithEvents btnPrev As Button
+    Friend WithEvents btnAddChkList As Button
+    Friend WithEvents lblckID As Label
+    Friend WithEvents EDITToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnInstruction As Button
+    Friend WithEvents SYNCToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckedListBox1 As CheckedListBox
+    Friend WithEvents btnRPOST As Button
+    Friend WithEvents lblUser As Label
+    Friend WithEvents chkTempTale As CheckBox
+    Friend WithEvents RTBInstruction As RichTextBox
+    Friend WithEvents TSTBComment As ToolStripTextBox
+End Class
