@@ -7,7 +7,7 @@ Imports System.Text.RegularExpressions
 ''' Scrapes a terminal's import status page for one container. Results and all failures come back as
 ''' strings.
 ''' </summary>
-Public Class ContainerStatusScraper
+Partial Public Class ContainerStatusScraper
 
     ''' <summary>
     ''' 컨테이너 번호를 받아 상태를 조회하고, 결과를 깔끔한 문자열로 반환합니다.

@@ -1,6 +1,6 @@
 Imports System.Net.Http
 
-Public Class ContainerStatusScraper
+Partial Public Class ContainerStatusScraper
     ''' <summary>
     ''' Returns the fifth cell of the first row in the matched table. Returns "" if the table, the
     ''' row or five cells are missing, while network errors still throw.

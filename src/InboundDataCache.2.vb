@@ -1,16 +1,5 @@
 Partial Public Module InboundDataCache
     ''' <summary>
-    ''' Internal implementation of GetData using async pattern with comprehensive error handling
-    ''' </summary>
-    Private Async Function GetDataInternalAsync(strSelect As String, Optional maxRetries As Integer = SQL_MAX_RETRIES) As Task(Of DataTable)
-        ' Each call of the lambda opens its own SQLCommands and disposes it when that call ends.
-        Return Await ExecuteWithRetryAsync(strSelect, Async Function(sql)
-                                                          Using cn As New SQLCommands
-                                                              Return Await cn.GetDataAsync(sql)
-                                                          End Using
-                                                      End Function, "InboundDataCache.GetDataInternal", maxRetries)
-    End Function
-    ''' <summary>
     ''' Filters customer data by type (O=Owner, S=Shipper, C=Carrier)
     ''' </summary>
     Private Function FilterCustomerData(customerTable As DataTable, customerType As String) As DataTable

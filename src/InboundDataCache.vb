@@ -17,12 +17,6 @@ Public Module InboundDataCache
     Public IsCacheLoaded As Boolean = False
     Private _loadingTask As Task = Nothing
 
-    Public Sub StartPrefetch()
-        ' Just trigger, don't block
-        If IsCacheLoaded OrElse (_loadingTask IsNot Nothing AndAlso Not _loadingTask.IsCompleted) Then Return
-        _loadingTask = LoadDataAsync()
-    End Sub
-
     Public Async Function EnsureCacheLoaded() As Task
         If IsCacheLoaded Then Return
         ' Callers arriving during a prefetch await that same task rather than starting another.
@@ -72,19 +66,6 @@ Public Module InboundDataCache
             IsCacheLoaded = True
         Catch ex As Exception
             Debug.WriteLine("Error loading Inbound cache: " & ex.Message)
-        End Try
-    End Function
-
-    ' Helper for filtering customer data
-    Private Function FilterCustomerData(sourceDt As DataTable, typeChar As String) As DataTable
-        Try
-            Dim view As New DataView(sourceDt)
-            ' Substring match, so typeChar 'S' keeps a row whose CType is 'OS'.
-            view.RowFilter = "CType LIKE '%" & typeChar & "%'"
-            Return view.ToTable(False, "CCode", "CName")
-        Catch ex As Exception
-            ' A failed filter yields an empty table with no columns.
-            Return New DataTable()
         End Try
     End Function
 

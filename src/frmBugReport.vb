@@ -144,32 +144,6 @@ Public Class frmBugReport
         pbScreenshot.Invalidate()
     End Sub
 
-    Private Async Sub btnSubmit_Click(sender As Object, e As EventArgs) Handles btnSubmit.Click
-        ' A blank or whitespace-only message never reaches submission.
-        Dim message = txtMessage.Text.Trim()
-        If String.IsNullOrWhiteSpace(message) Then
-            MessageBox.Show("Please write a message before submitting.", "Missing information", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            txtMessage.Focus()
-            Return
-        End If
-
-        ' Both buttons stay disabled during the await, so the report cannot be sent twice or the
-        ' dialog closed midway.
-        btnSubmit.Enabled = False
-        btnCancel.Enabled = False
-        Me.Cursor = Cursors.WaitCursor
-        lblStatus.Text = "Submitting report..."
-        ' Lets the status text and cursor repaint before the await begins.
-        Application.DoEvents()
-
-        Dim imagePath = Await BugReporter.SubmitBugReportAsync(message)
-
-        Me.Cursor = Cursors.Default
-        btnSubmit.Enabled = True
-        btnCancel.Enabled = True
-        Me.Close()
-    End Sub
-
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub

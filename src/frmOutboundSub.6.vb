@@ -1,4 +1,3 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class frmOutboundSub
     Inherits System.Windows.Forms.Form
 
