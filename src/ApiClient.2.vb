@@ -9,7 +9,7 @@ Public Class ApiClient
     ''' failure value.
     ''' </summary>
     Shared ReadOnly client As New HttpClient With {
-        .BaseAddress = New Uri("https://inventory-server.example/API"),
+        .BaseAddress = New Uri(My.Settings.InventoryApiUrl),
         .Timeout = TimeSpan.FromMinutes(3)
     }
 

@@ -35,7 +35,7 @@ Public Class AzureDataSyncChecker
             End If
 
             ' 3. 가져온 토큰으로 동기화 그룹의 최신 상태를 조회합니다.
-            Dim requestUri = $"https://management.azure.com/subscriptions/{subscriptionId}/resourceGroups/{resourceGroupName}/providers/Microsoft.Sql/servers/{serverName}/databases/{databaseName}/syncGroups/{syncGroupName}?api-version=2021-11-01"
+            Dim requestUri = $"{My.Settings.SyncManagementUrl}/subscriptions/{subscriptionId}/resourceGroups/{resourceGroupName}/providers/Microsoft.Sql/servers/{serverName}/databases/{databaseName}/syncGroups/{syncGroupName}?api-version=2021-11-01"
 
             Using request As New HttpRequestMessage(HttpMethod.Get, requestUri)
                 ' The token goes on this request, not on the shared client's default headers, so

@@ -9,7 +9,7 @@ Partial Class AzureDataSyncChecker
     Private Async Function GetAccessTokenAsync() As Task(Of String)
         ' Client-credentials flow. The ".default" scope asks for the management API permissions
         ' already granted to this app.
-        Dim tokenEndpoint = $"https://login.microsoftonline.com/{tenantId}/oauth2/v2.0/token"
+        Dim tokenEndpoint = $"{My.Settings.SyncLoginUrl}/{tenantId}/oauth2/v2.0/token"
 
         Dim requestContent As New FormUrlEncodedContent(New Dictionary(Of String, String) From {
             {"grant_type", "client_credentials"},

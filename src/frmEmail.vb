@@ -25,7 +25,7 @@ Public Class frmEmail
             ' it.
             _attachmentPaths = attachmentPaths
             For Each path In _attachmentPaths
-                lstAttachments.Items.Add(IO.Path.GetFileName(path))
+                lstAttachments.Items.Add(System.IO.Path.GetFileName(path))
             Next
         End If
     End Sub
@@ -50,7 +50,7 @@ Public Class frmEmail
             ' twice.
             If Not _attachmentPaths.Contains(filePath) Then
                 _attachmentPaths.Add(filePath)
-                lstAttachments.Items.Add(IO.Path.GetFileName(filePath))
+                lstAttachments.Items.Add(System.IO.Path.GetFileName(filePath))
                 Application.DoEvents()
             End If
         End If
@@ -122,7 +122,7 @@ Public Class frmEmail
             For Each file In _attachmentPaths
                 ' Files that no longer exist are skipped without notice and the mail still goes
                 ' out.
-                If IO.File.Exists(file) Then
+                If System.IO.File.Exists(file) Then
                     bodyBuilder.Attachments.Add(file)
                 End If
             Next
@@ -133,7 +133,7 @@ Public Class frmEmail
             Using smtp As New SmtpClient()
                 ' Port 465 with SslOnConnect starts TLS immediately instead of upgrading with
                 ' STARTTLS.
-                smtp.Connect("mail.company.example", 465, MailKit.Security.SecureSocketOptions.SslOnConnect)
+                smtp.Connect(My.Settings.SmtpHost, My.Settings.SmtpPort, MailKit.Security.SecureSocketOptions.SslOnConnect)
                 smtp.Authenticate("order@company.example", "YOUR_SMTP_PASSWORD")
                 smtp.Send(emailMessage)
                 smtp.Disconnect(True)

@@ -89,7 +89,7 @@ Public Class frmPrint
             ' CR_Name is appended with no separator, so it must begin with a path separator.
             Dim reportPath = My.Application.Info.DirectoryPath & CR_Name
 
-            If Not IO.File.Exists(reportPath) Then
+            If Not System.IO.File.Exists(reportPath) Then
                 MsgBox("Report file not found: " & reportPath & vbCrLf & "Please ensure the report file exists on this PC.", vbExclamation)
                 Return
             End If
@@ -176,7 +176,7 @@ Public Class frmPrint
                     IsEmail = False
                     pdffileattach = SFD.FileName
                 Else
-                    Process.Start("Explorer.exe", IO.Path.GetDirectoryName(SFD.FileName))
+                    Process.Start("Explorer.exe", System.IO.Path.GetDirectoryName(SFD.FileName))
                 End If
             End If
 
@@ -265,7 +265,7 @@ Public Class frmPrint
                 ' The callback accepts the server certificate only when there are no SSL policy
                 ' errors, so any certificate problem aborts Connect and lands in the Catch below.
                 clnt.ServerCertificateValidationCallback = Function(s, certificate, chain, sslPolicyErrors) sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
-                clnt.Connect("mail.company.example", 465, MailKit.Security.SecureSocketOptions.SslOnConnect)
+                clnt.Connect(My.Settings.SmtpHost, My.Settings.SmtpPort, MailKit.Security.SecureSocketOptions.SslOnConnect)
                 clnt.Authenticate("order@company.example", "<SMTP_PASSWORD>")
 
                 lblstatus.Text = "SENDING EMAIL....."

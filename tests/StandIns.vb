@@ -20,15 +20,15 @@ Public Class StandIns
         Loop
         DataDir = Path.Combine(Path.GetTempPath(), "telrotro-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(DataDir)
-        For Each name In {"SQL_PORT", "BLOB_PORT", "SMTP_PORT", "SMTP_WEB_PORT", "API_PORT", "SYNC_PORT"}
+        For Each name In {"SQL_PORT", "AZURITE_PORT", "SMTP_PORT", "SMTP_WEB_PORT", "INVENTORY_PORT", "SYNC_PORT"}
             Ports(name) = FreePort()
         Next
         RunScript("start")
         Dim settings = TelroTro.My.MySettings.Default
         settings("TORTEVANConnectionString") = $"Data Source=127.0.0.1,{Ports("SQL_PORT")};Initial Catalog=TORTEVAN;User ID=sa;Password=stand-in;Pooling=false"
-        settings("AzureStorageConnectionString") = $"DefaultEndpointsProtocol=http;AccountName=devstoreaccount1;AccountKey=Eby8vdM02xNOcqFlqUwJPLlmEtlCDXJ1OUzFT50uSRZ6IFsuFq2UVErCz4I6tq/K1SZFPTOtr/KBHBeksoGMGw==;BlobEndpoint=http://127.0.0.1:{Ports("BLOB_PORT")}/devstoreaccount1;"
+        settings("AzureStorageConnectionString") = $"DefaultEndpointsProtocol=http;AccountName=devstoreaccount1;AccountKey=Eby8vdM02xNOcqFlqUwJPLlmEtlCDXJ1OUzFT50uSRZ6IFsuFq2UVErCz4I6tq/K1SZFPTOtr/KBHBeksoGMGw==;BlobEndpoint=http://127.0.0.1:{Ports("AZURITE_PORT")}/devstoreaccount1;"
         settings("SmtpPort") = Ports("SMTP_PORT")
-        settings("InventoryApiUrl") = $"http://127.0.0.1:{Ports("API_PORT")}/API"
+        settings("InventoryApiUrl") = $"http://127.0.0.1:{Ports("INVENTORY_PORT")}/API"
         settings("SyncLoginUrl") = $"http://127.0.0.1:{Ports("SYNC_PORT")}"
         settings("SyncManagementUrl") = $"http://127.0.0.1:{Ports("SYNC_PORT")}"
         Module1.CONN.ConnectionString = settings.TORTEVANConnectionString
@@ -46,7 +46,7 @@ Public Class StandIns
     Private Sub RunScript(action As String)
         Dim psi As New ProcessStartInfo("bash", $"""{Path.Combine(Root, "stubs", "start-services.sh")}"" {action}") With {
             .UseShellExecute = False, .WorkingDirectory = Root}
-        psi.EnvironmentVariables("DATA_DIR") = DataDir
+        psi.EnvironmentVariables("RUN_DIR") = DataDir
         For Each kv In Ports
             psi.EnvironmentVariables(kv.Key) = kv.Value.ToString()
         Next
