@@ -116,7 +116,7 @@ Partial Public Class AzureBlobHelper
     ' --------------------------------------------------------------------------------
     ' NEW: DOWNLOAD FILE
     ' --------------------------------------------------------------------------------
-    Public Shared Async Function DownloadFileAsync(blobName As String, localDestinationPath As String) As Task
+    Public Shared Async Function DownloadFileAsync(blobName As String, localDestinationPath As String) As Task(Of Boolean)
         Try
             Dim storageAccount As CloudStorageAccount = CloudStorageAccount.Parse(ConnectionString)
             Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
@@ -125,6 +125,7 @@ Partial Public Class AzureBlobHelper
 
             ' Download
             Await blockBlob.DownloadToFileAsync(localDestinationPath, FileMode.Create)
+            Return True
         Catch ex As Exception
             Throw New Exception("Download Failed: " & ex.Message)
         End Try
@@ -212,15 +213,15 @@ Partial Public Class AzureBlobHelper
     ' --------------------------------------------------------------------------------
     ' NEW: DELETE FILE
     ' --------------------------------------------------------------------------------
-    Public Shared Async Function DeleteBlobAsync(blobName As String) As Task
+    Public Shared Async Function DeleteBlobAsync(blobName As String) As Task(Of Boolean)
         Try
             Dim storageAccount As CloudStorageAccount = CloudStorageAccount.Parse(ConnectionString)
             Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
             Dim container As CloudBlobContainer = blobClient.GetContainerReference(ContainerName)
             Dim blob As CloudBlockBlob = container.GetBlockBlobReference(blobName)
 
-            ' Deleting a blob that does not exist is not an error.
-            Await blob.DeleteIfExistsAsync()
+            ' Deleting a blob that does not exist is not an error; it returns False.
+            Return Await blob.DeleteIfExistsAsync()
         Catch ex As Exception
             Throw New Exception("Delete Failed: " & ex.Message)
         End Try

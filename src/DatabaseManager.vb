@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 Imports System.Data.SQLite
 Imports System.Globalization
 
@@ -1170,6 +1170,11 @@ Public Class DatabaseManager
         Public Property Other As Decimal
         Public Property TotalAmount As Decimal
         Public Property IssueDate As DateTime
+        Public ReadOnly Property GrandTotal As Decimal
+            Get
+                Return Receiving + Unloading + Storage + Shipping + Other
+            End Get
+        End Property
     End Class
 
     ''' <summary>

@@ -111,4 +111,29 @@ Public Module Module1
             If ctl.HasChildren Then ApplyCustomFormatToAllDatePickers(ctl, customFormat)
         Next
     End Sub
+
+    ''' <summary>
+    ''' Opens the simulated workbook of the grid's current row (Local_SimPath). When its cloud copy
+    ''' (Blob_Upload_Path) already exists it is overwritten with the local file first; a missing
+    ''' blob is never created.
+    ''' </summary>
+    Public Async Function OpenSimulatedExcelFromGrid(dgv As DataGridView, dt As DataTable) As Task
+        If dgv.CurrentRow Is Nothing Then
+            MsgBox("Please select an inbound header record first.", MsgBoxStyle.Information)
+            Return
+        End If
+        Dim row As DataRow = CType(dgv.CurrentRow.DataBoundItem, DataRowView).Row
+        Dim localFilePath As String = If(dt.Columns.Contains("Local_SimPath"), Convert.ToString(row("Local_SimPath")), "")
+        Dim blobPath As String = If(dt.Columns.Contains("Blob_Upload_Path"), Convert.ToString(row("Blob_Upload_Path")), "")
+        If localFilePath = "" OrElse Not System.IO.File.Exists(localFilePath) Then
+            MsgBox("Simulated Excel file not found or simulation has not been run for this PO.", MsgBoxStyle.Exclamation)
+            Return
+        End If
+        Try
+            If blobPath <> "" AndAlso Await AzureBlobHelper.BlobExistsAsync(blobPath) Then Await AzureBlobHelper.UploadFileAsync(localFilePath, blobPath)
+            Process.Start(localFilePath)
+        Catch ex As Exception
+            MsgBox("Failed to open simulated Excel file: " & ex.Message, MsgBoxStyle.Critical)
+        End Try
+    End Function
 End Module

@@ -91,7 +91,7 @@ Public Class frmAzureStorageManager
 
         Dim files As List(Of CloudBlockBlob) = Await AzureBlobStorage.GetFilesAsync(prefix)
 
-        For Each blob In files
+        For Each blob As CloudBlockBlob In files
             ' With an empty prefix at the root, the full blob name is shown. Otherwise the name is
             ' shown relative to the selected folder.
             Dim item As New ListViewItem(If(String.IsNullOrEmpty(prefix), blob.Name, blob.Name.Replace(prefix, "")))

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Public Class frmBugReport
+Partial Public Class frmBugReport
 
     Private Async Sub btnSubmit_Click(sender As Object, e As EventArgs) Handles btnSubmit.Click
         Dim msg As String = txtMessage.Text.Trim()

@@ -161,6 +161,15 @@ Partial Public Class frmBugReportAdmin
         pnlScroll.ResumeLayout()
     End Sub
 
+    ' Starts a drag that pans the zoomed screenshot; MouseMove scrolls, MouseUp ends it.
+    Private Sub pbScreenshot_MouseDown(sender As Object, e As MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Return
+        isDragging = True
+        dragStartScreen = Control.MousePosition
+        initialScroll = New Point(-pnlScroll.AutoScrollPosition.X, -pnlScroll.AutoScrollPosition.Y)
+        pbScreenshot.Cursor = Cursors.Hand
+    End Sub
+
     Private Sub pbScreenshot_MouseMove(sender As Object, e As MouseEventArgs)
         If isDragging Then
             Dim currentScreen As Point = Control.MousePosition
@@ -310,7 +319,7 @@ Partial Public Class frmBugReportAdmin
         Try
             ' Load failures after the call starts are reported through LoadCompleted's e.Error,
             ' not this Catch.
-            pbScreenshot.LoadAsync(blobPath)
+            pbScreenshot.LoadAsync(Await AzureBlobHelper.GetSasUrlAsync(blobPath, 168))
         Catch ex As Exception
             lblNoImage.Text = "Error loading image."
             lblNoImage.Visible = True

@@ -6,7 +6,7 @@ Partial Public Class frmInbound
     ''' Resends the stored receiving files for the selected Posted row, then opens a pre-filled
     ''' email dialog with them attached.
     ''' </summary>
-    Private Async Sub cmdResendEmail_Click(sender As Object, e As EventArgs)
+    Private Async Sub cmdResendEmail_Click(sender As Object, e As EventArgs) Handles cmdResendEmail.Click
         If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
 
         Dim selRow = DataGridView1.SelectedRows(0)

@@ -465,6 +465,7 @@ Partial Public Class frmInboundSub
 
             ' No UI updates unless via Dispatcher
         Catch ex As Exception
+            return_error = ex.Message
             LogManager.SendLogAsync("InventorySystem", "Inbound_GeneratePDF_Main_Pro#" & proID, ex.Message, Module1.Username)
             Console.WriteLine("BG PDF Gen Error: " & ex.Message)
             Throw New Exception("Crystal Reports Error: " & ex.Message, ex)
@@ -565,6 +566,7 @@ Partial Public Class frmInboundSub
         ' 3. Define Temp Path for Local Download
         Dim blobPath As String = $"Inbound\{currentProNumber}\ReceivingDetail_{RemoveUnsafePathChars(cmbOwner.Text)}.pdf"
         Dim tempPath = Await UpdownAzureBlob.DownloadFileAndGetTempPathAsync(blobPath)
+        emailForm.AddAttachment(tempPath)
 
         ' 4. Open Email Form
         If emailForm.ShowDialog() = DialogResult.OK Then

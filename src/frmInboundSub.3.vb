@@ -95,7 +95,7 @@ Partial Public Class frmInboundSub
         MsgBox("Deprecated.", MsgBoxStyle.OkOnly)
     End Sub
 
-    Private Sub lstAttachments_DragEnter(sender As Object, e As DragEventArgs) Handles lstAttachments.DragEnter
+    Private Sub lstAttachments_DragEnter(sender As Object, e As DragEventArgs) Handles lstAttachments.DragEnter, lvAttachments.DragEnter
         ' FileGroupDescriptorW also accepts virtual files dragged from other applications that
         ' have no path on disk.
         If e.Data.GetDataPresent(DataFormats.FileDrop) OrElse e.Data.GetDataPresent("FileGroupDescriptorW") Then

@@ -1285,7 +1285,7 @@ Partial Class frmInboundSub
         '
         'btnCarrierS
         '
-        Me.btnCarrierS.Image = CType(resources.GetObject("btnCarrierS.Image"), System.Drawing.Image)
+        Me.btnCarrierS.Image = My.Resources.Resources.searchbutton
         Me.btnCarrierS.Location = New System.Drawing.Point(265, 135)
         Me.btnCarrierS.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
         Me.btnCarrierS.Name = "btnCarrierS"
@@ -1295,7 +1295,7 @@ Partial Class frmInboundSub
         '
         'btnShipperS
         '
-        Me.btnShipperS.Image = CType(resources.GetObject("btnShipperS.Image"), System.Drawing.Image)
+        Me.btnShipperS.Image = My.Resources.Resources.searchbutton
         Me.btnShipperS.Location = New System.Drawing.Point(265, 100)
         Me.btnShipperS.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
         Me.btnShipperS.Name = "btnShipperS"
@@ -1305,7 +1305,7 @@ Partial Class frmInboundSub
         '
         'btnOwnerS
         '
-        Me.btnOwnerS.Image = CType(resources.GetObject("btnOwnerS.Image"), System.Drawing.Image)
+        Me.btnOwnerS.Image = My.Resources.Resources.searchbutton
         Me.btnOwnerS.Location = New System.Drawing.Point(265, 60)
         Me.btnOwnerS.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
         Me.btnOwnerS.Name = "btnOwnerS"

@@ -1,4 +1,4 @@
-Imports System.Data.SqlClient
+﻿Imports System.Data.SqlClient
 
 Partial Public Class frmOutboundSub
     Inherits Form
@@ -9,7 +9,7 @@ Partial Public Class frmOutboundSub
         Return Task.Run(Function() As ShippingRecord?
                             Dim rec As New ShippingRecord()
                             Module1.DBopen()
-                            Dim sql As String = "SELECT Status, Enter_By, Last_ModBy FROM Shipping WHERE Pronumber = @Pronumber"
+                            Dim sql As String = "SELECT * FROM Shipping WHERE Pronumber = @Pronumber"
                             Using cmd As New SqlCommand(sql, CONN)
                                 cmd.Parameters.AddWithValue("@Pronumber", pNum)
                                 Using reader = cmd.ExecuteReader()
@@ -17,6 +17,14 @@ Partial Public Class frmOutboundSub
                                         rec.Status = reader("Status").ToString()
                                         rec.EnterBy = reader("Enter_by").ToString()
                                         rec.LastModBy = reader("Last_ModBy").ToString()
+                                        ' The header fields LoadRecord shows; a NULL column leaves the field at its default.
+                                        Dim v = Function(n As String) If(IsDBNull(reader(n)), Nothing, reader(n))
+                                        rec.Owner = v("Owner") : rec.Consignee = v("Consignee") : rec.Payor = v("Payor") : rec.Carrier = v("Carrier")
+                                        rec.PoNumber = v("PONumber") : rec.Owner_No = v("Owner_No") : rec.Carrier_no = v("Carrier_No") : rec.Temperature = v("Temperature")
+                                        rec.Comments = v("Comments") : rec.Last_Modby = v("Last_Modby") : rec.Release_Num = v("Release_Num")
+                                        rec.Ship_Date = v("Ship_Date") : rec.Pickdate = v("Pickdate") : rec.Cross_Dock = v("Cross_Dock") : rec.IsUrgent = v("IsUrgent")
+                                        rec.IsCancel = v("IsCancel") : rec.NofRpallet = v("NofRpallet") : rec.NofCpallet = v("NofCpallet") : rec.NofCase = v("NofCase")
+                                        rec.LabourHr = v("LabourHr") : rec.CancelCharge = v("CancelCharge")
                                         Module1.DBClose()
                                         Return rec
                                     End If

@@ -5,7 +5,7 @@ Partial Public Class frmOutboundSub
     ''' The record and grid fetches start before the combo lists load, so they run while the lists
     ''' are fetched or bound.
     ''' </summary>
-    Private Async Sub frmClickOutbound_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Async Sub frmOutboundSub_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ApplyCustomFormatToAllDatePickers(Me, "yyyy-MM-dd")
 
@@ -188,7 +188,7 @@ Partial Public Class frmOutboundSub
         End Try
     End Function
 
-    Private Async Sub btnUploadDoc_Click(sender As Object, e As EventArgs)
+    Private Async Sub btnUploadDoc_Click(sender As Object, e As EventArgs) Handles btnUploadDoc.Click
 
         ' Blank or "0" means the order has no number yet, and the blob path needs one.
         If txtOutboudNo.Text = "" OrElse txtOutboudNo.Text = "0" Then
@@ -230,7 +230,7 @@ Partial Public Class frmOutboundSub
         End If
     End Sub
 
-    Private Async Sub btnDeleteFile_Click(sender As Object, e As EventArgs)
+    Private Async Sub btnDeleteFile_Click(sender As Object, e As EventArgs) Handles btnDeleteFile.Click
 
         ' "(No files)" and "Loading..." are placeholder entries, not blobs.
         If lstAttachments.SelectedItem Is Nothing OrElse lstAttachments.SelectedItem.ToString() = "(No files)" OrElse lstAttachments.SelectedItem.ToString() = "Loading..." Then
@@ -261,7 +261,7 @@ Partial Public Class frmOutboundSub
         End If
     End Sub
 
-    Private Async Sub lstAttachments_DoubleClick(sender As Object, e As EventArgs)
+    Private Async Sub lstAttachments_DoubleClick(sender As Object, e As EventArgs) Handles lstAttachments.DoubleClick
 
         If lstAttachments.SelectedItem Is Nothing OrElse lstAttachments.SelectedItem.ToString() = "(No files)" OrElse lstAttachments.SelectedItem.ToString() = "Loading..." Then
             Return
@@ -286,7 +286,7 @@ Partial Public Class frmOutboundSub
         End Try
     End Sub
 
-    Private Async Sub lstAttachments_DragDrop(sender As Object, e As DragEventArgs)
+    Private Async Sub lstAttachments_DragDrop(sender As Object, e As DragEventArgs) Handles lstAttachments.DragDrop
 
         If txtOutboudNo.Text = "" OrElse txtOutboudNo.Text = "0" Then
             MsgBox("Please save the Outbound record first.")
@@ -397,7 +397,7 @@ Partial Public Class frmOutboundSub
         Next
     End Function
 
-    Private Async Sub RenameItemToolStrip_Click(sender As Object, e As EventArgs)
+    Private Async Sub RenameItemToolStrip_Click(sender As Object, e As EventArgs) Handles tsmiRenameFile.Click
 
         If lstAttachments.SelectedItem Is Nothing OrElse lstAttachments.SelectedItem.ToString() = "(No files)" OrElse lstAttachments.SelectedItem.ToString() = "Loading..." Then
             Return

@@ -24,7 +24,7 @@ Public Class frmStorageAnalysis
 
             ' If this throws, the list is already cleared but _analysisData keeps the previous
             ' result.
-            _analysisData = Await AzureBlobHelper.GetDetailedStorageAnalysisAsync()
+            _analysisData = Await AzureBlobHelper.AnalyzeContainerAsync()
 
             DisplayData()
 
@@ -55,14 +55,14 @@ Public Class frmStorageAnalysis
 
                 lvi.SubItems.Add("") ' Orig
                 lvi.SubItems.Add("") ' Savings
-                lvi.SubItems.Add(item.LastModified.ToShortDateString()) ' Last Mod
+                lvi.SubItems.Add(item.LastModified?.ToShortDateString()) ' Last Mod
             Else
                 lvi.SubItems.Add(Helper.FormatBytes(item.CurrentSize))
                 lvi.SubItems.Add("") ' Count
 
                 lvi.SubItems.Add(Helper.FormatBytes(item.OriginalSize))
                 lvi.SubItems.Add(Helper.FormatBytes(item.Savings))
-                lvi.SubItems.Add(item.LastModified.ToString("g"))
+                lvi.SubItems.Add(item.LastModified?.ToString("g"))
             End If
             Me.lvAnalysis.Items.Add(lvi)
         Next
@@ -154,7 +154,7 @@ Public Class frmStorageAnalysis
 
         Try
             ' 1. Download Source
-            Await AzureBlobHelper.DownloadBlobAsync(blobPath, tempFile)
+            Await AzureBlobHelper.DownloadFileAsync(blobPath, tempFile)
 
             ' 2. Compress
             Using img As Image = Image.FromFile(tempFile)

@@ -264,7 +264,7 @@ Public Class frmUserHistory
              "ORDER BY " &
              "TotalSpaceMB DESC"
 
-        ds2.Clear()
+        ds2.Tables.Clear()
         Using adapter As New SqlDataAdapter(strSQL, CONN)
             adapter.Fill(ds2)
             DataGridView1.DataSource = ds2.Tables(0)
@@ -280,7 +280,7 @@ Public Class frmUserHistory
 ,[Action]
 ,[Date]
 ,[Station] FROM [TORTEVAN].[dbo].[User_Log] ORDER BY [ID] DESC"
-        ds2.Clear()
+        ds2.Tables.Clear()
         Using adapter As New SqlDataAdapter(strSQL, CONN)
             adapter.Fill(ds2)
             DataGridView1.DataSource = ds2.Tables(0)

@@ -1,0 +1,157 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>Cloud storage screens and bug reports (AzureBlobHelper, frmAzureStorageManager, frmStorageAnalysis,
+''' frmStorageCleanup, frmBugReport, frmBugReportAdmin) against Azurite and the SQL stand-in.</summary>
+<Collection("StandIns")>
+Public Class CloudTests
+    Private ReadOnly S As StandIns
+
+    Public Sub New(s As StandIns)
+        Me.S = s
+    End Sub
+
+    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
+        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    Private Shared Sub WaitFor(cond As Func(Of Boolean))
+        Dim limit = Now.AddSeconds(30)
+        While Not cond() AndAlso Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    Private Shared Function Sync(Of T)(work As Func(Of Task(Of T))) As T
+        Return Task.Run(work).Result
+    End Function
+
+    ''' <summary>Uploads a file (text, or a PNG when content is Nothing) through the program's upload.</summary>
+    Private Shared Sub Upload(blobName As String, Optional content As String = Nothing)
+        Dim tmp = Path.GetTempFileName()
+        If content Is Nothing Then
+            Using b As New System.Drawing.Bitmap(120, 80)
+                b.Save(tmp, System.Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Else
+            File.WriteAllText(tmp, content)
+        End If
+        Sync(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName))
+    End Sub
+
+    ''' <summary>Answers Yes (or OK) to every message box while a test runs.</summary>
+    Private Shared Function AnswerYes() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().FullName.Contains("MessageBox")).ToList()
+                                   Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes")
+                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    <Fact>
+    Public Sub StorageManager_BrowsesAndRenamesDownloadsDeletes()
+        Upload("C1/a/x.txt", "hello")
+        Using f As New frmAzureStorageManager()
+            f.Show()
+            WaitFor(Function() f.lblUsage.Text.Contains("/ 10 GB"))
+            Dim c1 = f.tvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "C1/")
+            Assert.Equal("C1/a/", c1.Nodes(0).Text)
+            Dim load = CType(Run(f, "LoadFiles", "C1/a/"), Task)
+            WaitFor(Function() load.IsCompleted)
+            Assert.Equal("x.txt", f.lvFiles.Items(0).Text)
+        End Using
+        Assert.True(Sync(Function() AzureBlobStorage.RenameFileEx("C1/a/x.txt", "C1/b/y.txt")))
+        Assert.Equal({"C1/b/y.txt"}, Sync(Function() AzureBlobHelper.ListBlobsAsync("C1/")))
+        Dim local = Path.GetTempFileName()
+        Assert.True(Sync(Function() AzureBlobStorage.DownloadFileAsync("C1/b/y.txt", local)))
+        Assert.Equal("hello", File.ReadAllText(local))
+        Assert.True(Sync(Function() AzureBlobStorage.DeleteFileAsync("C1/b/y.txt")))
+        Assert.Empty(Sync(Function() AzureBlobHelper.ListBlobsAsync("C1/")))
+    End Sub
+
+    <Fact>
+    Public Sub StorageAnalysis_TotalsFolders_AndRecompressesAsJpeg()
+        Upload("C2/img/p.png")
+        Upload("C2/t.txt", "12345")
+        Dim png = New FileInfo(Path.GetTempFileName())
+        Using f As New frmStorageAnalysis(), w As New DialogWatch()
+            f.Show()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete"))
+            Dim row = Function(p As String) f.lvAnalysis.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = p)
+            Dim size = CType(row("C2/img/p.png").Tag, AzureBlobHelper.StorageItemAnalysis).SizeBytes
+            Assert.Equal("2 items", row("C2/").SubItems(2).Text)
+            Assert.Equal(Helper.FormatBytes(size + 5), row("C2/").SubItems(1).Text)
+            row("C2/img/p.png").Selected = True
+            f.btnCompress50.PerformClick()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete"))
+            Assert.Empty(w.Messages)
+        End Using
+        Sync(Function() AzureBlobHelper.DownloadFileAsync("C2/img/p.png", png.FullName))
+        Assert.Equal({&HFF, &HD8}, File.ReadAllBytes(png.FullName).Take(2).Select(Function(b) CInt(b)))
+    End Sub
+
+    <Fact>
+    Public Sub StorageCleanup_FindsOlderFiles_AndDeletesTickedWithBackup()
+        Upload("C3/old.txt", "old")
+        Using f As New frmStorageCleanup(), yes = AnswerYes()
+            f.Show()
+            f.dtpCutoff.Value = Now.AddDays(-1)
+            f.btnSearch.PerformClick()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Ready"))
+            Assert.Equal("Ready (no junk found)", f.lblStatus.Text)
+            f.dtpCutoff.Value = Now.AddDays(2)
+            f.btnSearch.PerformClick()
+            WaitFor(Function() f.lblStatus.Text = "Ready" AndAlso f.lvFiles.Items.Count > 0)
+            Dim item = f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "C3/old.txt")
+            item.Checked = True
+            f.chkBackup.Checked = True
+            f.btnDelete.PerformClick()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Ready") AndAlso f.btnSearch.Enabled AndAlso
+                        Not Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
+        End Using
+        Assert.False(Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
+        Assert.Equal("old", File.ReadAllText(Path.Combine("C:\Backups", "old.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub BugReport_UploadsTheScreenshot_AndWritesTheRow()
+        Using w As New DialogWatch(), f As New frmBugReport()
+            f.Show()
+            f.txtMessage.Text = "cloud test report"
+            f.pbScreenshot.Image = New System.Drawing.Bitmap(60, 40)
+            f.btnSubmit.PerformClick()
+            WaitFor(Function() f.IsDisposed)
+            Assert.True(f.IsDisposed, String.Join(";", w.Messages))
+        End Using
+        Dim blob = CStr(S.Scalar("SELECT ImagePath FROM BugReports WHERE Message = @p0 AND Status = 'New'", "cloud test report"))
+        Assert.StartsWith("BugReports/", blob)
+        Assert.True(Sync(Function() AzureBlobHelper.BlobExistsAsync(blob)))
+    End Sub
+
+    <Fact>
+    Public Sub BugReportAdmin_ShowsTheScreenshot_SavesStatus_AndRefreshesTheBadge()
+        Upload("BugReports/admin.png")
+        S.Scalar("INSERT INTO BugReports (ReportUser, Message, ImagePath, Status) VALUES ('u', 'admin test', 'BugReports/admin.png', 'New')")
+        Dim id = CInt(S.Scalar("SELECT ReportID FROM BugReports WHERE Message = 'admin test'"))
+        Using w As New DialogWatch(), main As New frmMain()
+            main.Show()
+            main.mnuBugReportAdmin.PerformClick()
+            Dim f = main.MdiChildren.OfType(Of frmBugReportAdmin)().Single()
+            Dim row = f.dgvReports.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("ReportID").Value) = id)
+            f.dgvReports.CurrentCell = row.Cells("ReportID")
+            WaitFor(Function() f.pbScreenshot.Image IsNot Nothing AndAlso f.pbScreenshot.Image.Width = 120)
+            Assert.Equal(120, f.pbScreenshot.Image.Width)
+            f.cmbStatus.Text = "Solved"
+            f.txtNotes.Text = "fixed"
+            f.btnSave.PerformClick()
+            Assert.Equal("fixed", S.Scalar("SELECT AdminNotes FROM BugReports WHERE ReportID = @p0 AND Status = 'Solved'", id))
+            Dim n = CInt(S.Scalar("SELECT COUNT(*) FROM BugReports WHERE Status = 'New'"))
+            Assert.Equal(If(n > 0, $"Bug Reports ({n})", "Bug Reports"), main.mnuBugReportAdmin.Text)
+        End Using
+    End Sub
+End Class

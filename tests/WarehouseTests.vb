@@ -1,0 +1,222 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>Warehouse screens (L1-L8, D1-D3, G3) run through their own handlers on the SQL stand-in.</summary>
+<Collection("StandIns")>
+Public Class WarehouseTests
+    Implements IDisposable
+    Private ReadOnly db As StandIns
+    Private ReadOnly answer As New System.Windows.Forms.Timer With {.Interval = 50}
+    ''' <summary>Fills a modal dialog before it is answered (Yes for message boxes, OK otherwise).</summary>
+    Private fill As Action(Of Form)
+
+    Public Sub New(fixture As StandIns)
+        db = fixture
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
+                                        fill?.Invoke(f)
+                                        f.DialogResult = If(f.GetType().Name = "MessageBoxForm", DialogResult.Yes, DialogResult.OK)
+                                    Next
+                                End Sub
+        answer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        answer.Dispose()
+    End Sub
+
+    Private Function Open(Of T As {Form, New})() As T
+        Dim f As New T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Sub Await(busy As Func(Of Boolean))
+        Dim t = Now.AddSeconds(60)
+        Do While busy() AndAlso Now < t
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Shared Sub Invoke(f As Form, handler As String, e As EventArgs)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, e})
+    End Sub
+
+    <Fact>
+    Public Sub Relocation_ApplyAll_MovesPalletAndLogs_CheckInventoryShowsIt()
+        db.Scalar("INSERT INTO Inventory (Lot_No, Lot_Ext, Item_Name, Qty, Current_Qty, Reserve_Qty, Barcode, Location, Aisle, Bay) VALUES ('WHL1', '00', 'RICE', 10, 10, 0, 'WHL1-00', 'ROY CENTRE', 'D11', '0001')")
+        Dim locId = db.Scalar("INSERT INTO Location (Barcode, New_Location, Date, ZENMEZO_Check, Old_Location, Input_Check) VALUES ('WHL1-00', 'D120034', GETDATE(), 1, 'D110001', 0); SELECT SCOPE_IDENTITY()")
+        Using f = Open(Of frmLocation)()
+            f.UPDATEToolStripMenuItem.PerformClick()
+            Await(Function() f.BGW1.IsBusy OrElse f.Panel1.Visible)
+        End Using
+        Assert.Equal("D120034", db.Scalar("SELECT Aisle + Bay FROM Inventory WHERE Barcode = 'WHL1-00'"))
+        Assert.Equal("SAME EXT #1", db.Scalar("SELECT Action FROM Location_Log WHERE Loc_ID = @p0", locId))
+        Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM Location WHERE Loc_ID = @p0 AND ZENMEZO_Check = 1", locId)))
+        Selected_Lot = "WHL1"
+        Using m = Open(Of frmMLocation)()
+            Assert.Equal("D12", m.DataGridView1.Rows(0).Cells("Aisle").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LocationFinder_PastedLot_FoundWhereStocked()
+        db.Scalar("INSERT INTO Inventory (Lot_No, Item_Code, Qty, Current_Qty, Reserve_Qty, Barcode, Location) VALUES ('WHF1', 'IT9', 5, 5, 0, 'WHF1-00', 'CALGARY CENTRE')")
+        Using f = Open(Of frmLocationFinder)()
+            f.cmbOwner.SelectedIndex = -1
+            Clipboard.SetText("IT9" & vbTab & "WHF1" & vbTab & "Rice" & vbCrLf)
+            Invoke(f, "dgvInput_KeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+            f.btnFindLocation.PerformClick()
+            Assert.Equal("CALGARY CENTRE", f.dgvResult.Rows(0).Cells(6).Value)
+            Assert.Equal("Matched by Lot", f.dgvResult.Rows(0).Cells(8).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PalletLedger_BalanceAfterMovementsAndRecovery()
+        db.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('WHP', 'Pallet Owner', 'O')")
+        db.Scalar("INSERT INTO Inbound (Owner, Ponumber, Recv_Date, Pallets, NofRPallet, NofCPallet, IsCancel) VALUES ('WHP', 'PO1', GETDATE(), 4, 4, 1, 0)")
+        Using f = Open(Of frmPallet_Trans)()
+            f.cmbOwner.Text = "WHP"
+            For Each m In {({"5", "2"}), ({"-3", "0"})}
+                f.txtnofRPallet.Text = m(0) : f.txtCPallet.Text = m(1)
+                f.btnSave.PerformClick()
+            Next
+            Assert.Equal("Total REGULAR Pallets - [ 2 ] CHEP Pallets - [ 2 ]", f.lblPCount.Text)
+            f.btnRecoverMissing.PerformClick()
+            Assert.Equal("Total REGULAR Pallets - [ 6 ] CHEP Pallets - [ 3 ]", f.lblPCount.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Unloader_ImportContainer_AssignWorkerReleasesIt()
+        db.Scalar("INSERT INTO Login (Username) VALUES ('WHWORKER')")
+        Dim pro = db.Scalar("INSERT INTO Inbound (Owner, Carrier_no, Recv_Date, Pallets) VALUES ('WHU', 'MSCU1234567', GETDATE(), 20); SELECT SCOPE_IDENTITY()")
+        Using f = Open(Of frmCUnloader)()
+            f.IMPORTToolStripMenuItem.PerformClick()
+            Dim row = f.DataGrid1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("PRONUMBER").Value) = CInt(pro))
+            f.DataGrid1.ClearSelection() : row.Selected = True
+            f.ChkList.SetItemChecked(f.ChkList.Items.IndexOf("WHWORKER"), True)
+            f.btnUpdate.PerformClick()
+        End Using
+        Assert.Equal("WHWORKER", db.Scalar("SELECT Worker_Name FROM IN_Unloader WHERE Pronumber = @p0", pro))
+        Assert.True(CBool(db.Scalar("SELECT Active FROM IN_Container WHERE Pronumber = @p0", pro)))
+    End Sub
+
+    <Fact>
+    Public Sub Ageing_AgesByReceiveDate_AndFiltersOver30Days()
+        Dim asOf = Date.Today.AddDays(-1)
+        db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Reserve_Qty, Pallets, Customer_ID, Received_Date) VALUES ('WHA1', 1, 1, 0, 1, 'WHA', @p0), ('WHA2', 1, 1, 0, 2, 'WHA', @p1)", asOf.AddDays(-10), asOf.AddDays(-40))
+        Using f = Open(Of frmAgeing)()
+            f.dtpfromDate.Value = asOf
+            f.NEWSEARCHToolStripMenuItem.PerformClick()
+            Dim ages = CType(f.DataGridView1.DataSource, DataTable).Select("OWNER = 'WHA'", "LOT_NUM").Select(Function(r) r("AGE_DATE").ToString())
+            Assert.Equal({"10", "40"}, ages)
+            f.tsCboDays.SelectedItem = "> 30 Days"
+            Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("LOT_NUM").Value = "WHA2")
+            Assert.DoesNotContain(f.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells("LOT_NUM").Value = "WHA1")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Chart_TopFrozenOwnersOfLatestSnapshot()
+        db.Scalar("INSERT INTO HISTORY_INVENTORY (DATE, OWNER, BUILDING, PALLETS) VALUES ('2099-01-01', 'WHC', 'FZ', 900), ('2099-01-01', 'WHD', 'DRY', 950), ('2098-01-01', 'WHE', 'FZ', 990)")
+        Using f = Open(Of frmChart)()
+            Dim top = CType(f.Chart1.DataSource, DataTable)
+            Assert.Equal("WHC", top.Rows(0)("OWNER"))
+            Assert.Equal(1, top.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Dashboard_StockByCentreAndBuilding()
+        db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Pallets, Customer_ID, Location, Building, Received_Date) VALUES ('WHR1', 1, 1, 3, 'WHR', 'ROY CENTRE', 'FZ', GETDATE()), ('WHR2', 1, 1, 2, 'WHR', 'ROY CENTRE', 'CL', GETDATE())")
+        Using f = Open(Of frmReportDashboard)()
+            Dim roy = CType(f.dgvRoy.DataSource, DataTable).Select("Owner = 'WHR'")(0)
+            Assert.Equal({3.0, 2.0, 5.0}, {CDbl(roy("FZ")), CDbl(roy("CL")), CDbl(roy("Total"))})
+            Assert.True(f.chart7DaysTotal.Series("Pallets").Points.Count > 0)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DailyReceiving_ListsLastReceipts()
+        Dim pro = db.Scalar("INSERT INTO Inbound (Owner, Ponumber, Recv_Date, Pallets) VALUES ('TNT', 'WHPO8', GETDATE(), 2); SELECT SCOPE_IDENTITY()")
+        db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Receive_ID) VALUES ('WHD1', 7, 7, @p0)", pro)
+        Using f = Open(Of frmDReceiving)()
+            Await(Function() f.BGW1.IsBusy OrElse f.DataGridView1.DataSource Is Nothing)
+            Dim r = CType(f.DataGridView1.DataSource, DataTable).Select("PONumber = 'WHPO8'")(0)
+            Assert.Equal(7.0, CDbl(r("QTY")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Customer_AddedThenFound_ThenDeleted()
+        Using f = Open(Of frmCustomer)()
+            f.cmbOwner.Text = "WHCUS" : f.txtOwnerN.Text = "Warehouse Customer"
+            f.chkOwner.Checked = True : f.chkPayor.Checked = True : f.chkEOM.Checked = True
+            f.txtTemplateIn.Text = "Dear {Owner}"
+            f.btnSave.PerformClick()
+            f.txtSearchCCode.Text = "WHCUS"
+            Assert.Equal(1, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal("OP", db.Scalar("SELECT CType FROM TSCustomer WHERE CCode = 'WHCUS' AND EOMReport = 1 AND EmailTemplate_In = 'Dear {Owner}'"))
+            f.cmbOwner.Text = "WHCUS"
+            f.btnDelete.PerformClick()
+        End Using
+        Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM TSCustomer WHERE CCode = 'WHCUS'")))
+    End Sub
+
+    <Fact>
+    Public Sub FeeSchedule_RevisedFromDate_RatesOnBothSides()
+        db.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('WHFEE', 'Fee Owner', 'O')")
+        Using f = Open(Of frmFeeSchedule)()
+            f.cmbCustomer.SelectedValue = "WHFEE"
+            f.cmbFeeType.Text = "LabourHour" : f.txtRate.Text = "40" : f.cmbUnit.Text = "Hour"
+            f.dtpEffectiveDate.Value = #1/1/2025#
+            f.btnSave.PerformClick()
+            f.dgvFees.Rows(0).Selected = True
+            fill = Sub(d)
+                       For Each c In d.Controls.OfType(Of DateTimePicker) : c.Value = #3/1/2025# : Next
+                       For Each c In d.Controls.OfType(Of TextBox) : c.Text = "45.50" : Next
+                   End Sub
+            Invoke(f, "dgvFees_CellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+        End Using
+        Dim dm As New DatabaseManager()
+        Assert.Equal(40D, dm.GetFeeRate("WHFEE", "LabourHour", #2/28/2025#))
+        Assert.Equal(45.5D, dm.GetFeeRate("WHFEE", "LabourHour", #3/1/2025#))
+    End Sub
+
+    <Fact>
+    Public Sub PendingCharge_AddedListedThenDeleted()
+        db.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('WHPC', 'AAA Pending Owner', 'O')")
+        Using f = Open(Of frmAddPendingCharge)()
+            f.cmbCustomer.SelectedValue = "WHPC"
+            f.txtDesc.Text = "Relabel" : f.txtQty.Text = "3" : f.txtRate.Text = "4.5"
+            f.btnSave.PerformClick()
+            Dim rows = f.dgvPending.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToList()
+            Assert.Equal(13.5D, CDec(Assert.Single(rows).Cells("Amount").Value))
+            rows(0).Selected = True
+            f.btnDelete.PerformClick()
+            Assert.Equal(0, f.dgvPending.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserHistory_SearchPurgeTableSizesAndUserLog()
+        db.Scalar("INSERT INTO User_History (User_Name, Module, Action, Date) VALUES ('whuser', 'WH', 'recent', GETDATE()), ('whuser', 'WH', 'old', DATEADD(month, -13, GETDATE()))")
+        Using f = Open(Of frmUserHistory)()
+            f.dtpStart.Value = Date.Today.AddYears(-2)
+            f.txtSearch.Text = "whuser" : f.btnSearch.PerformClick()
+            Assert.Equal(2, f.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            f.REMOVEOLDDATAToolStripMenuItem.PerformClick()
+            Assert.Equal("recent", Assert.Single(f.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow)).Cells("Action").Value)
+            f.LOADDATABASESIZEToolStripMenuItem.PerformClick()
+            Assert.Contains(CType(f.DataGridView1.DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) r("TableName") = "User_History")
+            User_Log("WH scan")
+            f.USERLOGToolStripMenuItem.PerformClick()
+            Assert.Equal("WH scan", CType(f.DataGridView1.DataSource, DataTable).Rows(0)("Action"))
+        End Using
+    End Sub
+End Class
