@@ -11,7 +11,7 @@ Public Module Module1
 
     ' No login screen: the user is the one signed in to the machine.
     Public Username As String = Environment.UserName
-    Public User_ID As String = Environment.UserName
+    Public User_ID As Integer
 
     Public ProNumber As Integer
     Public Selected_Customer As String = ""
