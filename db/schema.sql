@@ -41,8 +41,7 @@ CREATE TABLE Inbound (                      -- receipts; key Pronumber (INSERT .
   IsCancel         BIT DEFAULT 0,
   ISInvoice        BIT DEFAULT 0,                 -- read as Boolean; NULL would throw in frmInboundSub.5
   InvoiceNumber    VARCHAR(50),
-  -- only referenced by frmInboundSub.10 btnRPOST ("UPDATE Inbound SET Posted=1 ... WHERE ID=@ID");
-  -- may not exist in production (possible dead/variant code):
+  -- the post (frmInboundSub.10) updates by ID: it equals Pronumber, set by trInbound_ID
   ID               INT,
   Posted           BIT DEFAULT 0,
   Last_Updatedby   NVARCHAR(50),
@@ -50,6 +49,10 @@ CREATE TABLE Inbound (                      -- receipts; key Pronumber (INSERT .
 );
 CREATE INDEX ix_Inbound_Owner_Recv ON Inbound(Owner, Recv_Date);
 CREATE INDEX ix_Inbound_Ponumber ON Inbound(Ponumber);
+
+GO
+CREATE TRIGGER trInbound_ID ON Inbound AFTER INSERT AS UPDATE Inbound SET ID = Pronumber WHERE ID IS NULL
+GO
 
 CREATE TABLE Inventory (                    -- one row per pallet/label; key ID (SCOPE_IDENTITY in frmInboundSub.6)
   ID               INT IDENTITY(1,1) PRIMARY KEY,
@@ -186,9 +189,9 @@ CREATE TABLE TSProduct (                    -- product master per owner; no key 
   Description      NVARCHAR(100),
   Location         NVARCHAR(50),
   Building         NVARCHAR(50),
-  Aisle            NVARCHAR(50),
-  Bay              NVARCHAR(50),
-  Rack             NVARCHAR(50),
+  Aisle            NVARCHAR(50) DEFAULT '',
+  Bay              NVARCHAR(50) DEFAULT '',
+  Rack             NVARCHAR(50) DEFAULT '',
   TIHI             NVARCHAR(50)    -- e.g. '10x5' or '8x4+3'
 );
 CREATE INDEX ix_TSProduct ON TSProduct(Item_Num, Owner);
@@ -431,9 +434,9 @@ CREATE TABLE PendingCharges (               -- key ID; INSERT omits IsApplied ->
   CustomerID       VARCHAR(50),
   ChargeDate       DATE,
   Description      NVARCHAR(200),
-  Quantity         DECIMAL(10,2),
-  Rate             DECIMAL(10,2),
-  Amount           DECIMAL(12,2),
+  Quantity         DECIMAL(18,4),
+  Rate             DECIMAL(18,4),
+  Amount           DECIMAL(18,4),              -- stored unrounded (frmAddPendingCharge)
   IsApplied        BIT NOT NULL DEFAULT 0,
   AppliedInvoiceNum VARCHAR(50)
 );

@@ -16,7 +16,7 @@ Partial Public Class AzureBlobHelper
         End Get
     End Property
 
-    ' Other names callers use for members above.
+    ' Other names callers use for members of AzureBlobHelper.vb.
     Public Shared Function ListBlobsAsync(Optional prefix As String = Nothing) As Task(Of List(Of String))
         Return ListFilesAsync(prefix)
     End Function

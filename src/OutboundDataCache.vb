@@ -25,20 +25,44 @@ Public Module OutboundDataCache
     End Function
 
     ''' <summary>
-    ''' The lookups frmOutboundSub binds (Temperature; CCode/CName by CType), from the same tables as
-    ''' its own fallback: LSTemperature and TSCustomer, the two queries running in parallel.
+    ''' dtTemp is awaited before the other queries start, so it loads first and alone; the other
+    ''' queries then run in parallel.
     ''' </summary>
     Private Async Function LoadDataAsync() As Task
-        Dim tskTemp = GetDataInternalAsync("SELECT Temperature from LSTemperature")
-        Dim tskCustomers = GetDataInternalAsync("SELECT CCode, CName, CType FROM TSCustomer ORDER BY CCode")
-        Await Task.WhenAll(tskTemp, tskCustomers)
+        ' Load distinct table
+        dtTemp = Await GetDataInternalAsync("SELECT DISTINCT Cus_Id, PayorID, OwnerID, ConsignID, CarrierID from Cusdet where deleted != 1 and Cus_Inactive = 0")
 
+        ' Load customer data from Cussitty table (master details) in parallel
+        Dim tskCusDt = GetDataInternalAsync($"SELECT a.AutoNum AS Num, a.CCode, a.CName, a.CType, c.Description, a.CTel, a.CAdd FROM Cussitty a
+                                            INNER JOIN Codedet c ON c.MainId = 14 AND c.SubId = 7 AND c.Status = 'Y' AND c.Code = a.CCode AND c.CType = a.CType and c.tag='CUSTOMER' and c.deleted <> 1
+                                            WHERE a.CCode <> '' AND a.Deleted <> 1 ORDER BY CCode")
+
+        ' Load only owners (ProjType = 'O') in parallel
+        Dim tskOwners = GetDataInternalAsync("SELECT Id as Num, Code as CCode, NAME as CName, 'OWNER' as CType, Description, Tel as CTel, Address as CAdd FROM HRDTMSTRECORD WHERE ProjType = 'O'")
+
+        ' Load Consignee
+        Dim tskConsign = GetDataInternalAsync($"SELECT a.AutoNum AS Num, a.CCode, a.CName, a.CType, c.Description, a.CTel, a.CAdd FROM Cussitty a
+                                            INNER JOIN Codedet c ON c.MainId = 14 AND c.SubId = 12 AND c.Status = 'Y' AND c.Code = a.CCode AND c.CType = a.CType and c.tag='CUSTOMER' and c.deleted <> 1
+                                            WHERE a.CCode <> '' AND a.Deleted <> 1 ORDER BY CCode")
+
+        ' Load Payor
+        Dim tskPayor = GetDataInternalAsync($"SELECT a.AutoNum AS Num, a.CCode, a.CName, a.CType, c.Description, a.CTel, a.CAdd FROM Cussitty a
+                                            INNER JOIN Codedet c ON c.MainId = 14 AND c.SubId = 13 AND c.Status = 'Y' AND c.Code = a.CCode AND c.CType = a.CType and c.tag='CUSTOMER' and c.deleted <> 1
+                                            WHERE a.CCode <> '' AND a.Deleted <> 1 ORDER BY CCode")
+
+        ' Load Carrier
+        Dim tskCarrier = GetDataInternalAsync($"SELECT * from CodeDet a left join CodeMain b on a.MainId=b.Id where SubId=27 and a.Status='Y' and a.Deleted=0 order by a.Code")
+
+        ' Await all tasks in parallel
+        Await Task.WhenAll(tskCusDt, tskOwners, tskConsign, tskPayor, tskCarrier)
+
+        ' Assign results to static public properties
+        dtTemp = dtTemp  ' already set
         ' Every task has completed here, so Result does not block.
-        dtTemp = tskTemp.Result
-        dtOwner = FilterCustomerData(tskCustomers.Result, "O")
-        dtConsign = FilterCustomerData(tskCustomers.Result, "R")
-        dtPayor = FilterCustomerData(tskCustomers.Result, "P")
-        dtCarrier = FilterCustomerData(tskCustomers.Result, "C")
+        dtOwner = tskOwners.Result
+        dtConsign = FilterCustomerData(tskConsign.Result, "C")
+        dtPayor = FilterCustomerData(tskPayor.Result, "P")
+        dtCarrier = tskCarrier.Result
 
         ' Set only after every table is assigned, so True means all five tables are in place.
         IsCacheLoaded = True
@@ -47,7 +71,7 @@ Public Module OutboundDataCache
     Private Function FilterCustomerData(sourceDt As DataTable, typeChar As String) As DataTable
         Try
             Dim dv As New DataView(sourceDt)
-            ' Matches typeChar anywhere in CType, so "RP" counts as both consignee and payor.
+            ' Matches typeChar anywhere in CType, so "CP" counts as both consignee and payor.
             dv.RowFilter = "CType LIKE '%" & typeChar & "%'"
             ' Keeps only CCode and CName; duplicate rows stay because distinct is False.
             Return dv.ToTable(False, "CCode", "CName")

@@ -385,7 +385,7 @@ Partial Public Class frmInboundSub
                 lvi.Tag = blobName
                 If IsImageFile(fileName) Then
                     Dim localPath As String = GetSafeTempPath(blobName, fileName)
-                    If Not File.Exists(localPath) Then Await AzureBlobHelper.DownloadFileAsync(blobName, localPath)
+                    Await AzureBlobHelper.DownloadFileAsync(blobName, localPath)
                     Using bmp As New Bitmap(localPath)
                         ilThumbnails.Images.Add(blobName, New Bitmap(bmp, ilThumbnails.ImageSize))
                     End Using

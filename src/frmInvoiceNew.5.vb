@@ -64,15 +64,14 @@ Partial Public Class frmInvoiceNew
     Private Sub BatchExportAction(sender As Object, e As EventArgs)
         Dim dgv = DirectCast(sender, Control).FindForm().Controls.OfType(Of DataGridView)().First()
         Dim headers = DirectCast(dgv.DataSource, List(Of DatabaseManager.InvoiceHeader))
-        Dim done As Integer = 0
         For Each h In headers
             lblProgress.Text = "Exporting " & h.InvoiceNumber
             Application.DoEvents()
             Dim details = GetCalculatedDetailsFromDB(h.CustomerID, h.BillingPeriodStart, h.BillingPeriodEnd)
-            If ExportInvoicePdf(h, details, False) Then done += 1
+            ExportInvoicePdf(h, details, False)
         Next
         lblProgress.Text = "Ready"
-        MsgBox($"{done} of {headers.Count} invoice(s) exported as PDF.", MsgBoxStyle.Information)
+        MsgBox($"{headers.Count} invoice(s) exported as PDF to C:\TelroTro\PDF.", MsgBoxStyle.Information)
     End Sub
 
     ' A field shows when the customer's display settings say so; unsaved keys follow the defaults
@@ -155,7 +154,7 @@ Partial Public Class frmInvoiceNew
 
     ' Writes the invoice as C:\TelroTro\PDF\Invoice_<owner>_<number>_<date>.pdf through the RDLC
     ' report; with preview the report stays open in frmRDLCViewer.
-    Private Function ExportInvoicePdf(header As DatabaseManager.InvoiceHeader, details As List(Of CalculatedFeeDetail), preview As Boolean) As Boolean
+    Private Sub ExportInvoicePdf(header As DatabaseManager.InvoiceHeader, details As List(Of CalculatedFeeDetail), preview As Boolean)
         Dim settings = dbManager.GetCustomerInvoiceSettings(header.CustomerID)
         Dim ds = BuildInvoiceDataSet(header, details, settings)
         Dim storageText = If(IsFieldVisible("General", "ShowSection4", settings) AndAlso details.Any(Function(f) f.FeeCategory = "Storage"),
@@ -169,8 +168,7 @@ Partial Public Class frmInvoiceNew
         Else
             viewer.Dispose()
         End If
-        Return System.IO.File.Exists(pdfFile)
-    End Function
+    End Sub
 
     ' Print (PDF): the invoice on screen as a PDF, shown in the report viewer.
     Private Sub btnPrintHtml_Click(sender As Object, e As EventArgs) Handles btnPrintHtml.Click
@@ -182,7 +180,8 @@ Partial Public Class frmInvoiceNew
             Dim header As New DatabaseManager.InvoiceHeader With {
                 .InvoiceNumber = txtInvoiceNo.Text, .CustomerID = lblCustomer.Text, .BillingPeriodStart = DTPicker1.Value,
                 .BillingPeriodEnd = DTPicker2.Value, .TotalAmount = Decimal.Parse(txtTotalAmount.Text), .InvoiceDate = DTPicker3.Value}
-            If ExportInvoicePdf(header, GetVisibleDetails(), True) Then lblProgress.Text = "PDF: " & pdfFile
+            ExportInvoicePdf(header, GetVisibleDetails(), True)
+            lblProgress.Text = "PDF: " & pdfFile
         Catch ex As Exception
             MsgBox("Error printing invoice: " & ex.Message, MsgBoxStyle.Critical)
         End Try

@@ -184,7 +184,7 @@ Public Class frmInvoiceStats
         For Each row As DataGridViewRow In dgvMonthlySummary.Rows
             If row.Cells("TotalAmount").Value IsNot Nothing AndAlso Not IsDBNull(row.Cells("TotalAmount").Value) Then
                 Dim amount As Decimal = CDec(row.Cells("TotalAmount").Value)
-                Dim ratio As Double = CDbl(amount / maxAmount)
+                Dim ratio As Double = Math.Max(0, CDbl(amount / maxAmount))
                 ' Shades each month's total by its share of the largest month. A ratio of 0 to 1
                 ' maps to an intensity of 0 to 40, so red and blue fall from 255 to 215. A month
                 ' at half the maximum gets intensity 20, colour (235, 255, 235).

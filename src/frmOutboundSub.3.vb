@@ -1,4 +1,4 @@
-﻿Imports System.Data.SqlClient
+Imports System.Data.SqlClient
 
 Partial Public Class frmOutboundSub
     Inherits Form
@@ -9,7 +9,7 @@ Partial Public Class frmOutboundSub
         Return Task.Run(Function() As ShippingRecord?
                             Dim rec As New ShippingRecord()
                             Module1.DBopen()
-                            Dim sql As String = "SELECT * FROM Shipping WHERE Pronumber = @Pronumber"
+                            Dim sql As String = "SELECT Status, Enter_By, Last_ModBy FROM Shipping WHERE Pronumber = @Pronumber"
                             Using cmd As New SqlCommand(sql, CONN)
                                 cmd.Parameters.AddWithValue("@Pronumber", pNum)
                                 Using reader = cmd.ExecuteReader()
@@ -17,14 +17,8 @@ Partial Public Class frmOutboundSub
                                         rec.Status = reader("Status").ToString()
                                         rec.EnterBy = reader("Enter_by").ToString()
                                         rec.LastModBy = reader("Last_ModBy").ToString()
-                                        ' The header fields LoadRecord shows; a NULL column leaves the field at its default.
-                                        Dim v = Function(n As String) If(IsDBNull(reader(n)), Nothing, reader(n))
-                                        rec.Owner = v("Owner") : rec.Consignee = v("Consignee") : rec.Payor = v("Payor") : rec.Carrier = v("Carrier")
-                                        rec.PoNumber = v("PONumber") : rec.Owner_No = v("Owner_No") : rec.Carrier_no = v("Carrier_No") : rec.Temperature = v("Temperature")
-                                        rec.Comments = v("Comments") : rec.Last_Modby = v("Last_Modby") : rec.Release_Num = v("Release_Num")
-                                        rec.Ship_Date = v("Ship_Date") : rec.Pickdate = v("Pickdate") : rec.Cross_Dock = v("Cross_Dock") : rec.IsUrgent = v("IsUrgent")
-                                        rec.IsCancel = v("IsCancel") : rec.NofRpallet = v("NofRpallet") : rec.NofCpallet = v("NofCpallet") : rec.NofCase = v("NofCase")
-                                        rec.LabourHr = v("LabourHr") : rec.CancelCharge = v("CancelCharge")
+                                        reader.Close()
+                                        ReadShippingHeader(rec, pNum)
                                         Module1.DBClose()
                                         Return rec
                                     End If
@@ -37,16 +31,15 @@ Partial Public Class frmOutboundSub
 
     Private Function GetGridDataAsync(pNum As String) As Task(Of DataTable)
         Return Task.Run(Function()
-                            DBopen()
                             ' --- UPDATED SQL Query to get Max_Ship_ID ---
                             Dim sql As String = "SELECT A.Lot_Num, A.Lot_Ext, A.Item_Code, B.Item_Name, B.Comment, A.Qty, A.QTY_ORDER, A.Inventory_ID, A.ID, B.Location, B.Building, B.Aisle, B.Bay, B.Recv_Qty, B.Current_Qty, " &
                             "(SELECT ISNULL(MAX(ID), 0) FROM Ship_Item S2 WHERE S2.Inventory_ID = B.ID) AS Max_Ship_ID " &
                             "FROM Ship_Item AS A LEFT JOIN Inventory AS B ON A.Inventory_ID = B.ID WHERE pronumber = @Pronumber ORDER BY A.Item_Code"
                             Dim ds As New DataSet()
-                            Dim adapter As SqlDataAdapter = New SqlDataAdapter(sql, CONN)
+                            ' Own connection: this runs at the same time as the record fetch on CONN.
+                            Dim adapter As SqlDataAdapter = New SqlDataAdapter(sql, My.Settings.TORTEVANConnectionString)
                             adapter.SelectCommand.Parameters.AddWithValue("@Pronumber", pNum)
                             adapter.Fill(ds)
-                            DBClose()
                             Return ds.Tables(0)
                         End Function)
     End Function
@@ -56,7 +49,7 @@ Partial Public Class frmOutboundSub
     Private Function GetDataAsync(query As String) As Task(Of DataTable)
         Return Task.Run(Function()
                             Dim ds As New DataSet()
-                            Dim da As SqlDataAdapter = New SqlDataAdapter(query, CONN)
+                            Dim da As SqlDataAdapter = New SqlDataAdapter(query, My.Settings.TORTEVANConnectionString)
                             da.Fill(ds)
                             Return ds.Tables(0)
                         End Function)

@@ -108,7 +108,7 @@ Partial Public Class frmOutboundSub
         Dim rpt As New ReportDocument()
         Try
             Dim shipDate As Date = Now, poNo As String = "", carrierNo As String = ""
-            Using con As New SqlConnection(CONN.ConnectionString), c As New SqlCommand("SELECT Ship_Date, PONumber, Carrier_No FROM Shipping WHERE Pronumber = @Pronumber", con)
+            Using con As New SqlConnection(My.Settings.TORTEVANConnectionString), c As New SqlCommand("SELECT Ship_Date, PONumber, Carrier_No FROM Shipping WHERE Pronumber = @Pronumber", con)
                 c.Parameters.AddWithValue("@Pronumber", proNo)
                 con.Open()
                 Using r = c.ExecuteReader()
@@ -120,7 +120,7 @@ Partial Public Class frmOutboundSub
                 End Using
             End Using
 
-            rpt.Load(My.Application.Info.DirectoryPath & "\Report\TSOutbound_byEnter.rpt")
+            rpt.Load(IO.Path.Combine(My.Application.Info.DirectoryPath, "Report", "TSOutbound_byEnter.rpt"))
             rpt.SetParameterValue("ShippingID", proNo)
             ' Same name as the OUTBOUND menu's PDF.
             Dim fileName As String = "ShippingDetail_" & owner & "_" & Format(shipDate, "yyyyMMdd") & If(poNo = "", "", "_(" & poNo & ")") & If(carrierNo = "", "", "_" & carrierNo) & ".pdf"
@@ -206,7 +206,7 @@ Partial Public Class frmOutboundSub
     Private Sub DataGridView2_SelectionChanged(sender As Object, e As EventArgs) Handles DataGridView2.SelectionChanged
         Dim qty As Double = 0
         For Each row As DataGridViewRow In DataGridView2.SelectedRows
-            qty += Val(row.Cells("Current_Qty").Value.ToString())
+            qty += Val(Convert.ToString(row.Cells("Current_Qty").Value))
         Next
         lblCount.Text = DataGridView2.SelectedRows.Count
         lblSQty.Text = qty
@@ -333,4 +333,20 @@ Partial Public Class frmOutboundSub
         PanNote.Visible = False
     End Sub
 #End Region
+    ''' <summary>The header fields LoadRecord shows, read on CONN after the status; a NULL column leaves the field at its default.</summary>
+    Private Sub ReadShippingHeader(ByRef rec As ShippingRecord, pNum As String)
+        Using cmd As New SqlClient.SqlCommand("SELECT * FROM Shipping WHERE Pronumber = @Pronumber", CONN)
+            cmd.Parameters.AddWithValue("@Pronumber", pNum)
+            Using reader = cmd.ExecuteReader()
+                If Not reader.Read() Then Return
+                Dim v = Function(n As String) If(IsDBNull(reader(n)), Nothing, reader(n))
+                rec.Owner = v("Owner") : rec.Consignee = v("Consignee") : rec.Payor = v("Payor") : rec.Carrier = v("Carrier")
+                rec.PoNumber = v("PONumber") : rec.Owner_No = v("Owner_No") : rec.Carrier_no = v("Carrier_No") : rec.Temperature = v("Temperature")
+                rec.Comments = v("Comments") : rec.Last_Modby = v("Last_Modby") : rec.Release_Num = v("Release_Num")
+                rec.Ship_Date = v("Ship_Date") : rec.Pickdate = v("Pickdate") : rec.Cross_Dock = v("Cross_Dock") : rec.IsUrgent = v("IsUrgent")
+                rec.IsCancel = v("IsCancel") : rec.NofRpallet = v("NofRpallet") : rec.NofCpallet = v("NofCpallet") : rec.NofCase = v("NofCase")
+                rec.LabourHr = v("LabourHr") : rec.CancelCharge = v("CancelCharge")
+            End Using
+        End Using
+    End Sub
 End Class

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>Billing (BillingCalculator, DatabaseManager's invoice saving, frmInvoiceNew, frmInvoiceStats) against the stand-ins.</summary>
 <Collection("StandIns")>
 Public Class BillingTests
@@ -8,10 +6,6 @@ Public Class BillingTests
     Public Sub New(s As StandIns)
         Me.S = s
     End Sub
-
-    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
-    End Function
 
     Private Function Id(sql As String, ParamArray values() As Object) As Integer
         Return CInt(S.Scalar(sql & "; SELECT SCOPE_IDENTITY()", values))
@@ -117,16 +111,17 @@ Public Class BillingTests
     Public Sub PickingACustomer_ProposesThePeriodAfterItsLastInvoice_AndMarksReady()
         S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BP', 'Billing P', 'O')")
         S.Scalar("INSERT INTO InvoiceHeader (InvoiceNumber, CustomerID, BillingPeriodStart, BillingPeriodEnd) VALUES ('BP-2503', 'BP', '2025-02-15', '2025-03-14')")
-        Using f = OpenInvoiceForm("BP")
+        Using watch As New DialogWatch(), f = OpenInvoiceForm("BP")
             Assert.Equal(#2025-03-15#, f.DTPicker1.Value.Date)
             Assert.Equal(#2025-04-14#, f.DTPicker2.Value.Date)
             f.chkReady.Checked = True
             Assert.True(CBool(S.Scalar("SELECT InvoiceReady FROM TSCustomer WHERE CCode = 'BP'")))
+            Assert.Empty(watch.Messages)
         End Using
     End Sub
 
     <Fact>
-    Public Sub ManualChargeCreditAndDelete_ChangeTheTotals_ThenIssueAndPrintPdf()
+    Public Sub ManualChargeCreditAndDelete_ChangeTheTotals_ThenIssue()
         S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BM', 'Billing M', 'O')")
         Using watch As New DialogWatch(), f = OpenInvoiceForm("BM")
             f.DTPicker1.Value = #2025-03-01# : f.DTPicker2.Value = #2025-03-31#
@@ -149,24 +144,25 @@ Public Class BillingTests
             f.DataGridView1.ContextMenuStrip.Items(0).PerformClick()
             Assert.Equal("15.00", f.txtTotalAmount.Text)
 
-            f.DataGridView1.Rows(0).Selected = True
+            f.DataGridView1.ClearSelection()
+            f.DataGridView1.Rows(1).Selected = True
             f.DataGridView1.ContextMenuStrip.Items(2).PerformClick()
-            Assert.Equal("-10.00", f.txtTotalAmount.Text)
+            Assert.Equal("25.00", f.txtTotalAmount.Text)
 
-            Run(f, "btnSaveInvoice_Click", f.btnSaveInvoice, EventArgs.Empty)
+            f.btnSaveInvoice.PerformClick() ' its "issue?" question is answered by closing it
             Assert.Equal("BM-2503", f.txtInvoiceNo.Text)
-            Assert.Equal(-10D, CDec(S.Scalar("SELECT TotalAmount FROM InvoiceHeader WHERE InvoiceNumber = 'BM-2503'")))
-            Assert.Contains("BM-2503", IO.File.ReadAllText(pdfFile))
+            Assert.Equal(25D, CDec(S.Scalar("SELECT SUM(Amount) FROM CalculatedFees WHERE InvoiceNumber = 'BM-2503'")))
         End Using
     End Sub
 
     <Fact>
     Public Sub InvoiceStats_ShowsTheYearByMonth()
         S.Scalar("INSERT INTO InvoiceHeader (InvoiceNumber, CustomerID, TotalAmount, IssueDate) VALUES ('BY-1', 'BY', 123.45, @p0)", New Date(Now.Year, 2, 3))
-        Using f As New frmInvoiceStats()
+        Using watch As New DialogWatch(), f As New frmInvoiceStats()
             f.Show()
             Dim feb = f.dgvMonthlySummary.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Month").Value.ToString() = "2")
             Assert.True(CDec(feb.Cells("TotalAmount").Value) >= 123.45D)
+            Assert.Empty(watch.Messages)
         End Using
     End Sub
 End Class

@@ -143,7 +143,7 @@ Public Class CloudTests
             main.mnuBugReportAdmin.PerformClick()
             Dim f = main.MdiChildren.OfType(Of frmBugReportAdmin)().Single()
             Dim row = f.dgvReports.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("ReportID").Value) = id)
-            f.dgvReports.CurrentCell = row.Cells("ReportID")
+            If f.dgvReports.CurrentRow.Index <> row.Index Then f.dgvReports.CurrentCell = row.Cells("ReportID")
             WaitFor(Function() f.pbScreenshot.Image IsNot Nothing AndAlso f.pbScreenshot.Image.Width = 120)
             Assert.Equal(120, f.pbScreenshot.Image.Width)
             f.cmbStatus.Text = "Solved"

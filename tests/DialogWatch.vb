@@ -12,7 +12,9 @@ Public Class DialogWatch
         AddHandler timer.Tick, Sub()
                                    For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                                        If f.GetType().FullName.Contains("MessageBox") Then
-                                           Messages.Add(String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)) & f.Text)
+                                           ' Mono's message box draws its text, kept in a private field.
+                                           Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           Messages.Add(f.Text & ": " & If(field?.GetValue(f), ""))
                                            f.Close()
                                        End If
                                    Next

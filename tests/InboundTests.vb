@@ -68,6 +68,7 @@ Public Class InboundTests
     <Fact>
     Public Sub Pallets_AddedWithAndWithoutLabel_BecomeInventoryOfTheReceipt()
         S.Scalar("INSERT INTO LOT (LOT_Code, JobID) VALUES ('SEED', 5)")
+        S.Scalar("INSERT INTO TSProduct (Owner, Item_Num, Description, Aisle, Bay, Rack) VALUES ('INB3', 'ITEM1', 'W', 'F1', '2', 'A')")
         S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Pallets) VALUES ('LBL9', '00', 'X1', 5, 0, 1)")
         Dim f = NewReceipt("INB3")
         Dim pro = CInt(f.txtInboudNo.Text)
@@ -88,6 +89,7 @@ Public Class InboundTests
         Dim f = NewReceipt("INB4")
         Dim pro = f.txtInboudNo.Text
         CType(Run(f, "PostInboundProcessAsync"), Task).Wait()
+        Assert.Equal("", f.GetType().GetField("return_error", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
         Dim blobs = Task.Run(Function() AzureBlobHelper.ListFilesAsync($"INB4/{Now:yyyy}/Inbound/{pro}/")).Result
         Assert.Equal($"INB4/{Now:yyyy}/Inbound/{pro}/ReceivingDetail_INB4_{Now:yyyyMMdd}_PO-7_{pro}.pdf", Assert.Single(blobs))
     End Sub

@@ -14,10 +14,8 @@ Public Class StandIns
     Public ReadOnly Ports As New Dictionary(Of String, Integer)
 
     Public Sub New()
-        Root = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(Root, "db", "schema.sql"))
-            Root = Path.GetDirectoryName(Root)
-        Loop
+        Root = Path.GetFullPath(GetType(StandIns).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyMetadataAttribute), False).
+            Cast(Of Reflection.AssemblyMetadataAttribute)().First(Function(a) a.Key = "RepoRoot").Value)
         DataDir = Path.Combine(Path.GetTempPath(), "telrotro-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(DataDir)
         For Each name In {"SQL_PORT", "AZURITE_PORT", "SMTP_PORT", "SMTP_WEB_PORT", "INVENTORY_PORT", "SYNC_PORT"}

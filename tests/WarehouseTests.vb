@@ -99,6 +99,7 @@ Public Class WarehouseTests
             f.IMPORTToolStripMenuItem.PerformClick()
             Dim row = f.DataGrid1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("PRONUMBER").Value) = CInt(pro))
             f.DataGrid1.ClearSelection() : row.Selected = True
+            f.TSMEdit.PerformClick()
             f.ChkList.SetItemChecked(f.ChkList.Items.IndexOf("WHWORKER"), True)
             f.btnUpdate.PerformClick()
         End Using
@@ -216,7 +217,9 @@ Public Class WarehouseTests
             Assert.Contains(CType(f.DataGridView1.DataSource, DataTable).Rows.Cast(Of DataRow), Function(r) r("TableName") = "User_History")
             User_Log("WH scan")
             f.USERLOGToolStripMenuItem.PerformClick()
-            Assert.Equal("WH scan", CType(f.DataGridView1.DataSource, DataTable).Rows(0)("Action"))
+            Dim log = CType(f.DataGridView1.DataSource, DataTable)
+            Assert.Equal("WH scan", log.Rows(0)("Action"))
+            Assert.False(log.Columns.Contains("TableName"))
         End Using
     End Sub
 End Class

@@ -159,6 +159,9 @@ Public Class Engine
                     cmd.Parameters.AddWithValue("@b", chunk.Substring(t(asAt + 1).Pos))
                     cmd.ExecuteNonQuery()
                 End Using
+            ElseIf t(0).Is("CREATE") AndAlso t(1).Is("TRIGGER") Then ' CREATE TRIGGER n ON t AFTER INSERT AS <plain statement>
+                Dim m = Regex.Match(chunk, "CREATE\s+TRIGGER\s+(\w+)\s+ON\s+(\w+)\s+AFTER\s+(\w+)\s+AS\s+(.+)", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+                Exec($"CREATE TRIGGER {m.Groups(1)} AFTER {m.Groups(3)} ON {m.Groups(2)} BEGIN {m.Groups(4).Value.Trim().TrimEnd(";"c)}; END")
             Else
                 Errors = 0
                 RunBatch(chunk, New TdsWriter())

@@ -21,9 +21,9 @@ Public Module Functions
         Return Nothing
     End Function
 
-    Public ReadOnly DateLit As New Regex("^\d{4}[-/]\d{1,2}[-/]\d{1,2}([ T]\d{1,2}:\d{2}(:\d{2}(\.\d{1,7})?)?)?$")
+    Public ReadOnly DateLit As New Regex("^\d{4}[-/]\d{1,2}[-/]\d{1,2}([ T]\d{1,2}:\d{2}(:\d{2}(\.\d{1,7})?)?)?$|^\d{1,2}/\d{1,2}/\d{4}( \d{1,2}:\d{2}(:\d{2})?( [AP]M)?)?$")
 
-    ''' <summary>An ISO-like date text (yyyy-MM-dd[ HH:mm[:ss[.fff]]], also with /) in the stored form.</summary>
+    ''' <summary>A date text (yyyy-MM-dd[ HH:mm[:ss[.fff]]], also with /, or US M/d/yyyy) in the stored form.</summary>
     Public Function NormDate(s As String) As String
         If Not DateLit.IsMatch(s) Then Return s
         Dim d = ParseDate(s)
