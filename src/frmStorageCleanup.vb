@@ -203,7 +203,7 @@ Public Class frmStorageCleanup
         Dim backupFolder As String = ""
 
         If chkBackup.Checked Then
-            backupFolder = "C:\Backups"
+            backupFolder = "C:\Backups".Replace("\"c, System.IO.Path.DirectorySeparatorChar)
 
             System.IO.Directory.CreateDirectory(backupFolder)
 

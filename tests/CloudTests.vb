@@ -115,7 +115,7 @@ Public Class CloudTests
                         Not Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
         End Using
         Assert.False(Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
-        Assert.Equal("old", File.ReadAllText(Path.Combine("C:\Backups", "old.txt")))
+        Assert.Equal("old", File.ReadAllText("C:/Backups/old.txt"))
     End Sub
 
     <Fact>

@@ -22,6 +22,13 @@ Public Class StandIns
             Ports(name) = FreePort()
         Next
         RunScript("start")
+        ' The program loads its reports from beside the entry program, which is the test host here.
+        Dim hostDir = Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location)
+        Dim binDir = Path.GetDirectoryName(GetType(StandIns).Assembly.Location)
+        Directory.CreateDirectory(Path.Combine(hostDir, "Report"))
+        For Each f In Directory.GetFiles(Path.Combine(binDir, "Report")).Concat({Path.Combine(binDir, "InvoiceReport.rdlc")})
+            File.Copy(f, f.Replace(binDir, hostDir), True)
+        Next
         Dim settings = TelroTro.My.MySettings.Default
         settings("TORTEVANConnectionString") = $"Data Source=127.0.0.1,{Ports("SQL_PORT")};Initial Catalog=TORTEVAN;User ID=sa;Password=stand-in;Pooling=false"
         settings("AzureStorageConnectionString") = $"DefaultEndpointsProtocol=http;AccountName=devstoreaccount1;AccountKey=Eby8vdM02xNOcqFlqUwJPLlmEtlCDXJ1OUzFT50uSRZ6IFsuFq2UVErCz4I6tq/K1SZFPTOtr/KBHBeksoGMGw==;BlobEndpoint=http://127.0.0.1:{Ports("AZURITE_PORT")}/devstoreaccount1;"

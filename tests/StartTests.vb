@@ -27,13 +27,13 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Async Function SyncToggleShowsTheLastSyncTimeInCentralTime() As Task
+    Public Sub SyncToggleShowsTheLastSyncTimeInCentralTime()
         Using main As New frmMain()
             main.Show()
             main.mnuSyncStatus.PerformClick()
             Dim deadline = Now.AddSeconds(20)
             Do While Not main.StatusStrip1.Visible AndAlso Now < deadline
-                Await Task.Delay(100)
+                Threading.Thread.Sleep(50)
                 Application.DoEvents()
             Loop
             Assert.True(main.StatusStrip1.Visible)
@@ -41,5 +41,5 @@ Public Class StartTests
             Dim central = TimeZoneInfo.ConvertTimeFromUtc(Date.UtcNow, TimeZoneInfo.FindSystemTimeZoneById("America/Chicago"))
             Assert.InRange((central - shown).TotalMinutes, -1, 30)
         End Using
-    End Function
+    End Sub
 End Class

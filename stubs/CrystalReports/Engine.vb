@@ -48,6 +48,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public ReadOnly Property PrintOptions As New PrintOptions
 
         Public Sub Load(filename As String)
+            filename = filename.Replace("\"c, IO.Path.DirectorySeparatorChar) ' the callers write Windows paths
             If Not IO.File.Exists(filename) Then Throw New IO.FileNotFoundException("Invalid report file path.", filename)
             _path = filename
         End Sub
