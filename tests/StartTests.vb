@@ -8,7 +8,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub MainWindowMenuOpensEveryScreen()
-        Using watch As New DialogWatch(), main As New frmMain()
+        Using watch As New DialogWatch(), main = TelroTro.My.MyProject.Forms.frmMain
             main.Show()
             Assert.True(main.IsMdiContainer)
             Dim items = main.MainMenuStrip.Items.Cast(Of ToolStripMenuItem)().
@@ -28,7 +28,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub SyncToggleShowsTheLastSyncTimeInCentralTime()
-        Using main As New frmMain()
+        Using main = TelroTro.My.MyProject.Forms.frmMain
             main.Show()
             main.mnuSyncStatus.PerformClick()
             Dim deadline = Now.AddSeconds(20)
