@@ -8,7 +8,9 @@ Public Class InboundTests
 
     Public Sub New(s As StandIns)
         Me.S = s
-        InboundDataCache.LoadInboundDataAsync().Wait()
+        ' Pumped, not waited: the load's continuations may need this thread's message loop.
+        Dim load = InboundDataCache.LoadInboundDataAsync()
+        WaitFor(Function() load.IsCompleted)
     End Sub
 
     Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
@@ -88,7 +90,8 @@ Public Class InboundTests
     Public Sub Post_UploadsTheReceivingDetailPdf()
         Dim f = NewReceipt("INB4")
         Dim pro = f.txtInboudNo.Text
-        CType(Run(f, "PostInboundProcessAsync"), Task).Wait()
+        Dim post = CType(Run(f, "PostInboundProcessAsync"), Task)
+        WaitFor(Function() post.IsCompleted)
         Assert.Equal("", f.GetType().GetField("return_error", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
         Dim blobs = Task.Run(Function() AzureBlobHelper.ListFilesAsync($"INB4/{Now:yyyy}/Inbound/{pro}/")).Result
         Assert.Equal($"INB4/{Now:yyyy}/Inbound/{pro}/ReceivingDetail_INB4_{Now:yyyyMMdd}_PO-7_{pro}.pdf", Assert.Single(blobs))
