@@ -11,18 +11,6 @@ Public Class CloudTests
         Me.S = s
     End Sub
 
-    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
-    Private Shared Sub WaitFor(cond As Func(Of Boolean))
-        Dim limit = Now.AddSeconds(30)
-        While Not cond() AndAlso Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     Private Shared Function Sync(Of T)(work As Func(Of Task(Of T))) As T
         Return Task.Run(work).Result
     End Function

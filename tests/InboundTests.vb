@@ -13,18 +13,6 @@ Public Class InboundTests
         WaitFor(Function() load.IsCompleted)
     End Sub
 
-    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
-    Private Shared Sub WaitFor(cond As Func(Of Boolean))
-        Dim limit = Now.AddSeconds(30)
-        While Not cond() AndAlso Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     ''' <summary>Opens receipt pro (0 = new) the way frmInbound does.</summary>
     Private Shared Function Open(pro As Integer) As frmInboundSub
         ProNumber = pro

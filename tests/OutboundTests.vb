@@ -9,17 +9,8 @@ Public Class OutboundTests
         Me.S = s
     End Sub
 
-    Private Shared Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
     Private Shared Sub WaitFor(cond As Func(Of Boolean))
-        Dim limit = Now.AddSeconds(30)
-        While Not cond() AndAlso Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.True(cond())
+        Assert.True(TestUtil.WaitFor(cond))
     End Sub
 
     ''' <summary>Opens order pro (0 = new) as frmOutbound does; the load ends by adding the e-mail item to the print menu.</summary>

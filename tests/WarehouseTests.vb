@@ -34,15 +34,11 @@ Public Class WarehouseTests
     End Function
 
     Private Shared Sub Await(busy As Func(Of Boolean))
-        Dim t = Now.AddSeconds(60)
-        Do While busy() AndAlso Now < t
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
+        WaitFor(Function() Not busy())
     End Sub
 
     Private Shared Sub Invoke(f As Form, handler As String, e As EventArgs)
-        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, e})
+        Run(f, handler, f, e)
     End Sub
 
     <Fact>
