@@ -8,9 +8,6 @@ Public Class ReportsTests
 
     Public Sub New(s As StandIns)
         Me.S = s
-        ' Report files are looked up beside the program, not beside the test host.
-        GetType(ApplicationServices.ApplicationBase).GetField("m_AssemblyInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            SetValue(My.MyProject.Application, New ApplicationServices.AssemblyInfo(GetType(frmPrint).Assembly))
     End Sub
 
     <Fact>
