@@ -36,8 +36,10 @@ stop
 [ "$1" = stop ] && exit 0
 mkdir -p "$RUN"
 
+# Connections are kept open longer than Mono keeps an idle one (100 s): Mono's client can hang
+# reusing a connection that the server closed after its default 5 s.
 start azurite ${AZURITE_PORT:=10000} "$T/azurite/node_modules/.bin/azurite-blob" --blobHost 127.0.0.1 \
-  --blobPort $AZURITE_PORT --inMemoryPersistence --skipApiVersionCheck --silent
+  --blobPort $AZURITE_PORT --blobKeepAliveTimeout 600 --inMemoryPersistence --skipApiVersionCheck --silent
 
 start smtp4dev ${SMTP_PORT:=4650} "$T/smtp4dev/smtp4dev" --baseappdatapath="$RUN/smtp4dev" --nousersettings --db= \
   --hostname=localhost --bindaddress=127.0.0.1 --disableipv6 --smtpport=$SMTP_PORT --tlsmode=ImplicitTls \
