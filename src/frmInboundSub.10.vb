@@ -283,7 +283,8 @@ Partial Public Class frmInboundSub
         Try
             ' GenerateAndUploadPDF rethrows its errors. They are caught here so that a report
             ' problem never fails a post that has already been saved.
-            GenerateAndUploadPDF(ProNumber, cmbOwner.Text, DTPickerRDate.Value, txtPoNo.Text)
+            Dim proID As Integer = ProNumber, owner As String = cmbOwner.Text, rDate As Date = DTPickerRDate.Value, poNo As String = txtPoNo.Text
+            Await Task.Run(Sub() GenerateAndUploadPDF(proID, owner, rDate, poNo))
         Catch bgEx As Exception
             LogManager.SendLogAsync("InventorySystem", "PrintAfterPost", return_error, Module1.Username)
         End Try
