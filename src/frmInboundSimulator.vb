@@ -676,7 +676,7 @@ Public Class frmInboundSimulator
                     ' and keeps the saved copy.
                     If newWb IsNot Nothing Then
                         newWb.Close(False)
-                        Marshal.ReleaseComObject(newWb)
+                        If Marshal.IsComObject(newWb) Then Marshal.ReleaseComObject(newWb)
                     End If
                 End Try
 
@@ -688,7 +688,7 @@ Public Class frmInboundSimulator
             Next
 
             xlApp.Quit()
-            Marshal.ReleaseComObject(xlApp)
+            If Marshal.IsComObject(xlApp) Then Marshal.ReleaseComObject(xlApp)
             lblStatus.Text = "Status: Simulation completed successfully!"
         Catch ex As Exception
             MsgBox("Simulation failed: " & ex.Message, MsgBoxStyle.Critical)
@@ -791,10 +791,10 @@ Public Class frmInboundSimulator
                 simulatedPro += 1
             End While
         Finally
-            If ws IsNot Nothing Then Marshal.ReleaseComObject(ws)
+            If ws IsNot Nothing AndAlso Marshal.IsComObject(ws) Then Marshal.ReleaseComObject(ws)
             If wb IsNot Nothing Then
                 wb.Close(False)
-                Marshal.ReleaseComObject(wb)
+                If Marshal.IsComObject(wb) Then Marshal.ReleaseComObject(wb)
             End If
         End Try
     End Sub

@@ -296,9 +296,9 @@ Partial Public Class frmInboundSub
             xlWb.Close(False)
             xlAx.Quit()
             ' Releasing every COM reference lets the Excel process exit after Quit.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWs)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWb)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlAx)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlWs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWs)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlWb) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWb)
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlAx) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlAx)
             xlWs = Nothing
             xlWb = Nothing
             xlAx = Nothing
