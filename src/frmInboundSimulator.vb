@@ -495,6 +495,11 @@ Public Class frmInboundSimulator
                             ' A quantity that is not numeric parses as 0. That skips the pallet
                             ' split and adds nothing to the received total.
                             Double.TryParse(gQtyStr, gQty)
+                            ' Expected is summed once per sheet item, not once per lot group.
+                            If gIdx = 0 Then
+                                Dim expVal As Double = 0
+                                If Double.TryParse(excelExpected, expVal) Then totalExpectedPcs += expVal
+                            End If
 
                             Dim heightStr As String = ""
                             Dim tierStr As String = ""
@@ -623,12 +628,6 @@ Public Class frmInboundSimulator
                                 Else
                                     totalReceivedPcs += gQty
                                 End If
-                            End If
-
-                            ' Expected is summed once per sheet item, not once per lot group.
-                            If gIdx = 0 Then
-                                Dim expVal As Double = 0
-                                If Double.TryParse(excelExpected, expVal) Then totalExpectedPcs += expVal
                             End If
 
                             ' Only the first group for a sheet item reuses the item's own row.

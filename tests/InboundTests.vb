@@ -109,4 +109,44 @@ Public Class InboundTests
         Assert.False(CBool(Run(f, "IsBICContainer", "CSQU3054384")))
         Assert.False(CBool(Run(f, "IsBICContainer", "TRUCK12")))
     End Sub
+
+    <Fact>
+    Public Sub SimulatorDrop_SplitsPalletsInACopyOfTheWorkbook_WithoutWritingTheDatabase()
+        S.Scalar("INSERT INTO TSCustomer (CCode, Lot_Code) VALUES ('TNT', 'SM')")
+        S.Scalar("INSERT INTO Inbound_ChkList (Pronumber, Lot_No, Item_Code) VALUES (1, 'SM0041', '1')")
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "sim_I16")).FullName
+        Dim book = Path.Combine(dir, "PO 5512.xlsx")
+        Using wb As New ClosedXML.Excel.XLWorkbook()
+            Dim ws = wb.AddWorksheet("PO")
+            ws.Cell(1, 1).Value = "Temp" : ws.Cell(1, 2).Value = "4"
+            Dim headers = {"Item", "Lot", "Name", "", "", "", "", "ED/PD", "Expected", "Tier", "Height", "CPS", "Skid", "Qty Received"}
+            For c = 1 To headers.Length
+                If headers(c - 1) <> "" Then ws.Cell(4, c).Value = headers(c - 1)
+            Next
+            ws.Cell(5, 1).Value = "1001" : ws.Cell(5, 3).Value = "Peas"
+            ws.Cell(5, 9).Value = "130" : ws.Cell(5, 10).Value = "10" : ws.Cell(5, 11).Value = "5"
+            ws.Cell(6, 1).Value = "TOTAL"
+            wb.SaveAs(book)
+        End Using
+        Dim inbound = S.Scalar("SELECT COUNT(*) FROM Inbound")
+        Using watch As New DialogWatch(), f As New frmInboundSimulator()
+            f.Show()
+            Dim data As New DataObject(DataFormats.FileDrop, New String() {book})
+            Run(f, "frmInboundSimulator_DragDrop", f, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+            Assert.Empty(watch.Messages)
+            Dim header = CType(f.dgvInbound.DataSource, DataTable).Rows(0)
+            Assert.Equal({"900001 (Simulated)", "TNT", "5512", "4", "+4.0 C"}, header.ItemArray.Take(6).Where(Function(v, i) i <> 3).Select(Function(v) v.ToString()))
+            Dim line = CType(f.dgvCheckList.DataSource, DataTable).Rows(0)
+            Assert.Equal({"SM0042", "130", "10x5"}, {line("Simulated_Lot").ToString(), line("Qty_Expected").ToString(), line("TiHi").ToString()})
+            Using wb As New ClosedXML.Excel.XLWorkbook(header("Local_SimPath").ToString())
+                Dim ws = wb.Worksheet(1)
+                ' Two full pallets of 10 x 5, then a pallet holding the remaining 30, then the totals.
+                Assert.Equal({"SM0042", "50", "2", "100"}, {2, 12, 13, 14}.Select(Function(c) ws.Cell(5, c).GetString()))
+                Assert.Equal({"30", "1", "30"}, {12, 13, 14}.Select(Function(c) ws.Cell(6, c).GetString()))
+                Assert.Equal({"130", "130"}, {9, 14}.Select(Function(c) ws.Cell(7, c).GetString()))
+                Assert.Equal({"Height", "Tier"}, {10, 11}.Select(Function(c) ws.Cell(4, c).GetString()))
+            End Using
+        End Using
+        Assert.Equal(inbound, S.Scalar("SELECT COUNT(*) FROM Inbound"))
+    End Sub
 End Class
