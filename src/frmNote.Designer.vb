@@ -13,7 +13,7 @@ Partial Class frmNote
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         Me.cmbType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbType.Items.AddRange(New Object() {"Inbound", "Location", "ConSize"})
+        Me.cmbType.Items.AddRange(New Object() {"Inbound", "Outbound", "Location", "ConSize"})
         Me.cmbType.Location = New System.Drawing.Point(8, 8)
         Me.cmbType.Size = New System.Drawing.Size(110, 24)
         Me.txtNote.Location = New System.Drawing.Point(124, 8)

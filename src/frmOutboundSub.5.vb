@@ -153,9 +153,10 @@ Partial Public Class frmOutboundSub
     ' Go Next Outbound Record
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
         Try
-            DBopen(False)
-            ' Unsaved work owned by this user is saved before the form loads another order.
+            ' Unsaved work owned by this user is saved before the form loads another order; the
+            ' save closes CONN, so it is opened after.
             If lblStatus.Text = "In-Work" And lblUser.Text = Username Then btnSave_Click(sender, e)
+            DBopen(False)
 
             ' The next order is the lowest Pronumber above the current one, limited to the
             ' selected owner when one is set.
@@ -174,8 +175,8 @@ Partial Public Class frmOutboundSub
     ' Go Previous Outbound Record
     Private Sub btnPrev_Click(sender As Object, e As EventArgs) Handles btnPrev.Click
         Try
-            DBopen(False)
             If lblStatus.Text = "In-Work" And lblUser.Text = Username Then btnSave_Click(sender, e)
+            DBopen(False)
 
             strSQL = "SELECT TOP(1) Pronumber FROM Shipping "
             ' With a new record (number 0) there is no WHERE clause, so the highest Pronumber

@@ -1,10 +1,14 @@
-''' <summary>Billing (BillingCalculator, DatabaseManager's invoice saving, frmInvoiceNew, frmInvoiceStats) against the stand-ins.</summary>
+''' <summary>Billing (BillingCalculator, DatabaseManager's invoice saving, frmInvoiceNew and its dialogs, frmInvoiceStats, frmInvoicing) against the stand-ins.</summary>
 <Collection("StandIns")>
 Public Class BillingTests
     Private ReadOnly S As StandIns
 
     Public Sub New(s As StandIns)
         Me.S = s
+        ' Invoice PDFs go to C:\TelroTro\PDF, a folder the office PCs have (under Mono: beside the test host);
+        ' emptied so that a test reads only the PDFs it wrote.
+        If IO.Directory.Exists("C:/TelroTro/PDF") Then IO.Directory.Delete("C:/TelroTro/PDF", True)
+        IO.Directory.CreateDirectory("C:/TelroTro/PDF")
     End Sub
 
     Private Function Id(sql As String, ParamArray values() As Object) As Integer
@@ -164,5 +168,205 @@ Public Class BillingTests
             Assert.True(CDec(feb.Cells("TotalAmount").Value) >= 123.45D)
             Assert.Empty(watch.Messages)
         End Using
+    End Sub
+
+    ' Acts on the window titled title from inside its modal loop, as the user would.
+    Private Shared Sub OnDialog(title As String, act As Action(Of Form))
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim dlg = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Text = title)
+                               If dlg Is Nothing Then Exit Sub
+                               t.Dispose()
+                               act(dlg)
+                               If dlg.DialogResult = DialogResult.None Then dlg.Close() ' a failing step must not hang the test
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Sub Click(dlg As Form, text As String)
+        dlg.Controls.Cast(Of Control)().Concat(dlg.Controls.OfType(Of Panel)().SelectMany(Function(p) p.Controls.Cast(Of Control)())).
+            OfType(Of Button)().First(Function(b) b.Text = text).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Print_WritesTheInvoicePdf_AndShowsItInTheViewer()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BPQ', 'Billing Q', 'O')")
+        Using watch As New DialogWatch(), f = OpenInvoiceForm("BPQ")
+            f.DTPicker1.Value = #2025-03-01# : f.DTPicker2.Value = #2025-03-31#
+            f.btnShow.PerformClick()
+            f.txtManualDesc.Text = "Shrink wrap" : f.txtManualQty.Text = "3" : f.txtManualRate.Text = "4"
+            f.btnAddManual.PerformClick()
+            f.txtInvoiceNo.Text = "BPQ-2503"
+            Dim viewers = Application.OpenForms.OfType(Of frmRDLCViewer)().Count()
+            f.btnPrint.PerformClick()
+            Assert.Empty(watch.Messages)
+            Assert.Equal($"C:\TelroTro\PDF\Invoice_BPQ_BPQ-2503_{Now:yyyyMMdd}.pdf", pdfFile)
+            Dim text = IO.File.ReadAllText(pdfFile)
+            Assert.StartsWith("%PDF", text)
+            Assert.Contains("BPQ-2503", text) : Assert.Contains("Billing Q", text) : Assert.Contains("Shrink wrap", text)
+            Dim viewer = Application.OpenForms.OfType(Of frmRDLCViewer)().Last()
+            Assert.Equal(viewers + 1, Application.OpenForms.OfType(Of frmRDLCViewer)().Count())
+            viewer.Close()
+
+            ' HTML (Old): the saved invoice through the older Crystal report.
+            f.btnHtmlPreview.PerformClick()
+            Dim pdf = IO.Path.Combine(S.DataDir, "old-style.pdf")
+            Using p = Application.OpenForms.OfType(Of frmPrint)().Last()
+                WaitFor(Function() p.btnSend.Enabled)
+                p.ExportToPDF(pdf)
+            End Using
+            Assert.Contains("Report: NewInvoice.rpt", IO.File.ReadAllText(pdf))
+            Assert.Contains("ShippingID = BPQ-2503", IO.File.ReadAllText(pdf))
+            Assert.Empty(watch.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BatchIssueReady_IssuesEveryReadyCustomerWithItsPdf()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType, InvoiceReady) VALUES ('BRY', 'Billing Ready', 'O', 1)")
+        S.Scalar("INSERT INTO PendingCharges (CustomerID, ChargeDate, Description, Quantity, Rate, Amount) VALUES ('BRY', '2028-04-15', 'Relabel', 2, 25, 50)")
+        Using watch As New DialogWatch(), f As New frmInvoiceNew()
+            f.Show()
+            f.DTPicker1.Value = #2028-04-01# : f.DTPicker2.Value = #2028-04-30#
+            f.btnSearch.PerformClick() ' its "issue?" question is answered by closing it
+            Assert.Contains(watch.Messages, Function(m) m.Contains("BRY: BRY-2804 50.00"))
+        End Using
+        Assert.Equal(50D, CDec(S.Scalar("SELECT TotalAmount FROM InvoiceHeader WHERE InvoiceNumber = 'BRY-2804'")))
+        Assert.Equal("BRY-2804", S.Scalar("SELECT AppliedInvoiceNum FROM PendingCharges WHERE CustomerID = 'BRY'"))
+        Assert.Contains("Relabel", IO.File.ReadAllText($"C:\TelroTro\PDF\Invoice_BRY_BRY-2804_{Now:yyyyMMdd}.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub DisplaySettings_AreSavedAndShapeThePrintedLines()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BDS', 'Billing DS', 'O')")
+        Rate("BDS", "HandlingInDryPallet", 5)
+        Dim rec = Id("INSERT INTO Inbound (Owner, Recv_Date, Carrier, Shipper) VALUES ('BDS', '2025-03-10', 'ACME', 'SHIPCO')")
+        Pallet("BDS", rec, "Dry", 10)
+        Using watch As New DialogWatch(), f = OpenInvoiceForm("BDS")
+            f.DTPicker1.Value = #2025-03-01# : f.DTPicker2.Value = #2025-03-31#
+            f.btnShow.PerformClick()
+            OnDialog("Invoice Display Settings", Sub(dlg)
+                                                     Dim st = DirectCast(dlg, frmInvoiceSettings)
+                                                     st.chkListReceiving.SetItemChecked(st.chkListReceiving.Items.IndexOf("Carrier"), False)
+                                                     st.chkListReceiving.SetItemChecked(st.chkListReceiving.Items.IndexOf("Shipper"), True)
+                                                     st.btnSave.PerformClick()
+                                                 End Sub)
+            f.btnSettings.PerformClick()
+            Assert.True(CBool(S.Scalar("SELECT IsVisible FROM CustomerInvoiceSettings WHERE CustomerID = 'BDS' AND SettingGroup = 'Receiving' AND SettingKey = 'Shipper'")))
+            Dim shipperShown As Boolean
+            OnDialog("Invoice Display Settings", Sub(dlg)
+                                                     Dim st = DirectCast(dlg, frmInvoiceSettings)
+                                                     shipperShown = st.chkListReceiving.GetItemChecked(st.chkListReceiving.Items.IndexOf("Shipper"))
+                                                     st.btnCancel.PerformClick()
+                                                 End Sub)
+            f.btnSettings.PerformClick()
+            Assert.True(shipperShown)
+
+            f.txtInvoiceNo.Text = "BDS-2503"
+            f.btnPrint.PerformClick()
+            Application.OpenForms.OfType(Of frmRDLCViewer)().Last().Close()
+            Dim text = IO.File.ReadAllText(pdfFile)
+            Assert.Contains($"Receiving - Pronumber: {rec} / Shipper: SHIPCO", text)
+            Assert.DoesNotContain("ACME", text)
+            Assert.Contains("TelroTro: Settings saved successfully.", watch.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavedInvoices_BatchExportLoadOne_AndMonthlySummary()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BL', 'Billing L', 'O')")
+        For Each m In {1, 2}
+            Dim no = $"BL-290{m}", start = New Date(2029, m, 1)
+            S.Scalar("INSERT INTO InvoiceHeader (InvoiceNumber, CustomerID, BillingPeriodStart, BillingPeriodEnd, TotalAmount, IssueDate) VALUES (@p0, 'BL', @p1, @p2, @p3, @p4)",
+                     no, start, start.AddMonths(1).AddDays(-1), 20D * m, start.AddMonths(1))
+            S.Scalar("INSERT INTO CalculatedFees (CustomerID, BillingPeriodStart, BillingPeriodEnd, FeeCategory, FeeType, Description, Quantity, Rate, Amount, InvoiceNumber) " &
+                     "VALUES ('BL', @p0, @p1, 'Other', 'Sorting', @p2, 1, @p3, @p3, @p4)", start, start.AddMonths(1).AddDays(-1), "Sorting month " & m, 20D * m, no)
+        Next
+        ' The summary lists the newest periods first: these come before any other test's.
+        Using watch As New DialogWatch(), f = OpenInvoiceForm("BL")
+            OnDialog("Select Saved Invoice", Sub(dlg)
+                                                 Click(dlg, "Batch Export PDF")
+                                                 Dim grid = dlg.Controls.OfType(Of DataGridView)().First()
+                                                 grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("InvoiceNumber").Value = "BL-2901").Cells(0)
+                                                 Click(dlg, "Load Selected")
+                                             End Sub)
+            f.btnLoadInvoiceList.PerformClick()
+            Assert.EndsWith("2 invoice(s) exported as PDF to C:\TelroTro\PDF.", Assert.Single(watch.Messages))
+            For Each m In {1, 2}
+                Assert.Contains("Sorting month " & m, IO.File.ReadAllText($"C:\TelroTro\PDF\Invoice_BL_BL-290{m}_{Now:yyyyMMdd}.pdf"))
+            Next
+            Assert.Equal("BL-2901", f.txtInvoiceNo.Text)
+            Assert.Equal(#2029-01-31#, f.DTPicker2.Value.Date)
+            Assert.Equal("20.00", f.txtTotalAmount.Text)
+
+            Dim rows As List(Of DatabaseManager.MonthlySummaryRow) = Nothing
+            OnDialog("Monthly Billing Summary", Sub(dlg)
+                                                    rows = dlg.Controls.OfType(Of DataGridView)().First().DataSource
+                                                    dlg.Close()
+                                                End Sub)
+            f.btnMonthlySummary.PerformClick()
+            Dim feb = rows.Single(Function(r) r.InvoiceNumber = "BL-2902")
+            Assert.Equal(("2029-02", "Billing L", 40D, 40D), (feb.BillingPeriod, feb.CustomerName, feb.Other, feb.GrandTotal))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceStats_DrillDownSearchRedateAndExportCsv()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BZ', 'Billing Z', 'O')")
+        S.Scalar("INSERT INTO InvoiceHeader (InvoiceNumber, CustomerID, BillingPeriodStart, BillingPeriodEnd, TotalAmount, IssueDate, Status) " &
+                 "VALUES ('BZ-2506', 'BZ', '2025-06-01', '2025-06-30', 77.5, @p0, 'Issued')", New Date(Now.Year, 7, 5))
+        Dim csv = IO.Path.Combine(S.DataDir, "stats.csv")
+        ' Message boxes are answered Yes (or OK); the Save As box gets the CSV's path.
+        Using yes = Answer(csv), f As New frmInvoiceStats()
+            f.Show()
+            Dim jul = f.dgvMonthlySummary.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Month").Value = "7")
+            Run(f, "dgvMonthlySummary_CellClick", f.dgvMonthlySummary, New DataGridViewCellEventArgs(1, jul.Index))
+            Assert.Contains(f.dgvCustomerDetail.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("InvoiceNumber").Value = "BZ-2506")
+
+            f.txtSearch.Text = "BZ-25"
+            f.btnSearch.PerformClick()
+            Dim row = Assert.Single(f.dgvCustomerDetail.Rows.Cast(Of DataGridViewRow)())
+            Assert.Equal("Billing Z", row.Cells("CustomerName").Value)
+            row.Cells("chkSelect").Value = True
+            f.dtpNewIssueDate.Value = New Date(Now.Year, 8, 9)
+            f.btnApplyDate.PerformClick()
+            Assert.Equal(New Date(Now.Year, 8, 9), CDate(S.Scalar("SELECT IssueDate FROM InvoiceHeader WHERE InvoiceNumber = 'BZ-2506'")))
+
+            f.btnExport.PerformClick()
+            Assert.Contains($"""BZ-2506"",""BZ"",""Billing Z"",2025-06-01,2025-06-30,77.50,{Now.Year}-08-09,""Issued""", IO.File.ReadAllText(csv))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Invoicing_BuildsTheSettlementTables_AndPrintsTheOldInvoice()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BV', 'Billing V', 'O')")
+        S.Scalar("INSERT INTO TSCustomer (CCode, CName, CType) VALUES ('BVS', 'Supplier V', 'S')")
+        Dim rec = Id("INSERT INTO Inbound (Owner, Recv_Date, Shipper, Carrier_No, Ponumber) VALUES ('BV', '2025-05-06', 'BVS', '-C9', 'PO-BV')")
+        Pallet("BV", rec, "Dry", 10) : Pallet("BV", rec, "Dry", 10)
+        Shipment("BV", #2025-05-20#)
+        Dim pdf = IO.Path.Combine(S.DataDir, "old-invoice.pdf")
+        Using watch As New DialogWatch(), f As New frmInvoicing()
+            f.Show()
+            f.DTPicker1.Value = #2025-05-01# : f.DTPicker2.Value = #2025-05-31#
+            f.btnSearch.PerformClick()
+            Assert.EndsWith(": DONE", Assert.Single(watch.Messages))
+            Assert.Equal(2, CInt(S.Scalar("SELECT Qty FROM Settle_IN WHERE Owner = 'BV'")))
+            Assert.Equal("Supplier V-C9", S.Scalar("SELECT Carrier_No FROM Settle_IN WHERE Owner = 'BV'"))
+            Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM Settle_OUT WHERE Owner = 'BV'")))
+            Assert.Equal(2, CInt(S.Scalar("SELECT PAST_QTY FROM Settle_Inven WHERE Owner = 'BV'")))
+
+            f.cmbCustomer.SelectedValue = "BV"
+            f.btnPrint.PerformClick()
+            Assert.Equal("PO-BV", f.DataGridView1.Rows(0).Cells("PoNumber").Value)
+            Assert.Equal(1, f.DataGridView2.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+            Using p = Application.OpenForms.OfType(Of frmPrint)().Last()
+                WaitFor(Function() p.btnSend.Enabled)
+                p.ExportToPDF(pdf)
+            End Using
+            Assert.Empty(watch.Messages.Skip(1))
+        End Using
+        Dim text = IO.File.ReadAllText(pdf)
+        Assert.Contains("Report: Invoice.rpt", text)
+        Assert.Contains("ShippingID = BV", text)
     End Sub
 End Class

@@ -28,19 +28,6 @@ Public Class CloudTests
         Sync(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName))
     End Sub
 
-    ''' <summary>Answers Yes (or OK) to every message box while a test runs.</summary>
-    Private Shared Function AnswerYes() As Timer
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().FullName.Contains("MessageBox")).ToList()
-                                   Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes")
-                                   If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     <Fact>
     Public Sub StorageManager_BrowsesAndRenamesDownloadsDeletes()
         Upload("C1/a/x.txt", "hello")
@@ -86,7 +73,7 @@ Public Class CloudTests
     <Fact>
     Public Sub StorageCleanup_FindsOlderFiles_AndDeletesTickedWithBackup()
         Upload("C3/old.txt", "old")
-        Using f As New frmStorageCleanup(), yes = AnswerYes()
+        Using f As New frmStorageCleanup(), yes = Answer()
             f.Show()
             f.dtpCutoff.Value = Now.AddDays(-1)
             f.btnSearch.PerformClick()

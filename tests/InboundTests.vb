@@ -149,4 +149,254 @@ Public Class InboundTests
         End Using
         Assert.Equal(inbound, S.Scalar("SELECT COUNT(*) FROM Inbound"))
     End Sub
+
+    Private Shared Function LeftClick(row As Integer) As DataGridViewCellMouseEventArgs
+        Return New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Function
+
+    Private Shared Sub Upload(blobName As String)
+        Dim tmp = Path.GetTempFileName()
+        File.WriteAllText(tmp, Path.GetFileName(blobName))
+        Task.Run(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName)).Wait()
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptList_ListsReceipts_AndOpensOneOrANewOne()
+        Dim pro = CInt(NewReceipt("INB11").txtInboudNo.Text)
+        Using list As New frmInbound()
+            list.Show()
+            Dim row = list.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("Owner").Value.ToString() = "INB11")
+            Assert.Equal({pro.ToString(), "PO-7", "In-Work"}, {"Pronumber", "Ponumber", "Status"}.Select(Function(c) row.Cells(c).Value.ToString()))
+            Dim before = Application.OpenForms.OfType(Of frmInboundSub)().ToList()
+            Run(list, "DataGridView1_CellDoubleClick", list.DataGridView1, New DataGridViewCellEventArgs(0, row.Index))
+            Dim g = Application.OpenForms.OfType(Of frmInboundSub)().Except(before).Single()
+            Assert.Equal({pro.ToString(), "INB11", "In-Work"}, {g.txtInboudNo.Text, g.cmbOwner.Text, g.lblStatus.Text})
+            list.btnNew.PerformClick()
+            Dim n = Application.OpenForms.OfType(Of frmInboundSub)().Except(before).Except({g}).Single()
+            Assert.Equal({"0", "NEW"}, {n.txtInboudNo.Text, n.lblStatus.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NextAndPrev_StepBetweenReceipts_SavingTheOneLeft()
+        Dim a = CInt(NewReceipt("INB31").txtInboudNo.Text)
+        Dim b = CInt(NewReceipt("INB32").txtInboudNo.Text)
+        Dim f = Open(a)
+        f.btnNext.PerformClick()
+        Assert.Equal({b.ToString(), "INB32", "In-Work"}, {f.txtInboudNo.Text, f.cmbOwner.Text, f.lblStatus.Text})
+        f.btnPrev.PerformClick()
+        Assert.Equal({a.ToString(), "INB31", "Reserved"}, {f.txtInboudNo.Text, f.cmbOwner.Text, f.lblStatus.Text})
+        Assert.Equal("Reserved", S.Scalar("SELECT Status FROM Inbound WHERE Pronumber = @p0", b))
+    End Sub
+
+    <Fact>
+    Public Sub OwnerSearchGrid_FindsByName_AndFillsTheLookups()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, CName, Lot_Code) VALUES ('INB51', 'O', 'Fifteen Foods', 'FF')")
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, CName) VALUES ('INB52', 'C', 'Fifteen Freight')")
+        Dim f = Open(0)
+        ' M4: the lookups are bound from the warmed-up cache.
+        Assert.True(InboundDataCache.IsCacheLoaded)
+        Assert.Same(InboundDataCache.dtOwner, f.cmbOwner.DataSource)
+        f.btnOwnerS.PerformClick()
+        Assert.True(f.Panel3.Visible)
+        Run(f, "TextBox_Changed", New TextBox With {.Text = "Fifteen"}, EventArgs.Empty)
+        Assert.Equal("INB51", Assert.Single(f.DataGridView4.Rows.Cast(Of DataGridViewRow)()).Cells(0).Value)
+        Run(f, "DataGridView4_CellMouseDown", f.DataGridView4, LeftClick(0))
+        Assert.Equal({"INB51", "Fifteen Foods", "FF"}, {f.cmbOwner.Text, f.txtOwnerN.Text, f.txtLotSearch.Text})
+        Assert.False(f.Panel3.Visible)
+        f.cmbCarrier.Text = "inb52"
+        Run(f, "cmbCarrier_Leave", f, EventArgs.Empty)
+        Assert.Equal({"INB52", "Fifteen Freight"}, {f.cmbCarrier.Text, f.txtCarrierN.Text})
+    End Sub
+
+    <Fact>
+    Public Sub PalletLines_EditCrossDockDelete_AndMoveForTheTemperature()
+        Dim f = NewReceipt("INB6")
+        Dim pro = CInt(f.txtInboudNo.Text)
+        Dim q = Function(sql As String) S.Scalar(sql & " FROM Inventory WHERE Receive_ID = @p0", pro)
+        For Each lot In {"L61", "L62"}
+            S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Current_Qty, Receive_ID, Pallets, Building) VALUES (@p0, '00', 'X6', 10, 10, @p1, 1, 'FZ')", lot, pro)
+        Next
+        Run(f, "RefreshInbound")
+        Run(f, "DataGridView1_CellMouseDown", f.DataGridView1, LeftClick(0))
+        Run(f, "CMEdit_Click", f, EventArgs.Empty)
+        Assert.Equal({"L61", "10"}, {f.txtLotno.Text, f.txtQty.Text})
+        f.txtQty.Text = "8" : f.txtComment.Text = "wet"
+        f.btnUpdate.PerformClick()
+        Assert.Equal("wet", q("SELECT MAX(Comment)"))
+        Assert.Equal(18.0, CDbl(q("SELECT SUM(Qty)")))
+        f.btnCrossD.PerformClick()
+        Assert.Equal(2, CInt(q("SELECT SUM(CAST(IsCrossD AS INT))")))
+        f.btnCrossD.PerformClick()
+        Assert.Equal(0, CInt(q("SELECT SUM(CAST(IsCrossD AS INT))")))
+        f.DataGridView1.ClearSelection()
+        f.DataGridView1.Rows(1).Selected = True
+        Using Answer()
+            Run(f, "CMSetCrossD_Click", f, EventArgs.Empty)
+            Assert.Equal("L62", S.Scalar("SELECT MIN(LOT_No) FROM Inventory WHERE Receive_ID = @p0 AND IsCrossD = 1", pro))
+            Run(f, "CMDelete_Click", f, EventArgs.Empty)
+        End Using
+        Assert.Equal(1, CInt(q("SELECT COUNT(*)")))
+        f.cmbTemp.Text = "COOLER"
+        f.btnTemprature.PerformClick()
+        Assert.Equal("L61|CL", q("SELECT LOT_No + '|' + Building"))
+    End Sub
+
+    <Fact>
+    Public Sub NoteAdd_OpensFrmNoteInTheMainWindow_AndThePickedNoteIsSavedAsComment()
+        Dim pro = CInt(NewReceipt("INB7").txtInboudNo.Text)
+        S.Scalar("UPDATE Inbound SET Posted = 1 WHERE Pronumber = @p0", pro)
+        Using main = TelroTro.My.MyProject.Forms.frmMain
+            main.Show()
+            Dim f = Open(pro)
+            Assert.Equal("Posted", f.lblStatus.Text)
+            f.btnNote.PerformClick()
+            f.btnNoteAdd.PerformClick()
+            Dim note = main.MdiChildren.OfType(Of frmNote)().Single()
+            note.txtNote.Text = "Dented cases INB7"
+            note.btnAdd.PerformClick()
+            Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM Note WHERE Type = 'Inbound' AND Note = 'Dented cases INB7'")))
+            f.btnNote.PerformClick()
+            Dim row = f.DataGridView3.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(0).Value.ToString() = "Dented cases INB7")
+            Run(f, "DataGridView3_CellMouseDoubleClick", f.DataGridView3, LeftClick(row.Index))
+            f.btnPHide.PerformClick()
+            Assert.False(f.PanNote.Visible)
+            f.btnChkList.PerformClick()
+            f.btnInstruction.PerformClick()
+            Assert.True(f.RTBInstruction.Visible)
+            f.RTBInstruction.Text = "Keep at -18"
+            f.BtnAddList.PerformClick()
+            Assert.False(f.RTBInstruction.Visible)
+        End Using
+        Assert.Equal("Dented cases INB7|Keep at -18", S.Scalar("SELECT Comments + '|' + Instruction FROM Inbound WHERE Pronumber = @p0", pro))
+    End Sub
+
+    <Fact>
+    Public Sub CheckList_AddEditPasteSyncDelete_AndPrint()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, Lot_Code) VALUES ('INB8', 'O', 'KB')")
+        S.Scalar("INSERT INTO Inbound_ChkList (Pronumber, Lot_No, Item_Code) VALUES (0, 'KB0041', 'OLD')")
+        S.Scalar("INSERT INTO TSProduct (Owner, Item_Num, Description, TiHi) VALUES ('INB8', 'CK2', 'Crackers', '5x5')")
+        Dim f = NewReceipt("INB8")
+        Dim pro = CInt(f.txtInboudNo.Text)
+        Dim q = Function(sql As String, lot As String) S.Scalar(sql & " FROM Inbound_ChkList WHERE Pronumber = @p0 AND Lot_No = @p1", pro, lot)
+        f.btnChkList.PerformClick()
+        f.txtckItemCode.Text = "ck1"
+        Run(f, "txtckItemCode_Leave", f, EventArgs.Empty)
+        f.txtckItemName.Text = "Cheese" : f.txtckQty.Text = "12" : f.txtTIHI.Text = "4x3"
+        f.BtnAddList.PerformClick()
+        Assert.Equal("CK1|Cheese|4x3", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0042"))
+        Assert.Equal("Cheese", S.Scalar("SELECT Description FROM TSProduct WHERE Owner = 'INB8' AND Item_Num = 'CK1'"))
+        Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0042'")))
+        Run(f, "DGVChkList_CellMouseDown", f.DGVChkList, LeftClick(0))
+        Run(f, "EDITToolStripMenuItem_Click", f, EventArgs.Empty)
+        f.txtckQty.Text = "20"
+        f.BtnAddList.PerformClick()
+        Assert.Equal(20.0, CDbl(q("SELECT Qty", "KB0042")))
+        ' A sheet row: item code first, quantity in the 11th column.
+        Clipboard.SetText("CK2" & New String(CChar(vbTab), 10) & "30")
+        f.btnPaste.PerformClick()
+        Assert.Equal("CK2|5x5", q("SELECT Item_Code + '|' + TiHi", "KB0043"))
+        Assert.Equal(30.0, CDbl(q("SELECT Qty", "KB0043")))
+        S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Comment) VALUES ('KB0043', '00', 'CK2', 24, @p0, 'crushed')", pro)
+        f.SYNCToolStripMenuItem.PerformClick()
+        Assert.Equal("crushed", q("SELECT Comment", "KB0043"))
+        Assert.Equal(24.0, CDbl(q("SELECT AQty", "KB0043")))
+        f.DGVChkList.ClearSelection()
+        f.DGVChkList.Rows(1).Selected = True
+        Using Answer()
+            Run(f, "DELETEToolStripMenuItem1_Click", f, EventArgs.Empty)
+        End Using
+        Assert.Equal(0, CInt(q("SELECT COUNT(*)", "KB0043")))
+        Assert.Equal(0, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0043'")))
+        Assert.Equal(1, f.DGVChkList.Rows.Count)
+        Dim before = Application.OpenForms.OfType(Of frmPrint)().ToList()
+        f.CHECKLISTToolStripMenuItem.PerformClick()
+        Using p = Application.OpenForms.OfType(Of frmPrint)().Except(before).Single()
+            Assert.Equal({"\Report\Inbound_CheckList.rpt", pro.ToString(), $"CheckListINB8_{Now:yyyyMMdd}_(PO-7)"}, {CR_Name, CR_Param, pdfFile})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReceivingDetail_PrintsPlainAndWithWeights_OnlyWithPallets()
+        Dim f = NewReceipt("INB12")
+        Dim pro = CInt(f.txtInboudNo.Text)
+        f.txtCarrierNo.Text = "C/9"
+        Dim before = Application.OpenForms.OfType(Of frmPrint)().ToList()
+        Using watch As New DialogWatch()
+            f.NEWINBOUNDToolStripMenuItem.PerformClick()
+            Assert.Contains("No inventory details found", Assert.Single(watch.Messages))
+        End Using
+        Assert.Empty(Application.OpenForms.OfType(Of frmPrint)().Except(before))
+        S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Pallets) VALUES ('L12', '00', 'X', 5, @p0, 1)", pro)
+        Run(f, "RefreshInbound")
+        For Each c In {(f.NEWINBOUNDToolStripMenuItem, "TSInboundN"), (f.INBOUNDWEIGHTToolStripMenuItem, "TSInboundWeight")}
+            c.Item1.PerformClick()
+            Using p = Application.OpenForms.OfType(Of frmPrint)().Except(before).Single()
+                Assert.Equal({$"ReceivingDetail_INB12_{Now:yyyyMMdd}_PO-7_(C-9)", "INB12"}, {pdfFile, EmailCustomer})
+                Dim pdf = Path.Combine(S.DataDir, "rd.pdf")
+                p.ExportToPDF(pdf)
+                Dim text = File.ReadAllText(pdf)
+                Assert.Contains($"Report: {c.Item2}.rpt", text)
+                Assert.Contains($"ShippingID = {pro}", text)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Attachments_DownloadRenameDelete()
+        Dim f = NewReceipt("INB13")
+        Dim prefix = $"INB13/{Now:yyyy}/Inbound/{f.txtInboudNo.Text}/"
+        Upload(prefix & "a.txt")
+        Upload(prefix & "b.txt")
+        Run(f, "btnRefreshAttachments_Click", f, EventArgs.Empty)
+        WaitFor(Function() f.lblFileCount.Text = "2 Files")
+        Dim target = Path.Combine(S.DataDir, "a-copy.txt")
+        f.lvAttachments.Items(0).Selected = True
+        Using Answer(target)
+            f.btnDownload.PerformClick()
+            WaitFor(Function() File.Exists(target) AndAlso New FileInfo(target).Length = 5)
+        End Using
+        Assert.Equal("a.txt", File.ReadAllText(target))
+        Using Answer("c.txt")
+            Run(f, "tsmiRenameFile_Click", f, EventArgs.Empty)
+            WaitFor(Function() f.lvAttachments.Items.Count = 2 AndAlso f.lvAttachments.Items(1).Text = "c.txt")
+        End Using
+        f.lvAttachments.Items(0).Selected = True
+        Using Answer()
+            Run(f, "lvAttachments_KeyDown", f.lvAttachments, New KeyEventArgs(Keys.Delete))
+            WaitFor(Function() f.lblFileCount.Text = "1 Files")
+        End Using
+        Assert.Equal({prefix & "c.txt"}, Task.Run(Function() AzureBlobHelper.ListFilesAsync(prefix)).Result)
+    End Sub
+
+    <Fact>
+    Public Sub Resend_OpensTheEmailWithTheReceivingDetail_FromTheListAndFromTheReceipt()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, CName, Lot_Code, Email, Email_In, EmailSubject_In) VALUES ('INB14', 'O', 'N', 'NK', 'all@x.example', 'in@x.example', 'RD {ProNumber} {PONumber}')")
+        Dim f = NewReceipt("INB14")
+        Dim pro = CInt(f.txtInboudNo.Text)
+        S.Scalar("UPDATE Inbound SET Posted = 1 WHERE Pronumber = @p0", pro)
+        Dim pdf = $"ReceivingDetail_INB14_{Now:yyyyMMdd}_PO-7_{pro}.pdf"
+        Upload($"INB14/{Now:yyyy}/Inbound/{pro}/{pdf}")
+        Dim mails As New List(Of String)
+        Using w As New DialogWatch(), t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   For Each m In Application.OpenForms.OfType(Of frmEmail)().ToList()
+                                       mails.Add(String.Join("|", m.txtTo.Text, m.txtSubject.Text, String.Join(",", m.lstAttachments.Items.Cast(Of Object)())))
+                                       m.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            Using list As New frmInbound()
+                list.Show()
+                list.DataGridView1.CurrentCell = list.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("Pronumber").Value) = pro).Cells(0)
+                Run(list, "cmdResendEmail_Click", list, EventArgs.Empty)
+                WaitFor(Function() mails.Count = 1)
+            End Using
+            Open(pro).ResendEmailToolStripMenuItem.PerformClick()
+            WaitFor(Function() mails.Count = 2)
+            Assert.Equal("", String.Join(";", w.Messages))
+        End Using
+        Dim expected = $"in@x.example|RD {pro} PO-7|{pdf}"
+        Assert.Equal({expected, expected}, mails)
+    End Sub
 End Class

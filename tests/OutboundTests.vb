@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 
 ''' <summary>Shipping (frmOutbound, frmOutboundSub, frmEOrder) through the forms' own handlers, against the stand-ins.</summary>
@@ -125,5 +126,195 @@ Public Class OutboundTests
         WaitFor(Function() t.IsCompleted)
         Assert.EndsWith(count & " pending orders.", f.lblStatus.Text)
         Assert.Equal(If(count > 0, Drawing.Color.Red, Drawing.SystemColors.Control), f.btnEorder.BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub OutboundList_ListsShipments_AndOpensOneOrANewOne()
+        Dim first = NewOrder("OUT5")
+        Dim pro = CInt(first.txtOutboudNo.Text)
+        Using f As New frmOutbound()
+            f.Show()
+            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = pro)
+            Assert.Equal({"OUT5", "PO-9", "In-Work"}, {row.Cells(1).Value, row.Cells(4).Value, row.Cells(8).Value})
+            Run(f, "DataGridView1_CellDoubleClick", f.DataGridView1, New DataGridViewCellEventArgs(1, row.Index))
+            Dim g = Application.OpenForms.OfType(Of frmOutboundSub).Last()
+            Assert.NotSame(first, g)
+            WaitFor(Function() g.ContextMenuStrip1.Items.Count = 8 AndAlso g.cmbOwner.Text = "OUT5")
+            Assert.Equal(pro.ToString(), g.txtOutboudNo.Text)
+            f.btnNew.PerformClick()
+            Dim n = Application.OpenForms.OfType(Of frmOutboundSub).Last()
+            WaitFor(Function() n.ContextMenuStrip1.Items.Count = 8)
+            Assert.Equal({"0", "NEW"}, {n.txtOutboudNo.Text, n.lblStatus.Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrevAndNext_SaveTheOrder_AndLoadTheNeighbouringOne()
+        Dim a = CInt(NewOrder("OUT11").txtOutboudNo.Text)
+        Dim f = NewOrder("OUT12")
+        Dim b = CInt(f.txtOutboudNo.Text)
+        f.btnPrev.PerformClick()
+        WaitFor(Function() f.cmbOwner.Text = "OUT11" AndAlso f.lblStatus.Text = "In-Work")
+        Assert.Equal(a.ToString(), f.txtOutboudNo.Text)
+        Assert.Equal("Reserved", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", b))
+        f.btnNext.PerformClick()
+        WaitFor(Function() f.cmbOwner.Text = "OUT12" AndAlso f.lblStatus.Text = "Reserved")
+        Assert.Equal(b.ToString(), f.txtOutboudNo.Text)
+        Assert.Equal("Reserved", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", a))
+    End Sub
+
+    <Fact>
+    Public Sub Lines_OrderOnly_MergeRepick_AndDelete()
+        Dim inv = CInt(S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Item_Name, Qty, Current_Qty, Reserve_Qty, Ship_Qty, Customer_ID, Received_Date) " &
+                                "VALUES ('L8', '01', 'IT-2', 'Gadget', 40, 40, 0, 0, 'OUT13', GETDATE()); SELECT SCOPE_IDENTITY()"))
+        Dim f = NewOrder("OUT13")
+        Dim pro = CInt(f.txtOutboudNo.Text)
+        Dim qty = Function(col As String) CDbl(S.Scalar($"SELECT {col} FROM Inventory WHERE ID = @p0", inv))
+        f.btnAddItem.PerformClick()
+        f.txtItemcode.Text = "IT-2" : f.txtOQty.Text = "5"
+        f.btnAddOQty.PerformClick()
+        Assert.Equal(5.0, CDbl(S.Scalar("SELECT QTY_ORDER FROM Ship_Item WHERE Pronumber = @p0 AND Inventory_ID = 0", pro)))
+        For i = 1 To 2 ' two part picks of 10 from the lot (right click, Panel2)
+            Run(f, "txtItemcode_KeyDown", f.txtItemcode, New KeyEventArgs(Keys.Enter))
+            Run(f, "DataGridView2_CellMouseDown", f.DataGridView2, New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+            f.txtCQty.Text = "10"
+            Run(f, "txtCQty_KeyDown", f.txtCQty, New KeyEventArgs(Keys.Enter))
+        Next
+        Assert.Equal(20.0, qty("Reserve_Qty"))
+        f.DataGridView1.ClearSelection()
+        For Each r In f.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(x) x.Cells(0).Value.ToString() = "L8")
+            r.Selected = True
+        Next
+        f.CMFill.PerformClick()
+        Assert.Equal({40.0, 0.0}, {qty("Current_Qty"), qty("Reserve_Qty")})
+        Assert.Equal(20.0, CDbl(S.Scalar("SELECT QTY_ORDER FROM Ship_Item WHERE Pronumber = @p0 AND ID = @p1 AND Inventory_ID = 0", pro, CInt(f.lblShipItemID.Text))))
+        Assert.Equal(2, CInt(S.Scalar("SELECT COUNT(*) FROM Ship_Item WHERE Pronumber = @p0", pro)))
+        Run(f, "txtLotSearch_KeyDown", f.txtLotSearch, New KeyEventArgs(Keys.Enter))
+        f.DataGridView2.Rows(0).Selected = True
+        f.btnAdd.PerformClick() ' the merged line is picked again
+        Assert.Equal(inv, CInt(S.Scalar("SELECT Inventory_ID FROM Ship_Item WHERE Pronumber = @p0 AND QTY_ORDER = 20", pro)))
+        Assert.Equal(40.0, qty("Reserve_Qty"))
+        For Each r As DataGridViewRow In f.DataGridView1.Rows
+            r.Selected = True
+        Next
+        Using a = Answer()
+            f.CMDelete.PerformClick()
+        End Using
+        Assert.Equal(0, CInt(S.Scalar("SELECT COUNT(*) FROM Ship_Item WHERE Pronumber = @p0", pro)))
+        Assert.Equal({40.0, 0.0}, {qty("Current_Qty"), qty("Reserve_Qty")})
+    End Sub
+
+    <Fact>
+    Public Sub UnPost_ReturnsStockToReserve_AndCancelPostsTheOrderAsCancelled()
+        Dim o = OrderWithLot("OUT8")
+        o.f.btnSave.PerformClick()
+        o.f.btnRPost.PerformClick()
+        o.f.btnRPost.PerformClick()
+        Assert.Equal("Reserved", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", CInt(o.f.txtOutboudNo.Text)))
+        Assert.Equal({40.0, 0.0}, {CDbl(S.Scalar("SELECT Reserve_Qty FROM Inventory WHERE ID = @p0", o.inv)), CDbl(S.Scalar("SELECT Ship_Qty FROM Inventory WHERE ID = @p0", o.inv))})
+        Assert.Equal({"Reserved", "Post"}, {o.f.lblStatus.Text, o.f.btnRPost.Text})
+
+        Dim c = NewOrder("OUT9")
+        Using a = Answer()
+            c.chkCancel.Checked = True
+        End Using
+        Dim pro = CInt(c.txtOutboudNo.Text)
+        Assert.Equal("Posted", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", pro))
+        Assert.Equal("CANCEL", S.Scalar("SELECT PONumber FROM Shipping WHERE Pronumber = @p0", pro))
+        Assert.True(CBool(S.Scalar("SELECT IsCancel FROM Shipping WHERE Pronumber = @p0", pro)))
+        Assert.Equal("Posted", c.lblStatus.Text)
+    End Sub
+
+    <Fact>
+    Public Sub PrintMenu_OpensTheShippingAndPickingReportsOfTheOrder()
+        Dim f = NewOrder("OUT6")
+        Dim pro = CInt(f.txtOutboudNo.Text)
+        Dim pdf = Path.Combine(S.DataDir, "out6.pdf")
+        Dim check = Sub(item As ToolStripMenuItem, report As String, name As String)
+                        Using w As New DialogWatch()
+                            item.PerformClick()
+                            Dim p = Application.OpenForms.OfType(Of frmPrint).Single()
+                            WaitFor(Function() p.btnSend.Enabled)
+                            p.ExportToPDF(pdf)
+                            p.Close()
+                            Assert.Empty(w.Messages)
+                        End Using
+                        Assert.Equal(name, pdfFile)
+                        Assert.Contains("Report: " & report, File.ReadAllText(pdf))
+                        Assert.Contains("ShippingID = " & pro, File.ReadAllText(pdf))
+                    End Sub
+        check(f.OUTBOUNDToolStripMenuItem, "TSOutbound_byEnter.rpt", $"ShippingDetail_OUT6_{f.DTPickerShip.Value:yyyyMMdd}_(PO-9)")
+        check(f.PICKINGBYLOTNUMBERToolStripMenuItem, "TSPicking_byLoT.rpt", $"OUT6-#{pro}- TSPicking_byLoT.pdf")
+    End Sub
+
+    <Fact>
+    Public Sub Attachments_DropRenameDelete_AndEmailTheOrderWithThem()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, CName, Email, Email_Out, EmailSubject_Out) VALUES ('OUT7', 'O', 'Out Seven', 'a@out7.example', 'ship@out7.example', 'Order {ProNumber}')")
+        Dim f = NewOrder("OUT7")
+        Dim pro = f.txtOutboudNo.Text
+        Dim folder = $"OUT7/{f.DTPickerShip.Value:yyyy}/Outbound/{pro}/"
+        Dim files = {"bol.pdf", "b.txt", "c.txt"}.Select(Function(n) Path.Combine(S.DataDir, n)).ToArray()
+        Array.ForEach(files, Sub(x) File.WriteAllText(x, "doc"))
+        Run(f, "lstAttachments_DragDrop", f.lstAttachments, New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        WaitFor(Function() f.lblAttachmentCount.Text = "Attachments: 3")
+        f.lstAttachments.SelectedItem = "b.txt"
+        Using a = Answer("memo.txt")
+            Run(f, "RenameItemToolStrip_Click", f, EventArgs.Empty)
+            WaitFor(Function() f.lstAttachments.Items.Contains("memo.txt"))
+        End Using
+        f.lstAttachments.SelectedItem = "c.txt"
+        Using a = Answer()
+            f.btnDeleteFile.PerformClick()
+            WaitFor(Function() f.lblAttachmentCount.Text = "Attachments: 2")
+        End Using
+        Assert.Equal({folder & "bol.pdf", folder & "memo.txt"}, Task.Run(Function() AzureBlobHelper.ListBlobsAsync(folder)).Result.OrderBy(Function(x) x))
+        f.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "SEND EMAIL").PerformClick()
+        Using m = Application.OpenForms.OfType(Of frmEmail).Single()
+            WaitFor(Function() m.lblStatus.Text = "Ready to Send.")
+            Assert.Equal({"ship@out7.example", "Order " & pro}, {m.txtTo.Text, m.txtSubject.Text})
+            Assert.Equal({"bol.pdf"}, m.lstAttachments.Items.Cast(Of String))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Notes_ASavedNoteGoesIntoTheComments_AndNoteAddOpensTheNoteList()
+        S.Scalar("INSERT INTO Note (Type, Note) VALUES ('Outbound', 'Call before delivery O8')")
+        Dim f = NewOrder("OUT10")
+        f.btnNote.PerformClick()
+        Assert.True(f.PanNote.Visible)
+        Using w As New DialogWatch(), main = TelroTro.My.MyProject.Forms.frmMain
+            main.Show()
+            f.btnNoteAdd.PerformClick()
+            Assert.Single(main.MdiChildren.OfType(Of frmNote))
+        End Using
+        Dim row = f.DataGridView3.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(0).Value.ToString() = "Call before delivery O8")
+        Run(f, "DataGridView3_CellMouseDoubleClick", f.DataGridView3, New DataGridViewCellMouseEventArgs(0, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+        f.btnPHide.PerformClick()
+        Assert.False(f.PanNote.Visible)
+        f.btnSave.PerformClick()
+        Assert.Equal("Call before delivery O8", S.Scalar("SELECT Comments FROM Shipping WHERE Pronumber = @p0", CInt(f.txtOutboudNo.Text)))
+    End Sub
+
+    <Fact>
+    Public Sub EOrder_ListExportsToExcel_AndCancelRemovesTheOrder()
+        Dim before = Now.AddSeconds(-1)
+        Using f As New frmEOrder(), a = Answer()
+            f.Show()
+            Dim grid = CType(f.Controls.Find("DataGridView1", True)(0), DataGridView)
+            Dim row1001 = Function() grid.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) $"{r.Cells("OrderID").Value}" = "1001")
+            WaitFor(Function() row1001() IsNot Nothing)
+            CType(f.Controls.Find("btnCreateExcel", True)(0), Button).PerformClick()
+            Dim book = New DirectoryInfo(Path.GetTempPath()).GetFiles("Book*.xlsx").Where(Function(x) x.LastWriteTime >= before).OrderBy(Function(x) x.LastWriteTime).Last()
+            Using wb As New ClosedXML.Excel.XLWorkbook(book.FullName)
+                Dim ws = wb.Worksheet(1)
+                Dim col = ws.Row(1).CellsUsed().Single(Function(c) c.GetString() = "OrderID").Address.ColumnNumber
+                Assert.Contains("1001", ws.Column(col).CellsUsed().Select(Function(c) c.GetString()))
+            End Using
+            grid.ClearSelection()
+            row1001().Selected = True
+            Run(f, "btnDelete_Click", f, EventArgs.Empty)
+            WaitFor(Function() row1001() Is Nothing)
+        End Using
+        Assert.False(Task.Run(Function() ApiClient.GetOnOrderStatusAsync(1001)).Result)
     End Sub
 End Class

@@ -16,4 +16,31 @@ Public Module TestUtil
         End While
         Return cond()
     End Function
+
+    ''' <summary>
+    ''' Answers the toolkit's own modal dialogs (message, input and file boxes) while a job runs: types
+    ''' text, when given, into the input or file-name box, then presses Yes, OK, Save or Open.
+    ''' </summary>
+    Public Function Answer(Optional text As String = Nothing) As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Assembly Is GetType(Form).Assembly).ToList()
+                                   Dim all As New List(Of Control)
+                                   Dim walk As Action(Of Control) = Nothing
+                                   walk = Sub(c)
+                                              all.Add(c)
+                                              For Each k As Control In c.Controls
+                                                  walk(k)
+                                              Next
+                                          End Sub
+                                   walk(d)
+                                   Dim box = all.FirstOrDefault(Function(c) c.GetType() Is GetType(TextBox) OrElse
+                                       (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                                   If text IsNot Nothing AndAlso box IsNot Nothing Then box.Text = text
+                                   all.OfType(Of Button)().FirstOrDefault(Function(b) {"Yes", "OK", "Save", "Open"}.Contains(b.Text.Replace("&", "")))?.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
 End Module
