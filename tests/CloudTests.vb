@@ -129,4 +129,71 @@ Public Class CloudTests
             Assert.Equal(If(n > 0, $"Bug Reports ({n})", "Bug Reports"), main.mnuBugReportAdmin.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub StorageManager_UploadsMovesAndDeletesThroughItsButtons()
+        Upload("MgrA/seed.txt", "seed")
+        Dim local = Path.Combine(Path.GetTempPath(), "c1-up.txt")
+        File.WriteAllText(local, "up")
+        Using f As New frmAzureStorageManager()
+            f.Show()
+            WaitFor(Function() f.lblUsage.Text.Contains("/ 10 GB"))
+            f.tvFolders.SelectedNode = f.tvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "MgrA/")
+            WaitFor(Function() f.lvFiles.Items.Count = 1)
+            Using Answer(local)
+                f.btnUpload.PerformClick()
+                WaitFor(Function() f.lvFiles.Items.Count = 2)
+            End Using
+            Dim files = Function() Sync(Function() AzureBlobHelper.ListBlobsAsync("Mgr"))
+            Assert.Equal({"MgrA/c1-up.txt", "MgrA/seed.txt"}, files())
+            f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "c1-up.txt").Selected = True
+            Using Answer("MgrB")
+                f.btnMove.PerformClick()
+                WaitFor(Function() f.lvFiles.Items.Count = 1)
+            End Using
+            Assert.Equal({"MgrA/seed.txt", "MgrB/c1-up.txt"}, files())
+            f.lvFiles.Items(0).Checked = True
+            Using Answer()
+                f.btnDelete.PerformClick()
+                WaitFor(Function() f.lvFiles.Items.Count = 0)
+            End Using
+            Assert.Equal({"MgrB/c1-up.txt"}, files())
+        End Using
+        Dim back = Path.GetTempFileName()
+        Sync(Function() AzureBlobHelper.DownloadFileAsync("MgrB/c1-up.txt", back))
+        Assert.Equal("up", File.ReadAllText(back))
+    End Sub
+
+    <Fact>
+    Public Sub StorageAnalysis_DeletesTheSelectedFile()
+        Upload("C2d/gone.txt", "x")
+        Using f As New frmStorageAnalysis(), yes = Answer()
+            f.Show()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete"))
+            f.lvAnalysis.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "C2d/gone.txt").Selected = True
+            f.btnDelete.PerformClick()
+            WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete") AndAlso Not f.lvAnalysis.Items.Cast(Of ListViewItem)().Any(Function(i) i.Text.StartsWith("C2d/")))
+            Assert.DoesNotContain(f.lvAnalysis.Items.Cast(Of ListViewItem)(), Function(i) i.Text = "C2d/gone.txt")
+        End Using
+        Assert.False(Sync(Function() AzureBlobHelper.BlobExistsAsync("C2d/gone.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub StorageCleanup_DownloadsTheTickedFiles()
+        Upload("C3d/keep.txt", "kept")
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "c3-" & Guid.NewGuid().ToString("N")))
+        Using f As New frmStorageCleanup(), ok = Answer()
+            f.Show()
+            f.dtpCutoff.Value = Now.AddDays(2)
+            f.btnSearch.PerformClick()
+            WaitFor(Function() f.lblStatus.Text = "Ready" AndAlso f.lvFiles.Items.Count > 0)
+            f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "C3d/keep.txt").Checked = True
+            f.FolderBrowserDialog1.SelectedPath = dir.FullName
+            f.btnDownload.PerformClick()
+            WaitFor(Function() f.btnSearch.Enabled)
+        End Using
+        Dim saved = dir.GetDirectories("ManualDownload_*").Single().GetFiles().Single()
+        Assert.Equal({"keep.txt", "kept"}, {saved.Name, File.ReadAllText(saved.FullName)})
+        Assert.True(Sync(Function() AzureBlobHelper.BlobExistsAsync("C3d/keep.txt")))
+    End Sub
 End Class

@@ -74,4 +74,47 @@ Public Class ReportsTests
             Assert.Contains("Report: Loc_Change.rpt", f.CrystalReportViewer1.Controls(0).Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Print_EmailsTheExportedPdfToTheOwner_AndPrints()
+        S.Scalar("INSERT INTO TSCustomer (CCode, CType, CName, Email, Email_Out) VALUES ('RPM', 'O', 'Mail Owner', 'in@rpm.example', 'out@rpm.example')")
+        CR_Name = "\Report\TSInboundN.rpt" : CR_Param = 5150
+        pdfFile = "C:\TelroTro\PDF\N5150.pdf" : EmailCustomer = "RPM"
+        Dim pdf = Path.Combine(S.DataDir, "N5150-mail.pdf")
+        Using f As New frmPrint()
+            f.Show()
+            Application.DoEvents()
+            f.PDFEMAILToolStripMenuItem.PerformClick()
+            Run(f, "cmbOwner_Leave", f.cmbOwner, EventArgs.Empty)
+            Assert.Equal("out@rpm.example", f.txtTo.Text)
+            Using Answer(pdf)
+                f.btnSend.PerformClick()
+            End Using
+            Assert.True(f.IsDisposed, f.lblstatus.Text)
+        End Using
+        Assert.Contains("ShippingID = 5150", File.ReadAllText(pdf))
+        Using web As New WebClient()
+            Dim api = $"http://127.0.0.1:{S.Ports("SMTP_WEB_PORT")}/api/messages"
+            Dim id = Text.RegularExpressions.Regex.Match(web.DownloadString(api), """id"":""([^""]+)""[^}]*""subject"":""N5150.pdf""").Groups(1).Value
+            Dim mail = MimeKit.MimeMessage.Load(New MemoryStream(web.DownloadData($"{api}/{id}/raw")))
+            Assert.Equal("out@rpm.example", mail.To.Mailboxes.Single().Address)
+            Dim part = CType(mail.Attachments.Single(), MimeKit.MimePart)
+            Assert.Equal("N5150-mail.pdf", part.FileName)
+            Using body As New MemoryStream()
+                part.Content.DecodeTo(body)
+                Assert.Equal(File.ReadAllBytes(pdf), body.ToArray())
+            End Using
+        End Using
+
+        Dim before = Now.AddSeconds(-1)
+        Using watch As New DialogWatch(), f As New frmPrint()
+            f.Show()
+            Application.DoEvents()
+            f.PRINTToolStripMenuItem.PerformClick()
+            Assert.True(f.IsDisposed, String.Join(";", watch.Messages))
+        End Using
+        Dim printed = New DirectoryInfo(Path.GetTempPath()).GetFiles("TSInboundN_print_*.pdf").Where(Function(x) x.LastWriteTime >= before).
+            Select(Function(x) File.ReadAllText(x.FullName)).Single(Function(t) t.Contains("ShippingID = 5150"))
+        Assert.Contains("Printed: 1 copies, duplex Simplex", printed)
+    End Sub
 End Class

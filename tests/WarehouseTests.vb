@@ -218,4 +218,153 @@ Public Class WarehouseTests
             Assert.False(log.Columns.Contains("TableName"))
         End Using
     End Sub
+
+    Private Shared Sub RightClick(f As Form, grid As DataGridView, row As Integer)
+        Invoke(f, grid.Name & "_CellMouseDown", New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+    End Sub
+
+    Private Shared Function ReportShown(name As String) As Boolean
+        Using r = Application.OpenForms.OfType(Of frmReport)().Single()
+            Return r.CrystalReportViewer1.Controls(0).Text.Contains($"Report: {name}.rpt")
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Location_LotLookup_ForceUpdate_DayLookup_History_PrintNonUpdated()
+        db.Scalar("INSERT INTO Inventory (Lot_No, Lot_Ext, Qty, Current_Qty, Reserve_Qty, Barcode, Location) VALUES ('WHL2', '00', 4, 4, 0, 'WHL2-00', 'ROY CENTRE')")
+        Dim locId = CInt(db.Scalar("INSERT INTO Location (Barcode, New_Location, Date, ZENMEZO_Check) VALUES ('WHL2-00', 'F130002', GETDATE(), 1); SELECT SCOPE_IDENTITY()"))
+        Using f = Open(Of frmLocation)()
+            f.TSTextBox2.Text = "WHL2"
+            Invoke(f, "TSTextBox2_KeyDown", New KeyEventArgs(Keys.Enter))
+            f.DataGrid1.Rows(Assert.Single(f.DataGrid1.Rows.Cast(Of DataGridViewRow)).Index).Selected = True
+            f.FORCEUPDATEToolStripMenuItem.PerformClick()
+            Assert.Equal("F130002FZ", db.Scalar("SELECT Aisle + Bay + Building FROM Inventory WHERE Barcode = 'WHL2-00'"))
+            f.DateTimePicker1.Value = Today.AddDays(-1) : f.DateTimePicker1.Value = Today
+            Dim row = f.DataGrid1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Loc_ID").Value = locId)
+            Assert.Equal("FORCE UPDATE", row.Cells("Action").Value)
+            RightClick(f, f.DataGrid1, row.Index) : f.CMSRightClick.Close()
+            f.HISTORYToolStripMenuItem.PerformClick()
+            Assert.Equal({"WHL2-00", "F130002", "FORCE UPDATE"}, Enumerable.Range(0, 3).Select(Function(i) f.DataGridView1.Rows(0).Cells(i).Value))
+            f.BYNONUPDATEDToolStripMenuItem.PerformClick()
+            Assert.True(ReportShown("Loc_Change"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Location_SetDonePendingRestore_DifferentExt_Delete()
+        db.Scalar("INSERT INTO Inventory (Lot_No, Lot_Ext, Qty, Current_Qty, Reserve_Qty, Barcode, Location, Aisle, Bay) VALUES ('WHL3', '00', 6, 6, 0, 'WHL3-00', 'ROY CENTRE', '', ''), ('WHL3', '05', 6, 6, 0, 'WHL3-05', 'ROY CENTRE', 'D11', '0001')")
+        Dim locId = db.Scalar("INSERT INTO Location (Barcode, New_Location, Date, ZENMEZO_Check) VALUES ('WHL3-00', 'D120005', GETDATE(), 1); SELECT SCOPE_IDENTITY()")
+        Dim state = Function() db.Scalar("SELECT CAST(ZENMEZO_Check AS VARCHAR(1)) + ISNULL(Job_Number, '') FROM Location WHERE Loc_ID = @p0", locId)
+        Using f = Open(Of frmLocation)()
+            Dim pick = Sub()
+                           f.TSTextBox2.Text = "WHL3"
+                           Invoke(f, "TSTextBox2_KeyDown", New KeyEventArgs(Keys.Enter))
+                           f.DataGrid1.ClearSelection() : f.DataGrid1.Rows(0).Selected = True
+                       End Sub
+            Dim states As New List(Of Object)
+            For Each item In {f.NEWUPDATEToolStripMenuItem, f.RESTOREToolStripMenuItem, f.NEWUPDATEToolStripMenuItem, f.NEWUPDATEToolStripMenuItem}
+                pick() : item.PerformClick() : states.Add(state())
+            Next
+            Dim done = "0" & Format(Now, "yyyyMMdd")
+            Assert.Equal({done, "1", done, "1"}, states)
+            Assert.Equal("Manual RESTORE", db.Scalar("SELECT Action FROM Location_Log WHERE Loc_ID = @p0 AND Action LIKE '%RESTORE'", locId))
+            pick() : RightClick(f, f.DataGrid1, 0) : f.CMSRightClick.Close()
+            fill = Sub(d)
+                       For Each c In d.Controls.OfType(Of TextBox) : c.Text = "5" : Next
+                   End Sub
+            f.SETDIFFEXTToolStripMenuItem.PerformClick()
+            fill = Nothing
+            Assert.Equal("D120005", db.Scalar("SELECT Aisle + Bay FROM Inventory WHERE Barcode = 'WHL3-05'"))
+            Assert.Equal("05", db.Scalar("SELECT Diff_Ext FROM Inventory WHERE Barcode = 'WHL3-00'"))
+            Assert.Equal(done, state())
+            pick() : f.TSMDelete.PerformClick()
+        End Using
+        Assert.Null(state())
+    End Sub
+
+    <Fact>
+    Public Sub PalletLedger_DeleteEntry_InvoiceEntryBlocked()
+        Dim manual = db.Scalar("INSERT INTO Pallet_Trans (Inbound_No, Owner, PONumber, Regular, TDate) VALUES (99, 'WHDL', '', 3, '2024-01-02'); SELECT SCOPE_IDENTITY()")
+        db.Scalar("INSERT INTO Pallet_Trans (Inbound_No, Owner, PONumber, Regular, TDate) VALUES (99, 'WHDL', 'INV-9', 5, '2024-01-01')")
+        Using f = Open(Of frmPallet_Trans)()
+            f.cmbOwner.Text = "WHDL"
+            Invoke(f, "cmbOwner_Leave", EventArgs.Empty)
+            RightClick(f, f.DataGridView1, 1)
+            RightClick(f, f.DataGridView1, 0)
+            Assert.Equal("Total REGULAR Pallets - [ 5 ] CHEP Pallets - [ 0 ]", f.lblPCount.Text)
+        End Using
+        Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM Pallet_Trans WHERE ID = @p0", manual)))
+    End Sub
+
+    <Fact>
+    Public Sub Unloader_PartTime_Search_Delete_WorkerChart_Report()
+        db.Scalar("INSERT INTO IN_Container (PRONUMBER, OWNER, CARRIER_NO, RECV_DATE, ACTIVE, Location) VALUES (990001, 'WHU2', 'WHCU1', '2001-03-05', 0, ''), (990002, 'WHU2', 'WHCU2', '2001-03-05', 0, '')")
+        Using f = Open(Of frmCUnloader)()
+            Dim pick = Sub(pro As Integer)
+                           f.TSTextBox1.Text = pro.ToString()
+                           Invoke(f, "TSTextBox1_KeyDown", New KeyEventArgs(Keys.Enter))
+                           f.DataGrid1.ClearSelection() : f.DataGrid1.Rows(0).Selected = True
+                       End Sub
+            pick(990001) : f.PARTTIMEToolStripMenuItem.PerformClick()
+            pick(990002) : f.DELETEToolStripMenuItem.PerformClick()
+            CType(f.MenuStrip1.Items.OfType(Of ToolStripControlHost)().Last().Control, DateTimePicker).Value = #3/5/2001#
+            f.SEARCHToolStripMenuItem.PerformClick()
+            Dim row = Assert.Single(f.DataGrid1.Rows.Cast(Of DataGridViewRow))
+            Assert.Equal({990001, "PART TIME", True}, {row.Cells("PRONUMBER").Value, row.Cells("Assigned_Workers").Value, row.Cells("ACTIVE").Value})
+            f.CHARTToolStripMenuItem.PerformClick()
+            f.DTPicker1.Value = #3/1/2001# : f.DTPicker2.Value = #3/31/2001#
+            f.btnShow.PerformClick()
+            Dim p = Assert.Single(f.Chart1.Series("WorkCount").Points)
+            Assert.Equal(("PART TIME", 1.0), (p.AxisLabel, p.YValues(0)))
+            f.REPORTToolStripMenuItem.PerformClick()
+            Assert.True(ReportShown("CNTR_Unloader"))
+        End Using
+    End Sub
+
+    Private Shared Function Y(c As DataVisualization.Charting.Chart, series As String, x As String) As Double
+        Return c.Series.Where(Function(s) s.Name = series).SelectMany(Function(s) s.Points).Where(Function(p) p.AxisLabel = x).Sum(Function(p) p.YValues(0))
+    End Function
+
+    <Fact>
+    Public Sub Dashboard_InboundAndOutboundCharts_CountNewPallets()
+        Dim day = Format(Today, "yyyy-MM-dd"), mon = $"{Today.Month}/{Today.Year}", wk = "W" & ((Today.Day - 1) \ 7 + 1)
+        Using f = Open(Of frmReportDashboard)()
+            Dim read = Function() {
+                Y(f.chart7DaysTotal, "Pallets", day), Y(f.chart7DaysLoc, "FRASERWOOD CENTRE", day), Y(f.chart7DaysBldg, "CL", day),
+                Y(f.chart5MonthsTotal, "Pallets", mon), Y(f.chart5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chart5MonthsBldg, "CL", mon),
+                Y(f.chartWeekly3MonthsTotal, mon, wk), Y(f.chartWeekly3MonthsLoc, $"FRASERWOOD ({mon})", wk), Y(f.chartWeekly3MonthsBldg, $"CL ({mon})", wk),
+                Y(f.chartOut5MonthsTotal, "Pallets", mon), Y(f.chartOut5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chartOut5MonthsBldg, "CL", mon)}
+            Dim before = read()
+            Dim inv = db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Pallets, Customer_ID, Location, Building, Received_Date) VALUES ('WHO7', 9, 9, 7, 'WHO', 'FRASERWOOD CENTRE', 'CL', GETDATE()); SELECT SCOPE_IDENTITY()")
+            Dim pro = db.Scalar("INSERT INTO Shipping (Owner, Ship_Date, Status) VALUES ('WHO', GETDATE(), 'Posted'); SELECT SCOPE_IDENTITY()")
+            db.Scalar("INSERT INTO Ship_Item (Pronumber, Inventory_ID, Pallets) VALUES (@p0, @p1, 2)", pro, inv)
+            Run(f, "RefreshAllData")
+            Assert.Equal({7.0, 7, 7, 7, 7, 7, 7, 7, 7, 2, 2, 2}, read().Zip(before, Function(a, b) a - b))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DailyReceiving_ReportOpensPrintPreview()
+        Using f = Open(Of frmDReceiving)()
+            Await(Function() f.BGW1.IsBusy)
+            Dim before = Application.OpenForms.OfType(Of frmPrint)().ToList()
+            f.REPORTToolStripMenuItem.PerformClick()
+            Using p = Application.OpenForms.OfType(Of frmPrint)().Except(before).Single()
+                Assert.Equal({"\Report\TSDaily_Receiving.rpt", $"Client-DailyReceiving-{Now:yyyyMMdd}.pdf"}, {CR_Name, pdfFile})
+                Dim pdf = IO.Path.Combine(db.DataDir, "daily.pdf")
+                p.ExportToPDF(pdf)
+                Assert.Contains("Report: TSDaily_Receiving.rpt", IO.File.ReadAllText(pdf))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FeeSchedule_HelpOpensTheGuide()
+        Dim shown As New List(Of String)
+        fill = Sub(d) shown.Add(d.Text)
+        Using f = Open(Of frmFeeSchedule)()
+            Invoke(f, "btnHelp_Click", EventArgs.Empty)
+        End Using
+        Assert.Contains("Fee Schedule Settings Help", shown)
+    End Sub
 End Class
