@@ -15,19 +15,6 @@ Public Class CloudTests
         Return Task.Run(work).Result
     End Function
 
-    ''' <summary>Uploads a file (text, or a PNG when content is Nothing) through the program's upload.</summary>
-    Private Shared Sub Upload(blobName As String, Optional content As String = Nothing)
-        Dim tmp = Path.GetTempFileName()
-        If content Is Nothing Then
-            Using b As New System.Drawing.Bitmap(120, 80)
-                b.Save(tmp, System.Drawing.Imaging.ImageFormat.Png)
-            End Using
-        Else
-            File.WriteAllText(tmp, content)
-        End If
-        Sync(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName))
-    End Sub
-
     <Fact>
     Public Sub StorageManager_BrowsesAndRenamesDownloadsDeletes()
         Upload("C1/a/x.txt", "hello")

@@ -154,12 +154,6 @@ Public Class InboundTests
         Return New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
     End Function
 
-    Private Shared Sub Upload(blobName As String)
-        Dim tmp = Path.GetTempFileName()
-        File.WriteAllText(tmp, Path.GetFileName(blobName))
-        Task.Run(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName)).Wait()
-    End Sub
-
     <Fact>
     Public Sub ReceiptList_ListsReceipts_AndOpensOneOrANewOne()
         Dim pro = CInt(NewReceipt("INB11").txtInboudNo.Text)
@@ -346,8 +340,8 @@ Public Class InboundTests
     Public Sub Attachments_DownloadRenameDelete()
         Dim f = NewReceipt("INB13")
         Dim prefix = $"INB13/{Now:yyyy}/Inbound/{f.txtInboudNo.Text}/"
-        Upload(prefix & "a.txt")
-        Upload(prefix & "b.txt")
+        Upload(prefix & "a.txt", "a.txt")
+        Upload(prefix & "b.txt", "b.txt")
         Run(f, "btnRefreshAttachments_Click", f, EventArgs.Empty)
         WaitFor(Function() f.lblFileCount.Text = "2 Files")
         Dim target = Path.Combine(S.DataDir, "a-copy.txt")
@@ -376,7 +370,7 @@ Public Class InboundTests
         Dim pro = CInt(f.txtInboudNo.Text)
         S.Scalar("UPDATE Inbound SET Posted = 1 WHERE Pronumber = @p0", pro)
         Dim pdf = $"ReceivingDetail_INB14_{Now:yyyyMMdd}_PO-7_{pro}.pdf"
-        Upload($"INB14/{Now:yyyy}/Inbound/{pro}/{pdf}")
+        Upload($"INB14/{Now:yyyy}/Inbound/{pro}/{pdf}", pdf)
         Dim mails As New List(Of String)
         Using w As New DialogWatch(), t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()

@@ -43,4 +43,17 @@ Public Module TestUtil
         t.Start()
         Return t
     End Function
+
+    ''' <summary>Uploads a file (text, or a PNG when content is Nothing) through the program's upload.</summary>
+    Public Sub Upload(blobName As String, Optional content As String = Nothing)
+        Dim tmp = IO.Path.GetTempFileName()
+        If content Is Nothing Then
+            Using b As New System.Drawing.Bitmap(120, 80)
+                b.Save(tmp, System.Drawing.Imaging.ImageFormat.Png)
+            End Using
+        Else
+            IO.File.WriteAllText(tmp, content)
+        End If
+        Task.Run(Function() AzureBlobHelper.UploadFileAsync(tmp, blobName)).Wait()
+    End Sub
 End Module
