@@ -274,9 +274,9 @@ Public Class frmEOrder
             ' 아이템 데이터 가져오기 (API 우선, 실패 시 로컬)
             Try
                 Dim jsonItems As String = ""
-                ' Items come from the API only when usedApi is set; otherwise jsonItems stays
-                ' empty and the local table is read.
-                If usedApi Then
+                ' Items come from the API when the API confirmed the order (usedApi not set); an
+                ' order confirmed by the local OnOrder row, or an empty answer, reads the local table.
+                If Not usedApi Then
                     jsonItems = Await apiClient.GetOnOrderItemDataAsync(intOrderID)
                 End If
 

@@ -100,22 +100,37 @@ Public Class OutboundTests
         Assert.Equal("userA", S.Scalar("SELECT Last_Modby FROM Shipping WHERE Pronumber = @p0", pro))
     End Sub
 
-    <Fact>
-    Public Sub EOrderImport_CreatesTheShipment()
-        S.Scalar("INSERT INTO OnOrder_Item (OrderID, QTY, Item_Code, Lot_Num) VALUES (1002, 5, 'CT-300', 'A77')")
-        Dim f As New frmEOrder()
-        f.Show()
-        Dim grid = CType(f.Controls.Find("DataGridView1", True)(0), DataGridView)
-        WaitFor(Function() grid.Rows.Count > 0)
-        grid.ClearSelection()
-        grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("OrderID").Value.ToString() = "1002").Selected = True
-        Using w As New DialogWatch()
-            Run(f, "btnImport_Click", f, EventArgs.Empty)
+    ''' <summary>Ticks one online order in frmEOrder (in the completed list when asked) and presses Import; returns the shipment made.</summary>
+    Private Function ImportEOrder(orderId As Integer, completed As Boolean) As Integer
+        Using f As New frmEOrder(), w As New DialogWatch()
+            f.Show()
+            Dim find = Function(name As String) f.Controls.Find(name, True)(0)
+            Dim grid = CType(find("DataGridView1"), DataGridView)
+            WaitFor(Function() find("lblStatus").Text.StartsWith("Successfully"))
+            If completed Then CType(find("btnCompleted"), Button).PerformClick()
+            Dim row = Function() grid.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) $"{r.Cells("OrderID").Value}" = orderId.ToString())
+            WaitFor(Function() row() IsNot Nothing)
+            grid.ClearSelection()
+            row().Selected = True
+            CType(find("btnImport"), Button).PerformClick()
             WaitFor(Function() w.Messages.Count > 0)
+            Assert.Equal({"Import Complete."}, w.Messages.Select(Function(m) m.Split({": "}, 2, StringSplitOptions.None).Last()))
         End Using
-        Dim pro = CInt(S.Scalar("SELECT Pronumber FROM Shipping WHERE Release_Num = 'ONLINE-1002'"))
-        Assert.Equal("E-Order", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", pro))
-        Assert.Equal("CT-300", S.Scalar("SELECT Item_Code FROM Ship_Item WHERE Pronumber = @p0", pro))
+        Return CInt(S.Scalar("SELECT Pronumber FROM Shipping WHERE Release_Num = @p0", "ONLINE-" & orderId))
+    End Function
+
+    <Fact>
+    Public Sub EOrderImport_TakesTheLinesFromWhereTheOrderIsActive()
+        Dim line = Function(pro As Integer) {"Item_Code", "Lot_Num", "QTY_ORDER"}.Select(Function(c) $"{S.Scalar($"SELECT {c} FROM Ship_Item WHERE Pronumber = @p0", pro)}")
+        Dim api = ImportEOrder(1002, False) ' active at the inventory API: its lines come from there
+        Assert.Equal("E-Order", S.Scalar("SELECT Status FROM Shipping WHERE Pronumber = @p0", api))
+        Assert.Equal({"CT-300", "A77", "5"}, line(api))
+        Assert.False(Task.Run(Function() ApiClient.GetOnOrderStatusAsync(1002)).Result)
+        ' inactive at the API but active in the local OnOrder copy: its lines come from OnOrder_Item
+        S.Scalar("INSERT INTO OnOrder (OrderID, Active) VALUES (1003, 1); INSERT INTO OnOrder_Item (OrderID, QTY, Item_Code, Lot_Num) VALUES (1003, 9, 'LOC-9', 'LL9')")
+        Dim local = ImportEOrder(1003, True)
+        Assert.Equal({"LOC-9", "LL9", "9"}, line(local))
+        Assert.False(CBool(S.Scalar("SELECT Active FROM OnOrder WHERE OrderID = 1003")))
     End Sub
 
     <Fact>
