@@ -495,20 +495,14 @@ CREATE TABLE AGEING (
 );
 
 -- ============================ variant / foreign-schema tables ============================
--- Referenced only by InboundDataCache.vb and OutboundDataCache.vb, whose result columns do not
--- match what the forms bind (the live variant is InboundDataCache.2.vb: Note/TSCustomer/BranchInfo;
--- frmOutboundSub.6 falls back to LSTemperature/TSCustomer). Probably not needed; kept for completeness.
+-- Referenced only by InboundDataCache.vb, whose result columns do not match what the forms bind
+-- (the live variant is InboundDataCache.2.vb: Note/TSCustomer/BranchInfo). Probably not needed; kept for completeness.
 CREATE TABLE inv_dr_pbf_code (rec_seq INT, code NVARCHAR(50), description NVARCHAR(200));
 CREATE TABLE inv_lookup_location (INL_SEQ_NO INT, INL_LOC_NAME NVARCHAR(100), INL_STATUS NVARCHAR(1), inl_type NVARCHAR(1));
 CREATE TABLE inv_size_code (INSC_SEQ INT, INSC_SIZE_CODE NVARCHAR(50), INSC_FT_CBM FLOAT, INSC_SIZE_DESC NVARCHAR(100), inNSC_STA_ANA NVARCHAR(1));
 CREATE TABLE inv_sp_cust_code (sp_cust_code NVARCHAR(50), BRANCH NVARCHAR(50));
 CREATE TABLE INV_ADDRESS_CODE (ADD_CUST_CODE NVARCHAR(50), ADD_CUST_NAME NVARCHAR(100), ADD_CODE NVARCHAR(50), ADD_POL_PORT NVARCHAR(50), add_status NVARCHAR(1));
 CREATE TABLE inv_in_cont (INC_REF_NO NVARCHAR(50), inc_in_status NVARCHAR(1));
-CREATE TABLE Cusdet (Cus_Id INT, PayorID INT, OwnerID INT, ConsignID INT, CarrierID INT, deleted BIT, Cus_Inactive BIT);
-CREATE TABLE Cussitty (AutoNum INT IDENTITY(1,1) PRIMARY KEY, CCode NVARCHAR(50), CName NVARCHAR(100), CType NVARCHAR(10), CTel NVARCHAR(50), CAdd NVARCHAR(200), Deleted BIT);
-CREATE TABLE Codedet (Id INT IDENTITY(1,1) PRIMARY KEY, MainId INT, SubId INT, Status NVARCHAR(1), Code NVARCHAR(50), CType NVARCHAR(10), tag NVARCHAR(50), deleted BIT, Description NVARCHAR(200));
-CREATE TABLE CodeMain (Id INT IDENTITY(1,1) PRIMARY KEY, Name NVARCHAR(100));
-CREATE TABLE HRDTMSTRECORD (Id INT IDENTITY(1,1) PRIMARY KEY, Code NVARCHAR(50), NAME NVARCHAR(100), Description NVARCHAR(200), Tel NVARCHAR(50), Address NVARCHAR(200), ProjType NVARCHAR(1));
 
 -- ============================ stored procedures ============================
 -- Claim a receipt / an order for editing: 0 when the row is now In-Work for @Username; non-zero

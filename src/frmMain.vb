@@ -2,7 +2,6 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         InboundDataCache.StartPrefetch()
-        OutboundDataCache.StartPrefetch()
         RefreshBugReportBadge()
         Timer1.Start()
     End Sub

@@ -32,11 +32,14 @@ Partial Public Class frmOutbound
         End Try
     End Sub
 
-    ''' <summary>Opens shipment pro (0 = a new one) in frmOutboundSub beside this list.</summary>
+    ''' <summary>
+    ''' Opens shipment pro (0 = a new one) in frmOutboundSub, a window of its own: the form sizes itself
+    ''' to its controls (AutoSize) and maximizes when activated, which as an MDI child under Mono
+    ''' resizes it without end.
+    ''' </summary>
     Private Sub OpenShipment(pro As Integer)
         ProNumber = pro
         Dim f As New frmOutboundSub()
-        f.MdiParent = Me.MdiParent
         f.Show()
     End Sub
 

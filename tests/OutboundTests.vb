@@ -58,6 +58,34 @@ Public Class OutboundTests
     End Sub
 
     <Fact>
+    Public Sub NewOrderFromTheMainWindow_ListsTheCustomersOfEachType_AndTheTemperatures()
+        S.Scalar("INSERT INTO LSTemperature (Temperature) VALUES ('FRZ-15')")
+        Using main = TelroTro.My.MyProject.Forms.frmMain
+            main.Show()
+            ' as a user who opens the order once the start's background loads are done (none, for orders)
+            Dim prefetch = GetType(OutboundDataCache).GetField("_loadingTask", BindingFlags.NonPublic Or BindingFlags.Static)
+            WaitFor(Function() If(CType(prefetch.GetValue(Nothing), Task)?.IsCompleted, True))
+            main.mnuCustomer.PerformClick()
+            Dim c = main.MdiChildren.OfType(Of frmCustomer).Single()
+            For Each t In {(c.chkOwner, "OWN15"), (c.chkReceiver, "REC15"), (c.chkPayor, "PAY15"), (c.chkCarrier, "CAR15")}
+                c.cmbOwner.Text = t.Item2 : c.txtOwnerN.Text = t.Item2
+                For Each k In {c.chkOwner, c.chkReceiver, c.chkPayor, c.chkCarrier} : k.Checked = k Is t.Item1 : Next
+                c.btnSave.PerformClick()
+            Next
+            main.mnuOutbound.PerformClick()
+            main.MdiChildren.OfType(Of frmOutbound).Single().btnNew.PerformClick()
+            Dim f = Application.OpenForms.OfType(Of frmOutboundSub).Last()
+            WaitFor(Function() f.ContextMenuStrip1.Items.Count = 8)
+            Dim ours = Function(b As ComboBox) b.Items.Cast(Of Object).Select(Function(i) b.GetItemText(i)).Where(Function(x) x.EndsWith("15"))
+            Assert.Equal({"OWN15"}, ours(f.cmbOwner))
+            Assert.Equal({"REC15"}, ours(f.cmbConsign))
+            Assert.Equal({"PAY15"}, ours(f.cmbPayor))
+            Assert.Equal({"CAR15"}, ours(f.cmbCarrier))
+            Assert.Equal({"FRZ-15"}, ours(f.cmbTemp))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LotLine_ReservesInventory()
         Dim o = OrderWithLot("OUT2")
         Assert.Equal(40.0, CDbl(S.Scalar("SELECT Reserve_Qty FROM Inventory WHERE ID = @p0", o.inv)))
