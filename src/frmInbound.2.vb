@@ -26,8 +26,14 @@ Partial Public Class frmInbound
         End Try
     End Sub
 
-    ''' <summary>Opens receipt pro (0 = a new one) in frmInboundSub beside this list.</summary>
+    ''' <summary>
+    ''' Opens receipt pro (0 = a new one) in frmInboundSub beside this list. The screen keeps its receipt
+    ''' in the global ProNumber, so a receipt window already open is closed first (its close saves it).
+    ''' </summary>
     Private Sub OpenReceipt(pro As Integer)
+        For Each open In Application.OpenForms.OfType(Of frmInboundSub)().ToList()
+            open.Close()
+        Next
         ProNumber = pro
         Dim f As New frmInboundSub()
         f.MdiParent = Me.MdiParent

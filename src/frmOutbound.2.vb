@@ -35,9 +35,13 @@ Partial Public Class frmOutbound
     ''' <summary>
     ''' Opens shipment pro (0 = a new one) in frmOutboundSub, a window of its own: the form sizes itself
     ''' to its controls (AutoSize) and maximizes when activated, which as an MDI child under Mono
-    ''' resizes it without end.
+    ''' resizes it without end. The screen keeps its order in the global ProNumber, so an order window
+    ''' already open is closed first (its close saves it).
     ''' </summary>
     Private Sub OpenShipment(pro As Integer)
+        For Each open In Application.OpenForms.OfType(Of frmOutboundSub)().ToList()
+            open.Close()
+        Next
         ProNumber = pro
         Dim f As New frmOutboundSub()
         f.Show()

@@ -75,17 +75,6 @@ Public Class InboundTests
     End Sub
 
     <Fact>
-    Public Sub Post_UploadsTheReceivingDetailPdf()
-        Dim f = NewReceipt("INB4")
-        Dim pro = f.txtInboudNo.Text
-        Dim post = CType(Run(f, "PostInboundProcessAsync"), Task)
-        WaitFor(Function() post.IsCompleted)
-        Assert.Equal("", f.GetType().GetField("return_error", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-        Dim blobs = Task.Run(Function() AzureBlobHelper.ListFilesAsync($"INB4/{Now:yyyy}/Inbound/{pro}/")).Result
-        Assert.Equal($"INB4/{Now:yyyy}/Inbound/{pro}/ReceivingDetail_INB4_{Now:yyyyMMdd}_PO-7_{pro}.pdf", Assert.Single(blobs))
-    End Sub
-
-    <Fact>
     Public Sub DroppedFile_IsUploadedAndListed()
         Dim f As New frmInboundSub()
         f.cmbOwner.Text = "INB5"
@@ -155,18 +144,30 @@ Public Class InboundTests
     End Function
 
     <Fact>
-    Public Sub ReceiptList_ListsReceipts_AndOpensOneOrANewOne()
-        Dim pro = CInt(NewReceipt("INB11").txtInboudNo.Text)
-        Using list As New frmInbound()
-            list.Show()
-            Dim row = list.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("Owner").Value.ToString() = "INB11")
-            Assert.Equal({pro.ToString(), "PO-7", "In-Work"}, {"Pronumber", "Ponumber", "Status"}.Select(Function(c) row.Cells(c).Value.ToString()))
-            Dim before = Application.OpenForms.OfType(Of frmInboundSub)().ToList()
-            Run(list, "DataGridView1_CellDoubleClick", list.DataGridView1, New DataGridViewCellEventArgs(0, row.Index))
-            Dim g = Application.OpenForms.OfType(Of frmInboundSub)().Except(before).Single()
-            Assert.Equal({pro.ToString(), "INB11", "In-Work"}, {g.txtInboudNo.Text, g.cmbOwner.Text, g.lblStatus.Text})
+    Public Sub ReceiptList_KeepsOneReceiptWindow_WhichPostsTheReceivingDetailUnderItsOwnNumberAndOwner()
+        Dim a = CInt(NewReceipt("INB11").txtInboudNo.Text)
+        Dim b = CInt(NewReceipt("INB4").txtInboudNo.Text)
+        Dim folder = $"INB4/{Now:yyyy}/Inbound/{b}/"
+        Dim blobs = Function() Task.Run(Function() AzureBlobHelper.ListFilesAsync(folder)).Result
+        Using main = TelroTro.My.MyProject.Forms.frmMain
+            main.Show()
+            main.mnuInbound.PerformClick()
+            Dim list = main.MdiChildren.OfType(Of frmInbound).Single()
+            Dim rowOf = Function(pro As Integer) list.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("Pronumber").Value) = pro)
+            Assert.Equal({"INB11", "PO-7", "In-Work"}, {"Owner", "Ponumber", "Status"}.Select(Function(c) rowOf(a).Cells(c).Value.ToString()))
+            For Each pro In {a, b}
+                Raise(list.DataGridView1, "CellDoubleClick", New DataGridViewCellEventArgs(0, rowOf(pro).Index))
+            Next
+            Dim f = Assert.Single(Application.OpenForms.OfType(Of frmInboundSub)())
+            Assert.Equal({b.ToString(), "INB4", "Reserved"}, {f.txtInboudNo.Text, f.cmbOwner.Text, f.lblStatus.Text})
+            Using Answer()
+                f.btnRPOST.PerformClick()
+                WaitFor(Function() blobs().Any())
+            End Using
+            Assert.Equal(folder & $"ReceivingDetail_INB4_{Now:yyyyMMdd}_PO-7_{b}.pdf", Assert.Single(blobs()))
+            Assert.True(CBool(S.Scalar("SELECT Posted FROM Inbound WHERE Pronumber = @p0", b)))
             list.btnNew.PerformClick()
-            Dim n = Application.OpenForms.OfType(Of frmInboundSub)().Except(before).Except({g}).Single()
+            Dim n = Assert.Single(Application.OpenForms.OfType(Of frmInboundSub)())
             Assert.Equal({"0", "NEW"}, {n.txtInboudNo.Text, n.lblStatus.Text})
         End Using
     End Sub

@@ -172,20 +172,25 @@ Public Class OutboundTests
     End Sub
 
     <Fact>
-    Public Sub OutboundList_ListsShipments_AndOpensOneOrANewOne()
-        Dim first = NewOrder("OUT5")
-        Dim pro = CInt(first.txtOutboudNo.Text)
-        Using f As New frmOutbound()
-            f.Show()
-            Dim row = f.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = pro)
-            Assert.Equal({"OUT5", "PO-9", "In-Work"}, {row.Cells(1).Value, row.Cells(4).Value, row.Cells(8).Value})
-            Run(f, "DataGridView1_CellDoubleClick", f.DataGridView1, New DataGridViewCellEventArgs(1, row.Index))
-            Dim g = Application.OpenForms.OfType(Of frmOutboundSub).Last()
-            Assert.NotSame(first, g)
-            WaitFor(Function() g.ContextMenuStrip1.Items.Count = 8 AndAlso g.cmbOwner.Text = "OUT5")
-            Assert.Equal(pro.ToString(), g.txtOutboudNo.Text)
+    Public Sub OutboundList_ListsShipments_AndKeepsOneOrderWindow()
+        Dim a = CInt(NewOrder("OUT5").txtOutboudNo.Text)
+        Dim b = CInt(NewOrder("OUT14").txtOutboudNo.Text)
+        Using main = TelroTro.My.MyProject.Forms.frmMain
+            main.Show()
+            main.mnuOutbound.PerformClick()
+            Dim f = main.MdiChildren.OfType(Of frmOutbound).Single()
+            Dim rowOf = Function(pro As Integer) f.DataGridView1.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = pro)
+            Assert.Equal({"OUT5", "PO-9", "In-Work"}, {1, 4, 8}.Select(Function(c) rowOf(a).Cells(c).Value))
+            Dim g As frmOutboundSub = Nothing
+            For Each pro In {a, b} ' each opened once the one before has loaded
+                Raise(f.DataGridView1, "CellDoubleClick", New DataGridViewCellEventArgs(1, rowOf(pro).Index))
+                g = Assert.Single(Application.OpenForms.OfType(Of frmOutboundSub))
+                WaitFor(Function() g.ContextMenuStrip1.Items.Count = 8)
+            Next
+            Assert.Equal("OUT14", g.cmbOwner.Text)
+            Assert.Equal(b.ToString(), g.txtOutboudNo.Text)
             f.btnNew.PerformClick()
-            Dim n = Application.OpenForms.OfType(Of frmOutboundSub).Last()
+            Dim n = Assert.Single(Application.OpenForms.OfType(Of frmOutboundSub))
             WaitFor(Function() n.ContextMenuStrip1.Items.Count = 8)
             Assert.Equal({"0", "NEW"}, {n.txtOutboudNo.Text, n.lblStatus.Text})
         End Using

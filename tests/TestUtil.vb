@@ -7,6 +7,11 @@ Public Module TestUtil
         Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
     End Function
 
+    ''' <summary>Raises a control's own event through its protected On… method, so that only a joined handler runs.</summary>
+    Public Sub Raise(control As Object, eventName As String, e As EventArgs)
+        control.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
+    End Sub
+
     ''' <summary>Pumps the message loop until cond holds or 30 s pass; returns cond.</summary>
     Public Function WaitFor(cond As Func(Of Boolean)) As Boolean
         Dim limit = Now.AddSeconds(30)
