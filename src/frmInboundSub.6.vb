@@ -77,11 +77,11 @@ Partial Public Class frmInboundSub
                 cmd.Parameters.AddWithValue("@Owner", cmbOwner.Text)
                 If Not cmd.ExecuteScalar Is Nothing Then Rack = CStr(cmd.ExecuteScalar) Else Rack = ""
 
-                ' One JobID, the current maximum plus one, is shared by every row of this batch
-                ' and by the LOT record written after the loop.
+                ' One JobID, the current maximum plus one (1 while Lot has no rows), is shared by
+                ' every row of this batch and by the LOT record written after the loop.
                 cmd = New SqlCommand("SELECT MAX(JobID) FROM Lot", CONN)
                 cmd.CommandType = CommandType.Text
-                Last_Lot = cmd.ExecuteScalar + 1
+                If cmd.ExecuteScalar Is DBNull.Value Then Last_Lot = 1 Else Last_Lot = cmd.ExecuteScalar + 1
 
                 ' Extensions continue from the highest one already in Inventory for this lot. A
                 ' lot with no rows starts at 00.

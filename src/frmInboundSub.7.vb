@@ -324,10 +324,9 @@ Partial Public Class frmInboundSub
                     'FIND MAX NUM
                     cmd = New SqlCommand("SELECT MAX(Lot_No) FROM Inbound_ChkList WHERE Lot_No Like @Lot ", CONN)
                     cmd.Parameters.AddWithValue("@Lot", Lot & "%")
-                    ' When no checklist lot matches yet, the scalar is DBNull and the conversion
-                    ' throws. The Catch below then ends the paste, and lines already inserted stay
-                    ' in the database.
-                    LotNum = GetNumberFromString(cmd.ExecuteScalar)
+                    ' When no checklist lot matches yet, MAX gives DBNull, read as "0" so numbering
+                    ' starts at 1.
+                    LotNum = GetNumberFromString(If(IsDBNull(cmd.ExecuteScalar), "0", cmd.ExecuteScalar))
 
                     ' The next lot number is the customer lot code plus the highest existing
                     ' number plus one, padded to four digits. For example, with lot code "LC" and
@@ -474,9 +473,9 @@ Partial Public Class frmInboundSub
             cmd = New SqlCommand("SELECT TiHi FROM TSProduct WHERE Item_Num = @Item_Num and OWNER = @Owner ", CONN)
             cmd.Parameters.AddWithValue("@Item_Num", txtckItemCode.Text)
             cmd.Parameters.AddWithValue("@Owner", cmbOwner.Text)
-            ' TiHi is filled only for known products; for new items the box keeps its previous
-            ' text.
-            txtTIHI.Text = cmd.ExecuteScalar
+            ' TiHi is filled only for known products (a NULL TiHi reads as empty); for new items
+            ' the box keeps its previous text.
+            txtTIHI.Text = cmd.ExecuteScalar.ToString()
         End If
 
     End Sub

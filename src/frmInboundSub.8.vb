@@ -69,7 +69,7 @@ Partial Public Class frmInboundSub
 
                 cmd = New SqlCommand("SELECT MAX(Lot_No) FROM Inbound_ChkList WHERE Lot_No Like @LotHeader + '%' ", conn)
                 cmd.Parameters.AddWithValue("@LotHeader", If(LotHeader, ""))
-                LastNumber = GetNumberFromString(cmd.ExecuteScalar)
+                LastNumber = GetNumberFromString(If(IsDBNull(cmd.ExecuteScalar), "0", cmd.ExecuteScalar))
                 ' Only the checklist table is scanned here, unlike the new-lot button, which also
                 ' reads the Lot table. The next number is the extracted number plus one, padded to
                 ' at least four digits. Example: 41 becomes 0042, and 10000 stays 10000.
@@ -90,23 +90,9 @@ Partial Public Class frmInboundSub
                         Dim ConfirmOpration As DialogResult
                         ConfirmOpration = MessageBox.Show("DUPLICATE LOT NUMBER.  DO YOU WANT TO CONTINUE?" & LotToCheck & " DATA?", "DUPLICATED",
                                                       MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2)
+                        ' Yes goes on to the one insert below.
                         If ConfirmOpration = Windows.Forms.DialogResult.No Then
                             Return
-                        ElseIf ConfirmOpration = Windows.Forms.DialogResult.Yes Then
-                            strSQL = "INSERT INTO Inbound_ChkList (Pronumber,Lot_No,Item_Code,Item_Name,Qty,TiHi,Note,CUser,Comment) "
-                            strSQL &= " VALUES (@Pronumber,@Lot_No,@Item_Code,@Item_Name,@Qty,@TiHi,@Note,@CUser,@Comment)"
-                            cmd = New SqlCommand(strSQL, conn)
-                            cmd.CommandType = CommandType.Text
-                            cmd.Parameters.Add("@Pronumber", SqlDbType.Int).Value = txtInboudNo.Text
-                            cmd.Parameters.Add("@Lot_No", SqlDbType.NVarChar, 50).Value = txtckLot_No.Text
-                            cmd.Parameters.Add("@Item_Code", SqlDbType.NVarChar, 50).Value = txtckItemCode.Text
-                            cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = EscapeQuote(txtckItemName.Text)
-                            cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = txtckQty.Text
-                            cmd.Parameters.Add("@TiHi", SqlDbType.NVarChar, 50).Value = txtTIHI.Text
-                            cmd.Parameters.Add("@Note", SqlDbType.NVarChar, 200).Value = RtxtckNote.Text
-                            cmd.Parameters.Add("@CUser", SqlDbType.NVarChar, 50).Value = Username
-                            cmd.Parameters.Add("@Comment", SqlDbType.NVarChar, 50).Value = ""
-                            cmd.ExecuteNonQuery()
                         End If
                     Else
                         ' The same lot code under a different item code is always refused.

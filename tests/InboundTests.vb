@@ -57,7 +57,7 @@ Public Class InboundTests
 
     <Fact>
     Public Sub Pallets_AddedWithAndWithoutLabel_BecomeInventoryOfTheReceipt()
-        S.Scalar("INSERT INTO LOT (LOT_Code, JobID) VALUES ('SEED', 5)")
+        S.Scalar("DELETE FROM LOT") ' as on a new database: the first no-label lot starts the job numbers
         S.Scalar("INSERT INTO TSProduct (Owner, Item_Num, Description, Aisle, Bay, Rack) VALUES ('INB3', 'ITEM1', 'W', 'F1', '2', 'A')")
         S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Pallets) VALUES ('LBL9', '00', 'X1', 5, 0, 1)")
         Dim f = NewReceipt("INB3")
@@ -65,6 +65,7 @@ Public Class InboundTests
         f.btnNoPAdd.PerformClick()
         f.txt_Lot.Text = "L100" : f.txt_Code.Text = "ITEM1" : f.txt_PName.Text = "Widget" : f.txt_UQTY.Text = "40" : f.cmbLocation.Text = "DOCK"
         f.btnAddNoLabel.PerformClick()
+        Assert.Equal({1, 1}, {"Inventory WHERE LOT_No", "LOT WHERE LOT_Code"}.Select(Function(t) CInt(S.Scalar($"SELECT JobID FROM {t} = 'L100'"))))
         f.txtLotSearch.Text = "LBL9"
         f.btnRefresh.PerformClick()
         f.DataGridView2.SelectAll()
@@ -269,41 +270,52 @@ Public Class InboundTests
     <Fact>
     Public Sub CheckList_AddEditPasteSyncDelete_AndPrint()
         S.Scalar("INSERT INTO TSCustomer (CCode, CType, Lot_Code) VALUES ('INB8', 'O', 'KB')")
-        S.Scalar("INSERT INTO Inbound_ChkList (Pronumber, Lot_No, Item_Code) VALUES (0, 'KB0041', 'OLD')")
         S.Scalar("INSERT INTO TSProduct (Owner, Item_Num, Description, TiHi) VALUES ('INB8', 'CK2', 'Crackers', '5x5')")
+        S.Scalar("INSERT INTO TSProduct (Owner, Item_Num, Description) VALUES ('INB8', 'CK3', 'Crumbs')") ' no TiHi
         Dim f = NewReceipt("INB8")
         Dim pro = CInt(f.txtInboudNo.Text)
         Dim q = Function(sql As String, lot As String) S.Scalar(sql & " FROM Inbound_ChkList WHERE Pronumber = @p0 AND Lot_No = @p1", pro, lot)
         f.btnChkList.PerformClick()
         f.txtckItemCode.Text = "ck1"
-        Run(f, "txtckItemCode_Leave", f, EventArgs.Empty)
+        Raise(f.txtckItemCode, "Leave", EventArgs.Empty)
         f.txtckItemName.Text = "Cheese" : f.txtckQty.Text = "12" : f.txtTIHI.Text = "4x3"
         f.BtnAddList.PerformClick()
-        Assert.Equal("CK1|Cheese|4x3", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0042"))
+        Assert.Equal("CK1|Cheese|4x3", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0001"))
         Assert.Equal("Cheese", S.Scalar("SELECT Description FROM TSProduct WHERE Owner = 'INB8' AND Item_Num = 'CK1'"))
-        Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0042'")))
-        Run(f, "DGVChkList_CellMouseDown", f.DGVChkList, LeftClick(0))
-        Run(f, "EDITToolStripMenuItem_Click", f, EventArgs.Empty)
+        Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0001'")))
+        Raise(f.DGVChkList, "CellMouseDown", LeftClick(0))
+        f.EDITToolStripMenuItem.PerformClick()
         f.txtckQty.Text = "20"
         f.BtnAddList.PerformClick()
-        Assert.Equal(20.0, CDbl(q("SELECT Qty", "KB0042")))
+        Assert.Equal(20.0, CDbl(q("SELECT Qty", "KB0001")))
         ' A sheet row: item code first, quantity in the 11th column.
         Clipboard.SetText("CK2" & New String(CChar(vbTab), 10) & "30")
         f.btnPaste.PerformClick()
-        Assert.Equal("CK2|5x5", q("SELECT Item_Code + '|' + TiHi", "KB0043"))
-        Assert.Equal(30.0, CDbl(q("SELECT Qty", "KB0043")))
-        S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Comment) VALUES ('KB0043', '00', 'CK2', 24, @p0, 'crushed')", pro)
+        Assert.Equal("CK2|5x5", q("SELECT Item_Code + '|' + TiHi", "KB0002"))
+        Assert.Equal(30.0, CDbl(q("SELECT Qty", "KB0002")))
+        S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Comment) VALUES ('KB0002', '00', 'CK2', 24, @p0, 'crushed')", pro)
         f.SYNCToolStripMenuItem.PerformClick()
-        Assert.Equal("crushed", q("SELECT Comment", "KB0043"))
-        Assert.Equal(24.0, CDbl(q("SELECT AQty", "KB0043")))
+        Assert.Equal("crushed", q("SELECT Comment", "KB0002"))
+        Assert.Equal(24.0, CDbl(q("SELECT AQty", "KB0002")))
         f.DGVChkList.ClearSelection()
         f.DGVChkList.Rows(1).Selected = True
         Using Answer()
-            Run(f, "DELETEToolStripMenuItem1_Click", f, EventArgs.Empty)
+            f.DELETEToolStripMenuItem1.PerformClick()
         End Using
-        Assert.Equal(0, CInt(q("SELECT COUNT(*)", "KB0043")))
-        Assert.Equal(0, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0043'")))
+        Assert.Equal(0, CInt(q("SELECT COUNT(*)", "KB0002")))
+        Assert.Equal(0, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0002'")))
         Assert.Equal(1, f.DGVChkList.Rows.Count)
+        f.txtckItemCode.Text = "ck3"
+        Raise(f.txtckItemCode, "Leave", EventArgs.Empty)
+        Assert.Equal({"Crumbs", ""}, {f.txtckItemName.Text, f.txtTIHI.Text})
+        f.txtckQty.Text = "7"
+        f.BtnAddList.PerformClick()
+        Assert.Equal("CK3|Crumbs", q("SELECT Item_Code + '|' + Item_Name", "KB0002"))
+        f.txtckItemCode.Text = "CK1" : f.txtckLot_No.Text = "KB0001" : f.txtckQty.Text = "5"
+        Using Answer()
+            f.BtnAddList.PerformClick() ' the same lot again for the same item, answered Yes
+        End Using
+        Assert.Equal(2, CInt(q("SELECT COUNT(*)", "KB0001")))
         Dim before = Application.OpenForms.OfType(Of frmPrint)().ToList()
         f.CHECKLISTToolStripMenuItem.PerformClick()
         Using p = Application.OpenForms.OfType(Of frmPrint)().Except(before).Single()
