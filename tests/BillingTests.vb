@@ -320,7 +320,7 @@ Public Class BillingTests
         Using yes = Answer(csv), f As New frmInvoiceStats()
             f.Show()
             Dim jul = f.dgvMonthlySummary.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("Month").Value = "7")
-            Run(f, "dgvMonthlySummary_CellClick", f.dgvMonthlySummary, New DataGridViewCellEventArgs(1, jul.Index))
+            Raise(f.dgvMonthlySummary, "CellClick", New DataGridViewCellEventArgs(1, jul.Index))
             Assert.Contains(f.dgvCustomerDetail.Rows.Cast(Of DataGridViewRow)(), Function(r) r.Cells("InvoiceNumber").Value = "BZ-2506")
 
             f.txtSearch.Text = "BZ-25"

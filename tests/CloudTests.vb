@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>Cloud storage screens and bug reports (AzureBlobHelper, frmAzureStorageManager, frmStorageAnalysis,
 ''' frmStorageCleanup, frmBugReport, frmBugReportAdmin) against Azurite and the SQL stand-in.</summary>
@@ -23,8 +22,8 @@ Public Class CloudTests
             WaitFor(Function() f.lblUsage.Text.Contains("/ 10 GB"))
             Dim c1 = f.tvFolders.Nodes(0).Nodes.Cast(Of TreeNode)().Single(Function(n) n.Text = "C1/")
             Assert.Equal("C1/a/", c1.Nodes(0).Text)
-            Dim load = CType(Run(f, "LoadFiles", "C1/a/"), Task)
-            WaitFor(Function() load.IsCompleted)
+            f.tvFolders.SelectedNode = c1.Nodes(0)
+            WaitFor(Function() f.lvFiles.Items.Count > 0)
             Assert.Equal("x.txt", f.lvFiles.Items(0).Text)
         End Using
         Assert.True(Sync(Function() AzureBlobStorage.RenameFileEx("C1/a/x.txt", "C1/b/y.txt")))

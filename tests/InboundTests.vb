@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>Receiving (frmInboundSub) through the form's own handlers, against the stand-ins.</summary>
 <Collection("StandIns")>
@@ -85,7 +84,7 @@ Public Class InboundTests
             b.Save(file)
         End Using
         Dim data As New DataObject(DataFormats.FileDrop, New String() {file})
-        Run(f, "Attachments_DragDrop", f, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Raise(f, "DragDrop", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         WaitFor(Function() f.lblFileCount.Text = "1 Files")
         Assert.Equal("1 Files", f.lblFileCount.Text)
         Assert.Equal("photo_L5.png", f.lstAttachments.Items(0).ToString())
@@ -95,9 +94,13 @@ Public Class InboundTests
     <Fact>
     Public Sub ContainerNumber_NeedsIso6346CheckDigit()
         Dim f As New frmInboundSub()
-        Assert.True(CBool(Run(f, "IsBICContainer", "CSQU 305438-3")))
-        Assert.False(CBool(Run(f, "IsBICContainer", "CSQU3054384")))
-        Assert.False(CBool(Run(f, "IsBICContainer", "TRUCK12")))
+        Dim green = Function(carrierNo As String)
+                        f.txtCarrierNo.Text = carrierNo
+                        Return f.txtCarrierNo.BackColor = Drawing.Color.LightGreen
+                    End Function
+        Assert.True(green("CSQU 305438-3"))
+        Assert.False(green("CSQU3054384"))
+        Assert.False(green("TRUCK12"))
     End Sub
 
     <Fact>
@@ -122,7 +125,7 @@ Public Class InboundTests
         Using watch As New DialogWatch(), f As New frmInboundSimulator()
             f.Show()
             Dim data As New DataObject(DataFormats.FileDrop, New String() {book})
-            Run(f, "frmInboundSimulator_DragDrop", f, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+            Raise(f, "DragDrop", New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
             Assert.Empty(watch.Messages)
             Dim header = CType(f.dgvInbound.DataSource, DataTable).Rows(0)
             Assert.Equal({"900001 (Simulated)", "TNT", "5512", "4", "+4.0 C"}, header.ItemArray.Take(6).Where(Function(v, i) i <> 3).Select(Function(v) v.ToString()))
@@ -195,27 +198,27 @@ Public Class InboundTests
         Assert.Same(InboundDataCache.dtOwner, f.cmbOwner.DataSource)
         f.btnOwnerS.PerformClick()
         Assert.True(f.Panel3.Visible)
-        Run(f, "TextBox_Changed", New TextBox With {.Text = "Fifteen"}, EventArgs.Empty)
+        WaitFor(Function() f.DataGridView4.Controls.ContainsKey("txtHeaderSearch")) ' the box the grid's header paints
+        f.DataGridView4.Controls("txtHeaderSearch").Text = "Fifteen"
         Assert.Equal("INB51", Assert.Single(f.DataGridView4.Rows.Cast(Of DataGridViewRow)()).Cells(0).Value)
-        Run(f, "DataGridView4_CellMouseDown", f.DataGridView4, LeftClick(0))
+        Raise(f.DataGridView4, "CellMouseDown", LeftClick(0))
         Assert.Equal({"INB51", "Fifteen Foods", "FF"}, {f.cmbOwner.Text, f.txtOwnerN.Text, f.txtLotSearch.Text})
         Assert.False(f.Panel3.Visible)
         f.cmbCarrier.Text = "inb52"
-        Run(f, "cmbCarrier_Leave", f, EventArgs.Empty)
+        Raise(f.cmbCarrier, "Leave", EventArgs.Empty)
         Assert.Equal({"INB52", "Fifteen Freight"}, {f.cmbCarrier.Text, f.txtCarrierN.Text})
     End Sub
 
     <Fact>
     Public Sub PalletLines_EditCrossDockDelete_AndMoveForTheTemperature()
-        Dim f = NewReceipt("INB6")
-        Dim pro = CInt(f.txtInboudNo.Text)
+        Dim pro = CInt(NewReceipt("INB6").txtInboudNo.Text)
         Dim q = Function(sql As String) S.Scalar(sql & " FROM Inventory WHERE Receive_ID = @p0", pro)
         For Each lot In {"L61", "L62"}
             S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Current_Qty, Receive_ID, Pallets, Building) VALUES (@p0, '00', 'X6', 10, 10, @p1, 1, 'FZ')", lot, pro)
         Next
-        Run(f, "RefreshInbound")
-        Run(f, "DataGridView1_CellMouseDown", f.DataGridView1, LeftClick(0))
-        Run(f, "CMEdit_Click", f, EventArgs.Empty)
+        Dim f = Open(pro)
+        Raise(f.DataGridView1, "CellMouseDown", LeftClick(0))
+        f.CMEdit.PerformClick()
         Assert.Equal({"L61", "10"}, {f.txtLotno.Text, f.txtQty.Text})
         f.txtQty.Text = "8" : f.txtComment.Text = "wet"
         f.btnUpdate.PerformClick()
@@ -228,9 +231,9 @@ Public Class InboundTests
         f.DataGridView1.ClearSelection()
         f.DataGridView1.Rows(1).Selected = True
         Using Answer()
-            Run(f, "CMSetCrossD_Click", f, EventArgs.Empty)
+            f.CMSetCrossD.PerformClick()
             Assert.Equal("L62", S.Scalar("SELECT MIN(LOT_No) FROM Inventory WHERE Receive_ID = @p0 AND IsCrossD = 1", pro))
-            Run(f, "CMDelete_Click", f, EventArgs.Empty)
+            f.CMDelete.PerformClick()
         End Using
         Assert.Equal(1, CInt(q("SELECT COUNT(*)")))
         f.cmbTemp.Text = "COOLER"
@@ -254,7 +257,7 @@ Public Class InboundTests
             Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM Note WHERE Type = 'Inbound' AND Note = 'Dented cases INB7'")))
             f.btnNote.PerformClick()
             Dim row = f.DataGridView3.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(0).Value.ToString() = "Dented cases INB7")
-            Run(f, "DataGridView3_CellMouseDoubleClick", f.DataGridView3, LeftClick(row.Index))
+            Raise(f.DataGridView3, "CellMouseDoubleClick", LeftClick(row.Index))
             f.btnPHide.PerformClick()
             Assert.False(f.PanNote.Visible)
             f.btnChkList.PerformClick()
@@ -327,7 +330,6 @@ Public Class InboundTests
     Public Sub ReceivingDetail_PrintsPlainAndWithWeights_OnlyWithPallets()
         Dim f = NewReceipt("INB12")
         Dim pro = CInt(f.txtInboudNo.Text)
-        f.txtCarrierNo.Text = "C/9"
         Dim before = Application.OpenForms.OfType(Of frmPrint)().ToList()
         Using watch As New DialogWatch()
             f.NEWINBOUNDToolStripMenuItem.PerformClick()
@@ -335,7 +337,8 @@ Public Class InboundTests
         End Using
         Assert.Empty(Application.OpenForms.OfType(Of frmPrint)().Except(before))
         S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Pallets) VALUES ('L12', '00', 'X', 5, @p0, 1)", pro)
-        Run(f, "RefreshInbound")
+        f = Open(pro)
+        f.txtCarrierNo.Text = "C/9"
         For Each c In {(f.NEWINBOUNDToolStripMenuItem, "TSInboundN"), (f.INBOUNDWEIGHTToolStripMenuItem, "TSInboundWeight")}
             c.Item1.PerformClick()
             Using p = Application.OpenForms.OfType(Of frmPrint)().Except(before).Single()
@@ -351,11 +354,13 @@ Public Class InboundTests
 
     <Fact>
     Public Sub Attachments_DownloadRenameDelete()
-        Dim f = NewReceipt("INB13")
-        Dim prefix = $"INB13/{Now:yyyy}/Inbound/{f.txtInboudNo.Text}/"
+        Dim pro = CInt(NewReceipt("INB13").txtInboudNo.Text)
+        Dim prefix = $"INB13/{Now:yyyy}/Inbound/{pro}/"
         Upload(prefix & "a.txt", "a.txt")
+        Dim f = Open(pro) ' a receipt with files shows their list
+        WaitFor(Function() f.lblFileCount.Text = "1 Files")
         Upload(prefix & "b.txt", "b.txt")
-        Run(f, "btnRefreshAttachments_Click", f, EventArgs.Empty)
+        f.btnRefreshAttachments.PerformClick()
         WaitFor(Function() f.lblFileCount.Text = "2 Files")
         Dim target = Path.Combine(S.DataDir, "a-copy.txt")
         f.lvAttachments.Items(0).Selected = True
@@ -365,12 +370,12 @@ Public Class InboundTests
         End Using
         Assert.Equal("a.txt", File.ReadAllText(target))
         Using Answer("c.txt")
-            Run(f, "tsmiRenameFile_Click", f, EventArgs.Empty)
+            f.lvAttachments.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Rename File").PerformClick()
             WaitFor(Function() f.lvAttachments.Items.Count = 2 AndAlso f.lvAttachments.Items(1).Text = "c.txt")
         End Using
         f.lvAttachments.Items(0).Selected = True
         Using Answer()
-            Run(f, "lvAttachments_KeyDown", f.lvAttachments, New KeyEventArgs(Keys.Delete))
+            Raise(f.lvAttachments, "KeyDown", New KeyEventArgs(Keys.Delete))
             WaitFor(Function() f.lblFileCount.Text = "1 Files")
         End Using
         Assert.Equal({prefix & "c.txt"}, Task.Run(Function() AzureBlobHelper.ListFilesAsync(prefix)).Result)
@@ -396,7 +401,7 @@ Public Class InboundTests
             Using list As New frmInbound()
                 list.Show()
                 list.DataGridView1.CurrentCell = list.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("Pronumber").Value) = pro).Cells(0)
-                Run(list, "cmdResendEmail_Click", list, EventArgs.Empty)
+                list.cmdResendEmail.PerformClick()
                 WaitFor(Function() mails.Count = 1)
             End Using
             Open(pro).ResendEmailToolStripMenuItem.PerformClick()

@@ -39,7 +39,7 @@ Public Class OutboundTests
         Dim f = NewOrder(owner)
         f.btnAddItem.PerformClick()
         f.txtItemcode.Text = "IT-1"
-        Run(f, "txtItemcode_KeyDown", f.txtItemcode, New KeyEventArgs(Keys.Enter))
+        Raise(f.txtItemcode, "KeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Equal(1, f.DataGridView2.Rows.Count)
         f.DataGridView2.Rows(0).Selected = True
         f.btnAdd.PerformClick()
@@ -164,11 +164,12 @@ Public Class OutboundTests
     <Fact>
     Public Sub OrderButton_ShowsThePendingCountFromTheApi()
         Dim count = Task.Run(Function() ApiClient.GetOrderCountAsync()).Result
-        Dim f As New frmOutbound()
-        Dim t = CType(Run(f, "UpdateOrderButtonAsync"), Task)
-        WaitFor(Function() t.IsCompleted)
-        Assert.EndsWith(count & " pending orders.", f.lblStatus.Text)
-        Assert.Equal(If(count > 0, Drawing.Color.Red, Drawing.SystemColors.Control), f.btnEorder.BackColor)
+        Using f As New frmOutbound()
+            f.Show()
+            WaitFor(Function() f.lblStatus.Text.EndsWith(" pending orders."))
+            Assert.EndsWith(count & " pending orders.", f.lblStatus.Text)
+            Assert.Equal(If(count > 0, Drawing.Color.Red, Drawing.SystemColors.Control), f.btnEorder.BackColor)
+        End Using
     End Sub
 
     <Fact>
@@ -223,10 +224,10 @@ Public Class OutboundTests
         f.btnAddOQty.PerformClick()
         Assert.Equal(5.0, CDbl(S.Scalar("SELECT QTY_ORDER FROM Ship_Item WHERE Pronumber = @p0 AND Inventory_ID = 0", pro)))
         For i = 1 To 2 ' two part picks of 10 from the lot (right click, Panel2)
-            Run(f, "txtItemcode_KeyDown", f.txtItemcode, New KeyEventArgs(Keys.Enter))
-            Run(f, "DataGridView2_CellMouseDown", f.DataGridView2, New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+            Raise(f.txtItemcode, "KeyDown", New KeyEventArgs(Keys.Enter))
+            Raise(f.DataGridView2, "CellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
             f.txtCQty.Text = "10"
-            Run(f, "txtCQty_KeyDown", f.txtCQty, New KeyEventArgs(Keys.Enter))
+            Raise(f.txtCQty, "KeyDown", New KeyEventArgs(Keys.Enter))
         Next
         Assert.Equal(20.0, qty("Reserve_Qty"))
         f.DataGridView1.ClearSelection()
@@ -237,7 +238,7 @@ Public Class OutboundTests
         Assert.Equal({40.0, 0.0}, {qty("Current_Qty"), qty("Reserve_Qty")})
         Assert.Equal(20.0, CDbl(S.Scalar("SELECT QTY_ORDER FROM Ship_Item WHERE Pronumber = @p0 AND ID = @p1 AND Inventory_ID = 0", pro, CInt(f.lblShipItemID.Text))))
         Assert.Equal(2, CInt(S.Scalar("SELECT COUNT(*) FROM Ship_Item WHERE Pronumber = @p0", pro)))
-        Run(f, "txtLotSearch_KeyDown", f.txtLotSearch, New KeyEventArgs(Keys.Enter))
+        Raise(f.txtLotSearch, "KeyDown", New KeyEventArgs(Keys.Enter))
         f.DataGridView2.Rows(0).Selected = True
         f.btnAdd.PerformClick() ' the merged line is picked again
         Assert.Equal(inv, CInt(S.Scalar("SELECT Inventory_ID FROM Ship_Item WHERE Pronumber = @p0 AND QTY_ORDER = 20", pro)))
@@ -303,11 +304,11 @@ Public Class OutboundTests
         Dim folder = $"OUT7/{f.DTPickerShip.Value:yyyy}/Outbound/{pro}/"
         Dim files = {"bol.pdf", "b.txt", "c.txt"}.Select(Function(n) Path.Combine(S.DataDir, n)).ToArray()
         Array.ForEach(files, Sub(x) File.WriteAllText(x, "doc"))
-        Run(f, "lstAttachments_DragDrop", f.lstAttachments, New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+        Raise(f.lstAttachments, "DragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
         WaitFor(Function() f.lblAttachmentCount.Text = "Attachments: 3")
         f.lstAttachments.SelectedItem = "b.txt"
         Using a = Answer("memo.txt")
-            Run(f, "RenameItemToolStrip_Click", f, EventArgs.Empty)
+            f.lstAttachments.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Rename File").PerformClick()
             WaitFor(Function() f.lstAttachments.Items.Contains("memo.txt"))
         End Using
         f.lstAttachments.SelectedItem = "c.txt"
@@ -336,7 +337,7 @@ Public Class OutboundTests
             Assert.Single(main.MdiChildren.OfType(Of frmNote))
         End Using
         Dim row = f.DataGridView3.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(0).Value.ToString() = "Call before delivery O8")
-        Run(f, "DataGridView3_CellMouseDoubleClick", f.DataGridView3, New DataGridViewCellMouseEventArgs(0, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+        Raise(f.DataGridView3, "CellMouseDoubleClick", New DataGridViewCellMouseEventArgs(0, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
         f.btnPHide.PerformClick()
         Assert.False(f.PanNote.Visible)
         f.btnSave.PerformClick()
@@ -360,7 +361,7 @@ Public Class OutboundTests
             End Using
             grid.ClearSelection()
             row1001().Selected = True
-            Run(f, "btnDelete_Click", f, EventArgs.Empty)
+            CType(f.Controls.Find("btnDelete", True)(0), Button).PerformClick()
             WaitFor(Function() row1001() Is Nothing)
         End Using
         Assert.False(Task.Run(Function() ApiClient.GetOnOrderStatusAsync(1001)).Result)

@@ -85,7 +85,7 @@ Public Class ReportsTests
             f.Show()
             Application.DoEvents()
             f.PDFEMAILToolStripMenuItem.PerformClick()
-            Run(f, "cmbOwner_Leave", f.cmbOwner, EventArgs.Empty)
+            Raise(f.cmbOwner, "Leave", EventArgs.Empty)
             Assert.Equal("out@rpm.example", f.txtTo.Text)
             Using Answer(pdf)
                 f.btnSend.PerformClick()

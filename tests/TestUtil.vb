@@ -2,11 +2,6 @@ Imports System.Reflection
 
 ''' <summary>Calls into the forms shared by the test classes.</summary>
 Public Module TestUtil
-    ''' <summary>Calls a form's private method (a handler or a step of a job) by name.</summary>
-    Public Function Run(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
-    End Function
-
     ''' <summary>Raises a control's own event through its protected On… method, so that only a joined handler runs.</summary>
     Public Sub Raise(control As Object, eventName As String, e As EventArgs)
         control.GetType().GetMethod("On" & eventName, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})

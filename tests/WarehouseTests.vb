@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>Warehouse screens (L1-L8, D1-D3, G3) run through their own handlers on the SQL stand-in.</summary>
@@ -37,10 +36,6 @@ Public Class WarehouseTests
         WaitFor(Function() Not busy())
     End Sub
 
-    Private Shared Sub Invoke(f As Form, handler As String, e As EventArgs)
-        Run(f, handler, f, e)
-    End Sub
-
     <Fact>
     Public Sub Relocation_ApplyAll_MovesPalletAndLogs_CheckInventoryShowsIt()
         db.Scalar("INSERT INTO Inventory (Lot_No, Lot_Ext, Item_Name, Qty, Current_Qty, Reserve_Qty, Barcode, Location, Aisle, Bay) VALUES ('WHL1', '00', 'RICE', 10, 10, 0, 'WHL1-00', 'ROY CENTRE', 'D11', '0001')")
@@ -64,7 +59,7 @@ Public Class WarehouseTests
         Using f = Open(Of frmLocationFinder)()
             f.cmbOwner.SelectedIndex = -1
             Clipboard.SetText("IT9" & vbTab & "WHF1" & vbTab & "Rice" & vbCrLf)
-            Invoke(f, "dgvInput_KeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
+            Raise(f.dgvInput, "KeyDown", New KeyEventArgs(Keys.Control Or Keys.V))
             f.btnFindLocation.PerformClick()
             Assert.Equal("CALGARY CENTRE", f.dgvResult.Rows(0).Cells(6).Value)
             Assert.Equal("Matched by Lot", f.dgvResult.Rows(0).Cells(8).Value)
@@ -178,7 +173,7 @@ Public Class WarehouseTests
                        For Each c In d.Controls.OfType(Of DateTimePicker) : c.Value = #3/1/2025# : Next
                        For Each c In d.Controls.OfType(Of TextBox) : c.Text = "45.50" : Next
                    End Sub
-            Invoke(f, "dgvFees_CellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+            Raise(f.dgvFees, "CellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
         End Using
         Dim dm As New DatabaseManager()
         Assert.Equal(40D, dm.GetFeeRate("WHFEE", "LabourHour", #2/28/2025#))
@@ -219,8 +214,8 @@ Public Class WarehouseTests
         End Using
     End Sub
 
-    Private Shared Sub RightClick(f As Form, grid As DataGridView, row As Integer)
-        Invoke(f, grid.Name & "_CellMouseDown", New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+    Private Shared Sub RightClick(grid As DataGridView, row As Integer)
+        Raise(grid, "CellMouseDown", New DataGridViewCellMouseEventArgs(0, row, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
     End Sub
 
     Private Shared Function ReportShown(name As String) As Boolean
@@ -235,14 +230,14 @@ Public Class WarehouseTests
         Dim locId = CInt(db.Scalar("INSERT INTO Location (Barcode, New_Location, Date, ZENMEZO_Check) VALUES ('WHL2-00', 'F130002', GETDATE(), 1); SELECT SCOPE_IDENTITY()"))
         Using f = Open(Of frmLocation)()
             f.TSTextBox2.Text = "WHL2"
-            Invoke(f, "TSTextBox2_KeyDown", New KeyEventArgs(Keys.Enter))
+            Raise(f.TSTextBox2, "KeyDown", New KeyEventArgs(Keys.Enter))
             f.DataGrid1.Rows(Assert.Single(f.DataGrid1.Rows.Cast(Of DataGridViewRow)).Index).Selected = True
             f.FORCEUPDATEToolStripMenuItem.PerformClick()
             Assert.Equal("F130002FZ", db.Scalar("SELECT Aisle + Bay + Building FROM Inventory WHERE Barcode = 'WHL2-00'"))
             f.DateTimePicker1.Value = Today.AddDays(-1) : f.DateTimePicker1.Value = Today
             Dim row = f.DataGrid1.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Loc_ID").Value = locId)
             Assert.Equal("FORCE UPDATE", row.Cells("Action").Value)
-            RightClick(f, f.DataGrid1, row.Index) : f.CMSRightClick.Close()
+            RightClick(f.DataGrid1, row.Index) : f.CMSRightClick.Close()
             f.HISTORYToolStripMenuItem.PerformClick()
             Assert.Equal({"WHL2-00", "F130002", "FORCE UPDATE"}, Enumerable.Range(0, 3).Select(Function(i) f.DataGridView1.Rows(0).Cells(i).Value))
             f.BYNONUPDATEDToolStripMenuItem.PerformClick()
@@ -258,7 +253,7 @@ Public Class WarehouseTests
         Using f = Open(Of frmLocation)()
             Dim pick = Sub()
                            f.TSTextBox2.Text = "WHL3"
-                           Invoke(f, "TSTextBox2_KeyDown", New KeyEventArgs(Keys.Enter))
+                           Raise(f.TSTextBox2, "KeyDown", New KeyEventArgs(Keys.Enter))
                            f.DataGrid1.ClearSelection() : f.DataGrid1.Rows(0).Selected = True
                        End Sub
             Dim states As New List(Of Object)
@@ -268,7 +263,7 @@ Public Class WarehouseTests
             Dim done = "0" & Format(Now, "yyyyMMdd")
             Assert.Equal({done, "1", done, "1"}, states)
             Assert.Equal("Manual RESTORE", db.Scalar("SELECT Action FROM Location_Log WHERE Loc_ID = @p0 AND Action LIKE '%RESTORE'", locId))
-            pick() : RightClick(f, f.DataGrid1, 0) : f.CMSRightClick.Close()
+            pick() : RightClick(f.DataGrid1, 0) : f.CMSRightClick.Close()
             fill = Sub(d)
                        For Each c In d.Controls.OfType(Of TextBox) : c.Text = "5" : Next
                    End Sub
@@ -288,9 +283,9 @@ Public Class WarehouseTests
         db.Scalar("INSERT INTO Pallet_Trans (Inbound_No, Owner, PONumber, Regular, TDate) VALUES (99, 'WHDL', 'INV-9', 5, '2024-01-01')")
         Using f = Open(Of frmPallet_Trans)()
             f.cmbOwner.Text = "WHDL"
-            Invoke(f, "cmbOwner_Leave", EventArgs.Empty)
-            RightClick(f, f.DataGridView1, 1)
-            RightClick(f, f.DataGridView1, 0)
+            Raise(f.cmbOwner, "Leave", EventArgs.Empty)
+            RightClick(f.DataGridView1, 1)
+            RightClick(f.DataGridView1, 0)
             Assert.Equal("Total REGULAR Pallets - [ 5 ] CHEP Pallets - [ 0 ]", f.lblPCount.Text)
         End Using
         Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM Pallet_Trans WHERE ID = @p0", manual)))
@@ -302,7 +297,7 @@ Public Class WarehouseTests
         Using f = Open(Of frmCUnloader)()
             Dim pick = Sub(pro As Integer)
                            f.TSTextBox1.Text = pro.ToString()
-                           Invoke(f, "TSTextBox1_KeyDown", New KeyEventArgs(Keys.Enter))
+                           Raise(f.TSTextBox1, "KeyDown", New KeyEventArgs(Keys.Enter))
                            f.DataGrid1.ClearSelection() : f.DataGrid1.Rows(0).Selected = True
                        End Sub
             pick(990001) : f.PARTTIMEToolStripMenuItem.PerformClick()
@@ -328,18 +323,20 @@ Public Class WarehouseTests
     <Fact>
     Public Sub Dashboard_InboundAndOutboundCharts_CountNewPallets()
         Dim day = Format(Today, "yyyy-MM-dd"), mon = $"{Today.Month}/{Today.Year}", wk = "W" & ((Today.Day - 1) \ 7 + 1)
+        Dim read = Function(f As frmReportDashboard) {
+            Y(f.chart7DaysTotal, "Pallets", day), Y(f.chart7DaysLoc, "FRASERWOOD CENTRE", day), Y(f.chart7DaysBldg, "CL", day),
+            Y(f.chart5MonthsTotal, "Pallets", mon), Y(f.chart5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chart5MonthsBldg, "CL", mon),
+            Y(f.chartWeekly3MonthsTotal, mon, wk), Y(f.chartWeekly3MonthsLoc, $"FRASERWOOD ({mon})", wk), Y(f.chartWeekly3MonthsBldg, $"CL ({mon})", wk),
+            Y(f.chartOut5MonthsTotal, "Pallets", mon), Y(f.chartOut5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chartOut5MonthsBldg, "CL", mon)}
+        Dim before As Double()
         Using f = Open(Of frmReportDashboard)()
-            Dim read = Function() {
-                Y(f.chart7DaysTotal, "Pallets", day), Y(f.chart7DaysLoc, "FRASERWOOD CENTRE", day), Y(f.chart7DaysBldg, "CL", day),
-                Y(f.chart5MonthsTotal, "Pallets", mon), Y(f.chart5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chart5MonthsBldg, "CL", mon),
-                Y(f.chartWeekly3MonthsTotal, mon, wk), Y(f.chartWeekly3MonthsLoc, $"FRASERWOOD ({mon})", wk), Y(f.chartWeekly3MonthsBldg, $"CL ({mon})", wk),
-                Y(f.chartOut5MonthsTotal, "Pallets", mon), Y(f.chartOut5MonthsLoc, "FRASERWOOD CENTRE", mon), Y(f.chartOut5MonthsBldg, "CL", mon)}
-            Dim before = read()
-            Dim inv = db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Pallets, Customer_ID, Location, Building, Received_Date) VALUES ('WHO7', 9, 9, 7, 'WHO', 'FRASERWOOD CENTRE', 'CL', GETDATE()); SELECT SCOPE_IDENTITY()")
-            Dim pro = db.Scalar("INSERT INTO Shipping (Owner, Ship_Date, Status) VALUES ('WHO', GETDATE(), 'Posted'); SELECT SCOPE_IDENTITY()")
-            db.Scalar("INSERT INTO Ship_Item (Pronumber, Inventory_ID, Pallets) VALUES (@p0, @p1, 2)", pro, inv)
-            Run(f, "RefreshAllData")
-            Assert.Equal({7.0, 7, 7, 7, 7, 7, 7, 7, 7, 2, 2, 2}, read().Zip(before, Function(a, b) a - b))
+            before = read(f)
+        End Using
+        Dim inv = db.Scalar("INSERT INTO Inventory (Lot_No, Qty, Current_Qty, Pallets, Customer_ID, Location, Building, Received_Date) VALUES ('WHO7', 9, 9, 7, 'WHO', 'FRASERWOOD CENTRE', 'CL', GETDATE()); SELECT SCOPE_IDENTITY()")
+        Dim pro = db.Scalar("INSERT INTO Shipping (Owner, Ship_Date, Status) VALUES ('WHO', GETDATE(), 'Posted'); SELECT SCOPE_IDENTITY()")
+        db.Scalar("INSERT INTO Ship_Item (Pronumber, Inventory_ID, Pallets) VALUES (@p0, @p1, 2)", pro, inv)
+        Using f = Open(Of frmReportDashboard)() ' its load reads the dashboard again
+            Assert.Equal({7.0, 7, 7, 7, 7, 7, 7, 7, 7, 2, 2, 2}, read(f).Zip(before, Function(a, b) a - b))
         End Using
     End Sub
 
@@ -363,7 +360,7 @@ Public Class WarehouseTests
         Dim shown As New List(Of String)
         fill = Sub(d) shown.Add(d.Text)
         Using f = Open(Of frmFeeSchedule)()
-            Invoke(f, "btnHelp_Click", EventArgs.Empty)
+            f.pnlTop.Controls.OfType(Of Button)().Single(Function(b) b.Text = "HELP").PerformClick()
         End Using
         Assert.Contains("Fee Schedule Settings Help", shown)
     End Sub
