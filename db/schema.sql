@@ -192,7 +192,7 @@ CREATE TABLE TSProduct (                    -- product master per owner; no key 
   Aisle            NVARCHAR(50) DEFAULT '',
   Bay              NVARCHAR(50) DEFAULT '',
   Rack             NVARCHAR(50) DEFAULT '',
-  TIHI             NVARCHAR(50)    -- e.g. '10x5' or '8x4+3'
+  TIHI             NVARCHAR(50) DEFAULT '' -- e.g. '10x5' or '8x4+3'
 );
 CREATE INDEX ix_TSProduct ON TSProduct(Item_Num, Owner);
 
