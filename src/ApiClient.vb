@@ -23,7 +23,7 @@ Public Class ApiClient
     End Sub
 
     Public Async Function GetOrderCountAsync() As Task(Of Integer)
-        Dim response As HttpResponseMessage = Await client.GetAsync("/api/GetOrderCount")
+        Using response As HttpResponseMessage = Await client.GetAsync("/api/GetOrderCount")
         response.EnsureSuccessStatusCode()
         Dim content As String = Await response.Content.ReadAsStringAsync()
         ' Parse the JSON response.
@@ -31,51 +31,57 @@ Public Class ApiClient
         ' Throws KeyNotFoundException when "order_count" is absent, and every value in the
         ' response must parse as an integer.
         Return result("order_count")
+        End Using
     End Function
 
     Public Async Function GetOnOrderDataAsync(Optional activeState As String = "1") As Task(Of String)
         ' Build URL with parameters.
         Dim url As String = $"/api/GetOnOrderData?active_state={activeState}"
-        Dim response As HttpResponseMessage = Await client.GetAsync(url)
+        Using response As HttpResponseMessage = Await client.GetAsync(url)
         response.EnsureSuccessStatusCode()
         Return Await response.Content.ReadAsStringAsync()
+        End Using
     End Function
 
     Public Async Function GetOnOrderItemDataAsync(orderId As Integer) As Task(Of String)
         Dim url As String = $"/api/GetOnOrderItemData?order_id={orderId}"
-        Dim response As HttpResponseMessage = Await client.GetAsync(url)
+        Using response As HttpResponseMessage = Await client.GetAsync(url)
         response.EnsureSuccessStatusCode()
         Return Await response.Content.ReadAsStringAsync()
+        End Using
     End Function
 
     Public Async Function UpdateOnOrderStatusAsync(orderIds As List(Of Integer), cancel As Boolean) As Task(Of Boolean)
         ' Ids are joined with commas, so {3, 7} sends "order_ids=3,7"; the Boolean is formatted as
         ' "True" or "False".
         Dim url As String = $"/api/UpdateOnOrderStatus?order_ids={String.Join(",", orderIds)}&cancel={cancel}"
-        Dim response As HttpResponseMessage = Await client.GetAsync(url)
+        Using response As HttpResponseMessage = Await client.GetAsync(url)
         response.EnsureSuccessStatusCode()
         Dim content As String = Await response.Content.ReadAsStringAsync()
         Dim result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(content)
         ' Only the exact status "changes made" gives True.
         Return result("status") = "changes made"
+        End Using
     End Function
 
     Public Async Function GetOnOrderStatusAsync(orderId As Integer) As Task(Of Boolean)
         Dim url As String = $"/api/GetOnOrderStatus?order_id={orderId}"
-        Dim response As HttpResponseMessage = Await client.GetAsync(url)
+        Using response As HttpResponseMessage = Await client.GetAsync(url)
         response.EnsureSuccessStatusCode()
         Dim content As String = Await response.Content.ReadAsStringAsync()
         Dim result = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(content)
         ' True means cancelled; any other status value gives False.
         Return result("status") = "cancelled"
+        End Using
     End Function
 
     Public Async Function ImportOnOrderAsync(orderIds As List(Of Integer), username As String) As Task(Of Boolean)
-        Dim url As String = $"/api/ImportOnOrder?order_ids={String.Join(",", orderIds)}&username={username}"
-        Dim response As HttpResponseMessage = Await client.GetAsync(url)
+        Dim url As String = $"/api/ImportOnOrder?order_ids={String.Join(",", orderIds)}&username={Uri.EscapeDataString(username)}"
+        Using response As HttpResponseMessage = Await client.GetAsync(url)
         response.EnsureSuccessStatusCode()
         ' True whenever the status is a success; the body is never read.
         Return True
+        End Using
     End Function
 
 
