@@ -142,10 +142,10 @@ Partial Public Class AzureBlobHelper
             Dim blockBlob As CloudBlockBlob = container.GetBlockBlobReference(blobName)
 
             Return Await blockBlob.ExistsAsync()
-        Catch
-            ' Every failure, including a bad connection string or a network error, is reported as
-            ' False, the same as a missing blob.
-            Return False
+        Catch ex As Exception
+            ' Failures such as a bad connection string or a network error are raised rather than
+            ' reported as False, so False means only a missing blob.
+            Throw New Exception("Exists Check Failed: " & ex.Message)
         End Try
     End Function
 
@@ -160,6 +160,9 @@ Partial Public Class AzureBlobHelper
 
             Dim sourceBlob As CloudBlockBlob = container.GetBlockBlobReference(sourceBlobName)
             Dim destinationBlob As CloudBlockBlob = container.GetBlockBlobReference(destinationBlobName)
+
+            ' A blob moved onto its own name is already in place, so nothing is copied or deleted.
+            If String.Equals(sourceBlobName, destinationBlobName, StringComparison.Ordinal) Then Return
 
             Dim exists = Await sourceBlob.ExistsAsync()
             If Not exists Then

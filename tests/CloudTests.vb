@@ -132,6 +132,13 @@ Public Class CloudTests
             End Using
             Dim files = Function() Sync(Function() AzureBlobHelper.ListBlobsAsync("Mgr"))
             Assert.Equal({"MgrA/c1-up.txt", "MgrA/seed.txt"}, files())
+            ' A file moved to the folder it is in stays.
+            f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "seed.txt").Selected = True
+            Using Answer("MgrA")
+                f.btnMove.PerformClick()
+                WaitFor(Function() f.tssStatus.Text = "2 items")
+            End Using
+            Assert.Equal({"MgrA/c1-up.txt", "MgrA/seed.txt"}, files())
             f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = "c1-up.txt").Selected = True
             Using Answer("MgrB")
                 f.btnMove.PerformClick()
