@@ -20,7 +20,7 @@ Public Module InboundDataCache
     Public Async Function EnsureCacheLoaded() As Task
         If IsCacheLoaded Then Return
         ' Callers arriving during a prefetch await that same task rather than starting another.
-        If _loadingTask Is Nothing Then
+        If _loadingTask Is Nothing OrElse _loadingTask.IsCompleted Then
             _loadingTask = LoadDataAsync()
         End If
         Await _loadingTask
@@ -37,9 +37,9 @@ Public Module InboundDataCache
             Dim tBranchLoc = GetDataInternalAsync("select DISTINCT(sp_cust_code) as 'CCode', BRANCH as 'CName' from inv_sp_cust_code ORDER BY 1")
             Dim tCustomer = GetDataInternalAsync("select DISTINCT(ADD_CUST_CODE) as 'CCode', ADD_CUST_NAME as 'CName', ADD_CODE, ADD_POL_PORT from INV_ADDRESS_CODE Where add_cust_name <> 'CURRENT_LOCATION' AND add_status = 'A' AND Right(add_cust_code,1) = '@' Order By 2")
             ' Keeps the text before the first underscore, e.g. 'A12_3' gives 'A12'.
-            Dim tRefNo = GetDataInternalAsync("SELECT DISTINCT(left(INC_REF_NO, charindex('_',INC_REF_NO) -1)) as INC_REF_NO FROM inv_in_cont where (inc_in_status = 'O') and left(INC_REF_NO, charindex('_',INC_REF_NO) -1) is not null Order by 1")
+            Dim tRefNo = GetDataInternalAsync("SELECT DISTINCT(left(INC_REF_NO, NULLIF(charindex('_',INC_REF_NO),0) -1)) as INC_REF_NO FROM inv_in_cont where (inc_in_status = 'O') and left(INC_REF_NO, NULLIF(charindex('_',INC_REF_NO),0) -1) is not null Order by 1")
 
-            ' Query errors are caught inside each task, so this wait does not fail on them; the
+            ' A failed query makes this wait throw, so the cache is not marked loaded; the
             ' awaits below take finished results.
             Await Task.WhenAll(tDr, tLoc, tOwn, tConSize, tBranchLoc, tCustomer, tRefNo)
 
@@ -86,8 +86,9 @@ Public Module InboundDataCache
                                 End Using
                             Catch ex As Exception
                                 Debug.WriteLine("Error in GetDataInternalAsync: " & ex.Message)
+                                Throw
                             End Try
-                            ' A failed query comes back as an empty table, not an exception.
+                            ' A failed query is rethrown to the caller rather than returned empty.
                             Return dt
                         End Function)
     End Function
