@@ -17,7 +17,7 @@ Public Module OutboundDataCache
     End Sub
 
     Public Async Function EnsureCacheLoaded() As Task
-        If _loadingTask Is Nothing Then
+        If Not IsCacheLoaded Then
             StartPrefetch()
         End If
         ' If loading was already started, this awaits that task; a completed task returns at once.
@@ -76,8 +76,7 @@ Public Module OutboundDataCache
             ' Keeps only CCode and CName; duplicate rows stay because distinct is False.
             Return dv.ToTable(False, "CCode", "CName")
         Catch ex As Exception
-            ' Also reached when the query failed, since that table has no CType column to filter
-            ' on.
+            ' Also reached when the table has no CType column to filter on.
             Return New DataTable()
         End Try
     End Function
@@ -98,9 +97,10 @@ Public Module OutboundDataCache
                                     End Using
                                 End Using
                             Catch ex As Exception
-                                ' The error is only logged, so the task still succeeds and returns
-                                ' an empty or partly loaded table.
+                                ' The error is logged and rethrown, so the task faults and the cache
+                                ' is not marked as loaded.
                                 Debug.WriteLine("Error in GetDataInternalAsync: " & ex.Message)
+                                Throw
                             End Try
                             Return ds
                         End Function)
