@@ -56,6 +56,8 @@ Public Class frmAddPendingCharge
             If dgvPending.Columns.Contains("Amount") Then dgvPending.Columns("Amount").DefaultCellStyle.Format = "N2"
 
         Catch ex As Exception
+            dgvPending.DataSource = Nothing
+            MsgBox("Error loading pending charges: " & ex.Message)
         End Try
     End Sub
 
