@@ -485,8 +485,7 @@ CREATE TABLE BugReports (                   -- key ReportID; ReportDate must def
 );
 
 -- ============================ runtime work tables ============================
--- frmAgeing runs "DROP TABLE AGEING" with no error handling before SELECT ... INTO AGEING,
--- so AGEING must exist on first use. Settle_IN / Settle_OUT / Settle_Inven are dropped
+-- frmAgeing drops AGEING where it exists before SELECT ... INTO AGEING. Settle_IN / Settle_OUT / Settle_Inven are dropped
 -- (errors swallowed) and re-created by SELECT ... INTO in frmInvoicing; not pre-created here.
 CREATE TABLE AGEING (
   PRONUMBER INT, ITEM_Code NVARCHAR(50), LOT_NUM NVARCHAR(50),

@@ -96,7 +96,7 @@ Public Class frmAgeing
         DBopen(False)
 
         ' DROP AGEING TABLE SINCE EACH SEARCH CREATES A NEW AGEING TABLE
-        cmd = New SqlCommand("DROP TABLE AGEING", CONN)
+        cmd = New SqlCommand("IF OBJECT_ID('AGEING', 'U') IS NOT NULL DROP TABLE AGEING", CONN)
         ' Each search rebuilds AGEING from scratch, and SELECT INTO below needs the table name to
         ' be free.
         cmd.ExecuteNonQuery()
@@ -174,9 +174,11 @@ Public Class frmAgeing
     End Sub
 
     Private Sub ApplyDaysFilter()
-        ' With no rows, this returns before the label is updated, so the previous pallet total
-        ' stays on screen.
-        If ds.Tables.Count = 0 OrElse ds.Tables(0).Rows.Count = 0 Then Exit Sub
+        ' With no rows, the pallet total is shown as zero and this returns.
+        If ds.Tables.Count = 0 OrElse ds.Tables(0).Rows.Count = 0 Then
+            tsLblTotalPallets.Text = "Total Pallets: " & 0.ToString("#,##0")
+            Exit Sub
+        End If
         Dim dv As DataView = ds.Tables(0).DefaultView
         Dim rowFilter As String = ""
 
@@ -200,7 +202,7 @@ Public Class frmAgeing
 
             If days > 0 Then
                 ' AGE_DATE sayı olarak: gün olarak kontrol
-                Dim daysFilter As String = "Convert(AGE_DATE, 'System.Int32') >= " & days
+                Dim daysFilter As String = "Convert(AGE_DATE, 'System.Int32') > " & days
                 If rowFilter <> "" Then rowFilter &= " AND " & daysFilter Else rowFilter = daysFilter
             End If
         End If
