@@ -5,6 +5,7 @@ Imports System.IO
 Public Class frmAzureStorageManager
 
     Private _currentPrefix As String = ""
+    Private _loadVersion As Integer = 0
 
     Private Async Sub frmAzureStorageManager_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The usage total is fetched only after the full tree has loaded.
@@ -86,15 +87,18 @@ Public Class frmAzureStorageManager
     Private Async Function LoadFiles(prefix As String) As Task
         ' Refresh, rename and move all read this field, so it must be set before the list loads.
         _currentPrefix = prefix
+        _loadVersion += 1
+        Dim myVersion As Integer = _loadVersion
         lvFiles.Items.Clear()
         tssStatus.Text = "Loading..."
 
         Dim files As List(Of CloudBlockBlob) = Await AzureBlobStorage.GetFilesAsync(prefix)
+        If myVersion <> _loadVersion Then Return
 
         For Each blob As CloudBlockBlob In files
             ' With an empty prefix at the root, the full blob name is shown. Otherwise the name is
             ' shown relative to the selected folder.
-            Dim item As New ListViewItem(If(String.IsNullOrEmpty(prefix), blob.Name, blob.Name.Replace(prefix, "")))
+            Dim item As New ListViewItem(If(String.IsNullOrEmpty(prefix) OrElse Not blob.Name.StartsWith(prefix, StringComparison.Ordinal), blob.Name, blob.Name.Substring(prefix.Length)))
 
             item.SubItems.Add(FormatSize(blob.Properties.Length))
 
@@ -224,7 +228,7 @@ Public Class frmAzureStorageManager
             ' Keeps the name relative to the current folder and appends it to the destination. For
             ' example, with current "Screenshots/", blob "Screenshots/a.png" and destination
             ' "Archive/", the result is "Archive/a.png".
-            Dim newName = destinationPrefix & If(String.IsNullOrEmpty(_currentPrefix), blob.Name, blob.Name.Replace(_currentPrefix, "")) ' File stays at root of new folder
+            Dim newName = destinationPrefix & If(String.IsNullOrEmpty(_currentPrefix) OrElse Not blob.Name.StartsWith(_currentPrefix, StringComparison.Ordinal), blob.Name, blob.Name.Substring(_currentPrefix.Length)) ' File stays at root of new folder
             Await AzureBlobStorage.RenameFileEx(blob.Name, newName)
         Next
 
