@@ -70,7 +70,7 @@ Partial Class frmBugReport
         '
         'btnPasteScreenshot
         '
-        Me.btnPasteScreenshot.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.btnPasteScreenshot.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnPasteScreenshot.Location = New System.Drawing.Point(10, 516)
         Me.btnPasteScreenshot.Name = "btnPasteScreenshot"
         Me.btnPasteScreenshot.Size = New System.Drawing.Size(200, 30)
@@ -82,7 +82,7 @@ Partial Class frmBugReport
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(600, 500)
+        Me.ClientSize = New System.Drawing.Size(600, 556)
         Me.Controls.Add(Me.lblStatus)
         Me.Controls.Add(Me.btnSubmit)
         Me.Controls.Add(Me.btnPasteScreenshot)
