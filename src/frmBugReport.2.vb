@@ -35,11 +35,12 @@ Partial Public Class frmBugReport
 
                 ' Upload to Azure
                 lblStatus.Text = "Uploading screenshot to Azure..."
-                Await AzureBlobHelper.UploadFileAsync(localImgPath, blobName)
-
-
-                ' The temp copy is removed once the upload has completed.
-                If File.Exists(localImgPath) Then File.Delete(localImgPath)
+                Try
+                    Await AzureBlobHelper.UploadFileAsync(localImgPath, blobName)
+                Finally
+                    ' The temp copy is removed once the upload has finished or failed.
+                    If File.Exists(localImgPath) Then File.Delete(localImgPath)
+                End Try
             End If
 
             lblStatus.Text = "Saving report to database..."
