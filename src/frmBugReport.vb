@@ -98,17 +98,17 @@ Public Class frmBugReport
                     e.Graphics.DrawRectangle(dashedPen, 2, 2, bounds.Width - 5, bounds.Height - 5)
                 End Using
 
-                Dim drawFont As New Font("Segoe UI", 10, FontStyle.Regular)
-                Dim drawBrush As New SolidBrush(Color.FromArgb(127, 140, 141))
-                e.Graphics.DrawString("No screenshot attached." & vbCrLf &
-                                      "Press PrtScn and paste here (Ctrl+V) or click 'Paste Screenshot'",
-                                      drawFont, drawBrush, bounds, sf)
+                Using drawFont As New Font("Segoe UI", 10, FontStyle.Regular), drawBrush As New SolidBrush(Color.FromArgb(127, 140, 141))
+                    e.Graphics.DrawString("No screenshot attached." & vbCrLf &
+                                          "Press PrtScn and paste here (Ctrl+V) or click 'Paste Screenshot'",
+                                          drawFont, drawBrush, bounds, sf)
+                End Using
             End Using
         End If
     End Sub
 
     Private Sub frmBugReport_KeyDown(sender As Object, e As KeyEventArgs) Handles MyBase.KeyDown
-        If e.Control AndAlso e.KeyCode = Keys.V Then
+        If e.Control AndAlso e.KeyCode = Keys.V AndAlso Clipboard.ContainsImage() Then
             PasteImageFromClipboard()
         End If
     End Sub
