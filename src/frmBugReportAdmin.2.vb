@@ -8,13 +8,15 @@ Public Class frmBugReportAdmin
         pbScreenshot.Image = Nothing
 
 
-        Dim blobName As String = DataGridView1.CurrentRow.Cells("screenshot_path").Value
+        Dim selectedRow As DataGridViewRow = DataGridView1.CurrentRow
+        Dim blobName As String = Convert.ToString(selectedRow.Cells("screenshot_path").Value)
         ' No screenshot for this report; the "No image" label stays hidden.
         If String.IsNullOrEmpty(blobName) Then
             Return
         End If
         Try
             Dim sasUrl = Await AzureBlobHelper.GetSasUrlAsync(blobName, 168)
+            If DataGridView1.CurrentRow IsNot selectedRow Then Return
             Dim rq As String = sasUrl
             pbScreenshot.LoadAsync(rq)
         Catch ex As Exception
