@@ -263,6 +263,7 @@ Partial Public Class frmBugReportAdmin
             If Not String.IsNullOrEmpty(blobPath) Then
                 LoadScreenshot(blobPath)
             Else
+                pbScreenshot.CancelAsync()
                 pbScreenshot.Image = Nothing
                 lblNoImage.Visible = True
             End If
@@ -319,7 +320,11 @@ Partial Public Class frmBugReportAdmin
         Try
             ' Load failures after the call starts are reported through LoadCompleted's e.Error,
             ' not this Catch.
-            pbScreenshot.LoadAsync(Await AzureBlobHelper.GetSasUrlAsync(blobPath, 168))
+            Dim reportID As Integer = currentReportID
+            Dim sasUrl As String = Await AzureBlobHelper.GetSasUrlAsync(blobPath, 168)
+            ' A report selected while the address was fetched keeps its own screenshot.
+            If reportID <> currentReportID Then Return
+            pbScreenshot.LoadAsync(sasUrl)
         Catch ex As Exception
             lblNoImage.Text = "Error loading image."
             lblNoImage.Visible = True
