@@ -383,7 +383,7 @@ Public Class frmCUnloader
             ' The bounds are the pickers' text in the MM/dd/yyyy format set in Load; changing
             ' CustomFormat changes what is sent to the server.
             strSQL += "WHERE (B.RECV_DATE >= '" & DTPicker1.Text & "') AND "
-            strSQL += "(B.RECV_DATE <= '" & DTPicker2.Text & "')  GROUP BY A.Worker_NAME ORDER BY Count DESC"
+            strSQL += "(B.RECV_DATE < DATEADD(DAY, 1, '" & DTPicker2.Text & "'))  GROUP BY A.Worker_NAME ORDER BY Count DESC"
 
             Dim da As New SqlDataAdapter(strSQL, CONN)
             ' This local DataSet hides the field, so the grid's data is left untouched.
@@ -557,9 +557,9 @@ Public Class frmCUnloader
                 Dim cPnum = CStr(arrayValue)
                 DBopen(False) ' RE-OPEN CONNECTION
                 Dim locCmd As SqlCommand = New SqlCommand("SELECT Location FROM IN_Container WHERE Pronumber = " & cPnum & "", CONN)
-                ' No matching row leaves Location as Nothing, which is written below as an empty
-                ' string.
-                Location = locCmd.ExecuteScalar()
+                ' No matching row or a NULL location leaves Location as an empty string, which is
+                ' written below.
+                Location = GetSafeString(locCmd.ExecuteScalar())
 
                 ' DELETE ORIGINAL WORKERS
                 strSQL = "DELETE FROM IN_Unloader WHERE Pronumber = " & cPnum & ""

@@ -293,7 +293,7 @@ Public Class WarehouseTests
 
     <Fact>
     Public Sub Unloader_PartTime_Search_Delete_WorkerChart_Report()
-        db.Scalar("INSERT INTO IN_Container (PRONUMBER, OWNER, CARRIER_NO, RECV_DATE, ACTIVE, Location) VALUES (990001, 'WHU2', 'WHCU1', '2001-03-05', 0, ''), (990002, 'WHU2', 'WHCU2', '2001-03-05', 0, '')")
+        db.Scalar("INSERT INTO IN_Container (PRONUMBER, OWNER, CARRIER_NO, RECV_DATE, ACTIVE, Location) VALUES (990001, 'WHU2', 'WHCU1', '2001-03-05 14:00', 0, NULL), (990002, 'WHU2', 'WHCU2', '2001-03-05', 0, '')")
         Using f = Open(Of frmCUnloader)()
             Dim pick = Sub(pro As Integer)
                            f.TSTextBox1.Text = pro.ToString()
@@ -307,7 +307,7 @@ Public Class WarehouseTests
             Dim row = Assert.Single(f.DataGrid1.Rows.Cast(Of DataGridViewRow))
             Assert.Equal({990001, "PART TIME", True}, {row.Cells("PRONUMBER").Value, row.Cells("Assigned_Workers").Value, row.Cells("ACTIVE").Value})
             f.CHARTToolStripMenuItem.PerformClick()
-            f.DTPicker1.Value = #3/1/2001# : f.DTPicker2.Value = #3/31/2001#
+            f.DTPicker1.Value = #3/1/2001# : f.DTPicker2.Value = #3/5/2001#
             f.btnShow.PerformClick()
             Dim p = Assert.Single(f.Chart1.Series("WorkCount").Points)
             Assert.Equal(("PART TIME", 1.0), (p.AxisLabel, p.YValues(0)))
