@@ -202,14 +202,14 @@ Partial Class frmCustomer
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView1.Location = New System.Drawing.Point(-6, 670)
+        Me.DataGridView1.Location = New System.Drawing.Point(-6, 712)
         Me.DataGridView1.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.ReadOnly = True
         Me.DataGridView1.RowHeadersWidth = 51
         Me.DataGridView1.RowTemplate.Height = 28
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DataGridView1.Size = New System.Drawing.Size(1368, 695)
+        Me.DataGridView1.Size = New System.Drawing.Size(1368, 653)
         Me.DataGridView1.TabIndex = 130
         '
         'btnSave
@@ -547,7 +547,7 @@ Partial Class frmCustomer
         Me.pnlSearch.Location = New System.Drawing.Point(12, 610)
         Me.pnlSearch.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.pnlSearch.Name = "pnlSearch"
-        Me.pnlSearch.Size = New System.Drawing.Size(1368, 54)
+        Me.pnlSearch.Size = New System.Drawing.Size(1368, 96)
         Me.pnlSearch.TabIndex = 20
         '
         'txtSearchCType
@@ -672,7 +672,7 @@ Partial Class frmCustomer
         'lblSearchBranch
         '
         Me.lblSearchBranch.AutoSize = True
-        Me.lblSearchBranch.Location = New System.Drawing.Point(1115, 16)
+        Me.lblSearchBranch.Location = New System.Drawing.Point(3, 56)
         Me.lblSearchBranch.Name = "lblSearchBranch"
         Me.lblSearchBranch.Size = New System.Drawing.Size(67, 23)
         Me.lblSearchBranch.TabIndex = 32
@@ -680,7 +680,7 @@ Partial Class frmCustomer
         '
         'txtSearchBranch
         '
-        Me.txtSearchBranch.Location = New System.Drawing.Point(1185, 12)
+        Me.txtSearchBranch.Location = New System.Drawing.Point(75, 52)
         Me.txtSearchBranch.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.txtSearchBranch.Name = "txtSearchBranch"
         Me.txtSearchBranch.Size = New System.Drawing.Size(112, 30)
