@@ -190,8 +190,8 @@ Public Class frmCustomer
 
     Private Sub Load_Detail(ByVal RNumber As Integer)
 
-        ' An index outside the grid's rows leaves every field as it was.
-        If RNumber >= 0 AndAlso RNumber < DataGridView1.Rows.Count Then
+        ' An index outside the grid's rows, or the empty new row, leaves every field as it was.
+        If RNumber >= 0 AndAlso RNumber < DataGridView1.Rows.Count AndAlso Not DataGridView1.Rows(RNumber).IsNewRow Then
             Dim row = DataGridView1.Rows(RNumber)
 
             ' Database nulls are shown as empty text, and saving writes them back as empty
@@ -254,6 +254,7 @@ Public Class frmCustomer
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
+        Try
         DBopen(False)
 
         ' Build type string from checkboxes
@@ -323,6 +324,11 @@ Public Class frmCustomer
         sqlcom.Parameters.AddWithValue("@Branch", txtBranch.Text)
 
         sqlcom.ExecuteNonQuery()
+        Catch ex As Exception
+            MessageBox.Show("저장 중 오류 발생: " & ex.Message)
+            Call Module1.DBClose()
+            Exit Sub
+        End Try
         ' The grid is reloaded with the current search still applied. The clear that follows
         ' empties the editing fields, so the saved record is no longer shown.
         RefreshList()   '목록 새로고침
@@ -388,6 +394,7 @@ Public Class frmCustomer
         Dim Reply As DialogResult = MessageBox.Show("ARE YOU SURE YOU WANT TO DELETE DATA? " & cmbOwner.Text, "CUSTOMER DELETE", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
         If Reply = Windows.Forms.DialogResult.Yes Then
 
+            Try
             Call Module1.DBopen(False)
 
             strSQL = "DELETE FROM TSCustomer WHERE CCode = @CCode"
@@ -399,6 +406,11 @@ Public Class frmCustomer
             sqlcom.Parameters.AddWithValue("@CCode", cmbOwner.Text)
 
             sqlcom.ExecuteNonQuery()
+            Catch ex As Exception
+                MessageBox.Show("삭제 중 오류 발생: " & ex.Message)
+                Call Module1.DBClose()
+                Exit Sub
+            End Try
             RefreshList()   '목록 새로고침
             Call btnNew_Click(sender, e)
         End If
