@@ -30,6 +30,7 @@ Public Class frmDReceiving
         ' appending.
         ds.Clear()
         Call DBopen(False)
+        Try
         ' The inner join drops receipts with no Inventory rows. TOP 100 applies after grouping,
         ' giving the newest 100 groups.
         strSQL = "SELECT TOP 100 A.Recv_Date, A.PONumber, SUM(B.QTY) AS QTY, A.Pallets "
@@ -38,11 +39,17 @@ Public Class frmDReceiving
 
         sqladapter = New SqlClient.SqlDataAdapter(strSQL, CONN)
         sqladapter.Fill(ds)
-        Call DBClose()
+        Finally
+            Call DBClose()
+        End Try
     End Sub
 
     Private Sub BGW1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BGW1.RunWorkerCompleted
 
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Exit Sub
+        End If
         ' This runs on the UI thread, so the grid is bound here and not in DoWork.
         DataGridView1.DataSource = ds.Tables(0)
     End Sub
