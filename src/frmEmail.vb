@@ -116,7 +116,7 @@ Public Class frmEmail
             Dim bodyBuilder As New BodyBuilder()
 
             ' RichTextBox text separates lines with LF alone, so "a\nb" becomes "<p>a<br>b</p>".
-            Dim htmlBody = rtbBody.Text.Replace(vbLf, "<br>")
+            Dim htmlBody = System.Net.WebUtility.HtmlEncode(rtbBody.Text).Replace(vbLf, "<br>")
             bodyBuilder.HtmlBody = "<p>" & htmlBody & "</p>"
 
             For Each file In _attachmentPaths
@@ -165,12 +165,12 @@ Public Class frmEmail
     Private Sub RemoveSelectedAttachment()
         If lstAttachments.SelectedIndex = -1 Then Return
 
-        Dim selectedFileName As String = lstAttachments.SelectedItem.ToString()
-        lstAttachments.Items.RemoveAt(lstAttachments.SelectedIndex)
+        Dim selectedIndex As Integer = lstAttachments.SelectedIndex
+        lstAttachments.Items.RemoveAt(selectedIndex)
 
-        ' Matches by file name only, so with two same-named files the last one added is removed.
+        ' Matches by list position, which follows the order of the stored paths.
         For i As Integer = _attachmentPaths.Count - 1 To 0 Step -1
-            If Path.GetFileName(_attachmentPaths(i)) = selectedFileName Then
+            If i = selectedIndex Then
                 _attachmentPaths.RemoveAt(i)
                 Exit For
             End If
