@@ -423,11 +423,13 @@ Public Class frmFeeSchedule
                 ' or 29th.
                 Dim dayBeforeNewStart As Date = newEffectiveDate.AddDays(-1)
 
+                Dim tran As SqlTransaction = Nothing
                 Try
                     DBopen(False)
+                    tran = CONN.BeginTransaction()
                     ' Step 1: End the old fee (Sets EndDate so it expires when New fee starts)
                     strSQL = "UPDATE FeeSchedule SET EndDate = @OldEndDate WHERE FeeScheduleID = @FeeID"
-                    cmd = New SqlCommand(strSQL, CONN)
+                    cmd = New SqlCommand(strSQL, CONN, tran)
                     cmd.Parameters.AddWithValue("@OldEndDate", dayBeforeNewStart)
                     cmd.Parameters.AddWithValue("@FeeID", currentFeeScheduleID)
                     cmd.ExecuteNonQuery()
@@ -436,18 +438,26 @@ Public Class frmFeeSchedule
                     strSQL = "INSERT INTO FeeSchedule (CustomerID, FeeType, Rate, Unit, EffectiveDate, EndDate, TemperatureType, ContainerSize) " &
                              "SELECT CustomerID, FeeType, @NewRate, Unit, @NewDate, NULL, TemperatureType, ContainerSize " &
                              "FROM FeeSchedule WHERE FeeScheduleID = @FeeID"
-                    cmd = New SqlCommand(strSQL, CONN)
+                    cmd = New SqlCommand(strSQL, CONN, tran)
                     cmd.Parameters.AddWithValue("@NewRate", newRate)
                     cmd.Parameters.AddWithValue("@NewDate", newEffectiveDate)
                     cmd.Parameters.AddWithValue("@FeeID", currentFeeScheduleID)
                     cmd.ExecuteNonQuery()
+                    tran.Commit()
 
                     MsgBox("Price revised successfully!", vbInformation)
                     ClearInputFields()
                     LoadFeeGrid(cmbCustomer.SelectedValue.ToString())
                 Catch ex As Exception
+                    If tran IsNot Nothing AndAlso tran.Connection IsNot Nothing Then
+                        Try
+                            tran.Rollback()
+                        Catch
+                        End Try
+                    End If
                     MsgBox("Error revising price: " & ex.Message, vbCritical)
                 Finally
+                    If tran IsNot Nothing Then tran.Dispose()
                     If cmd IsNot Nothing Then cmd.Dispose()
                     DBClose()
                 End Try
