@@ -26,7 +26,9 @@ Public Class frmImagePreview
             ' Prevents "image in use by another process" if user edits and saves while preview is open.
             Dim imageBytes As Byte() = IO.File.ReadAllBytes(imagePath)
             Using ms As New IO.MemoryStream(imageBytes)
-                originalImage = Image.FromStream(ms)
+                Using decoded As Image = Image.FromStream(ms)
+                    originalImage = New Bitmap(decoded)
+                End Using
                 picPreview.Image = originalImage
             End Using
 
@@ -34,7 +36,6 @@ Public Class frmImagePreview
             picPreview.SizeMode = PictureBoxSizeMode.Zoom
         Catch ex As Exception
             MsgBox("Error loading image: " & ex.Message)
-            Me.Close()
         End Try
     End Sub
 
@@ -44,6 +45,8 @@ Public Class frmImagePreview
         If picPreview.Image IsNot Nothing Then
             ' Set initial size to panel's client area
             picPreview.Size = pnlScroll.ClientSize
+        Else
+            Me.Close()
         End If
     End Sub
 
@@ -139,7 +142,7 @@ Public Class frmImagePreview
         isDragging = True
         dragStartPoint = e.Location
         dragStartScreen = MousePosition
-        initialScrollPos = pnlScroll.AutoScrollPosition
+        initialScrollPos = New Point(-pnlScroll.AutoScrollPosition.X, -pnlScroll.AutoScrollPosition.Y)
         picPreview.Cursor = Cursors.Hand
     End Sub
 
