@@ -69,12 +69,11 @@ Partial Public Class frmInbound
             ' --- DOWNLOAD & PREPARE ---
             ' 2. Filter the blobs to avoid sending duplicates
             ' Rule: If we have an Original Excel (.xls or .xlsx), ignore the CSV (.csv)
-            blobList = blobList.Where(Function(f) Not f.ToLower().EndsWith(".csv")).ToList()
+            If blobList.Any(Function(f) f.ToLower().EndsWith(".xls") OrElse f.ToLower().EndsWith(".xlsx")) Then blobList = blobList.Where(Function(f) Not f.ToLower().EndsWith(".csv")).ToList()
 
             ' 3. Prefer the Excel files; if none are left, keep the filtered list
             Dim excelFiles = blobList.Where(Function(f) f.ToLower().EndsWith(".xls") OrElse f.ToLower().EndsWith(".xlsx")).ToList()
-            ' If every blob was a CSV, the list ends up empty and the email opens with no
-            ' attachments.
+            ' If every blob was a CSV, the CSV files are kept and attached.
             If excelFiles.Count > 0 Then blobList = excelFiles
 
             ' 4. Download to Temp
