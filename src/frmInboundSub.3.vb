@@ -171,7 +171,9 @@ Partial Public Class frmInboundSub
                         ' Bitmap(path) keeps the file locked until disposed, so a copy is shown
                         ' and the Using releases the temp file straight away.
                         Using bmp As New Bitmap(localPath)
+                            Dim oldImage As Image = pbPanelPreview.Image
                             pbPanelPreview.Image = New Bitmap(bmp)
+                            If oldImage IsNot Nothing AndAlso oldImage IsNot originalPreviewImage Then oldImage.Dispose()
                         End Using
                         ' Clearing ImageLocation stops the PictureBox from loading a path over the
                         ' Image just assigned.
