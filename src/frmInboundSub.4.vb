@@ -30,7 +30,10 @@ Partial Public Class frmInboundSub
             currentPreviewPhotos.Clear()
             currentPreviewIndex = 0
 
-            If String.IsNullOrWhiteSpace(lotNo) AndAlso String.IsNullOrWhiteSpace(itemCode) Then Return
+            If String.IsNullOrWhiteSpace(lotNo) AndAlso String.IsNullOrWhiteSpace(itemCode) Then
+                ShowCurrentPreviewPhoto()
+                Return
+            End If
 
             lotNo = If(lotNo, "").Trim().ToLower()
             itemCode = If(itemCode, "").Trim().ToLower()
@@ -143,6 +146,11 @@ Partial Public Class frmInboundSub
                     End If
                     pbPanelPreview.SizeMode = PictureBoxSizeMode.Zoom
                 Catch ex As Exception
+                    pbPanelPreview.Image = Nothing
+                    pbPanelPreview.Tag = Nothing
+                    currentDisplayedBlobPath = ""
+                    currentDisplayedLocalPath = ""
+                    Debug.WriteLine("ShowCurrentPreviewPhoto Error: " & ex.Message)
                 End Try
             End If
 
@@ -152,6 +160,7 @@ Partial Public Class frmInboundSub
             If pbPanelPreview IsNot Nothing Then
                 pbPanelPreview.Image = Nothing
                 pbPanelPreview.ImageLocation = Nothing
+                pbPanelPreview.Tag = Nothing
             End If
             btnPreviewPrev.Enabled = False
             btnPreviewNext.Enabled = False
