@@ -63,6 +63,7 @@ Partial Public Class frmInboundSub
 
                                 End If
                             End Using
+                            Exit Sub
                         End If
                     End With
                 End Using
@@ -90,11 +91,11 @@ Partial Public Class frmInboundSub
                     cmd.Parameters.Add("@Memo", SqlDbType.NVarChar, 50).Value = txtMemo.Text
                     cmd.Parameters.Add("@Post_Date", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
                     cmd.Parameters.Add("@Recv_Date", SqlDbType.SmallDateTime).Value = DTPickerRDate.Value.ToString("yyyy-MM-dd HH:mm:ss")
-                    cmd.Parameters.Add("@Temperature", SqlDbType.NVarChar, 50).Value = EscapeQuote(cmbTemp.Text)
+                    cmd.Parameters.Add("@Temperature", SqlDbType.NVarChar, 50).Value = cmbTemp.Text
                     cmd.Parameters.Add("@Pallets", SqlDbType.Int).Value = I
                     cmd.Parameters.Add("@Status", SqlDbType.NVarChar, 50).Value = "In-Work"
                     cmd.Parameters.Add("@Enter_By", SqlDbType.NVarChar, 50).Value = Username
-                    cmd.Parameters.Add("@Comments", SqlDbType.NVarChar, 500).Value = EscapeQuote(RtxtInComment.Text)
+                    cmd.Parameters.Add("@Comments", SqlDbType.NVarChar, 500).Value = RtxtInComment.Text
                     cmd.Parameters.Add("@Timestamp", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
                     cmd.Parameters.Add("@Last_Modby", SqlDbType.NVarChar, 50).Value = Username
                     cmd.Parameters.Add("@Last_Mod", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
@@ -475,7 +476,7 @@ Partial Public Class frmInboundSub
     Private Sub DGVChkList_SelectionChanged(sender As Object, e As EventArgs) Handles DGVChkList.SelectionChanged
         Try
             ' Get current lot and item number
-            Dim currentLot As String = If(DGVChkList.CurrentRow Is Nothing OrElse DGVChkList.CurrentRow.Cells(1).Value Is DBNull.Value, "", DGVChkList.CurrentRow.Cells(1).Value.ToString())
+            Dim currentLot As String = If(DGVChkList.CurrentRow Is Nothing OrElse DGVChkList.CurrentRow.Cells(1).Value Is Nothing OrElse DGVChkList.CurrentRow.Cells(1).Value Is DBNull.Value, "", DGVChkList.CurrentRow.Cells(1).Value.ToString())
 
             ' This trace is written before the isPreviewing check, so skipped calls are still
             ' logged.

@@ -46,12 +46,28 @@ Public Class InboundTests
     <Fact>
     Public Sub SavedReceipt_IsReserved_ThenClaimedThroughUpdateInboundStatus()
         Dim f = NewReceipt("INB2")
+        Dim pro = CInt(f.txtInboudNo.Text)
+        S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Pallets) VALUES ('L21', '00', 'X2', 1, @p0, 1)", pro)
         f.btnSave.PerformClick()
         Assert.Equal("Reserved", f.lblStatus.Text)
         Assert.Equal("Edit", f.btnSave.Text)
+        Dim b = Open(pro)
         f.btnSave.PerformClick()
         Assert.Equal("In-Work", f.lblStatus.Text)
-        Assert.Equal("In-Work", S.Scalar("SELECT Status FROM Inbound WHERE Pronumber = @p0", CInt(f.txtInboudNo.Text)))
+        Assert.Equal("In-Work", S.Scalar("SELECT Status FROM Inbound WHERE Pronumber = @p0", pro))
+        ' A claim refused while another user works on the receipt writes none of its pallet lines.
+        S.Scalar("UPDATE Inventory SET IsCrossD = 1 WHERE Receive_ID = @p0", pro)
+        Dim me1 = Username
+        Try
+            Username = "userB"
+            Using w As New DialogWatch()
+                b.btnSave.PerformClick()
+                Assert.Single(w.Messages)
+            End Using
+        Finally
+            Username = me1
+        End Try
+        Assert.True(CBool(S.Scalar("SELECT IsCrossD FROM Inventory WHERE Receive_ID = @p0", pro)))
     End Sub
 
     <Fact>
