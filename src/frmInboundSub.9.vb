@@ -26,8 +26,23 @@ Partial Public Class frmInboundSub
         xlAx.DisplayAlerts = False
 
 
-        Dim xlWb As Object = xlAx.Workbooks.Open(savePath)
-        Dim xlWs As Object = xlWb.Sheets(1)
+        Dim xlWb As Object = Nothing
+        Dim xlWs As Object = Nothing
+        Try
+            xlWb = xlAx.Workbooks.Open(savePath)
+            xlWs = xlWb.Sheets(1)
+        Catch ex As Exception
+            MsgBox("Failed to open Excel workbook: " & ex.Message)
+            If xlWb IsNot Nothing Then
+                xlWb.Close(False)
+                If System.Runtime.InteropServices.Marshal.IsComObject(xlWb) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWb)
+                xlWb = Nothing
+            End If
+            xlAx.Quit()
+            If System.Runtime.InteropServices.Marshal.IsComObject(xlAx) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlAx)
+            xlAx = Nothing
+            Exit Sub
+        End Try
 
         Try
             Dim itemDict As New Dictionary(Of String, Object())
@@ -291,6 +306,7 @@ Partial Public Class frmInboundSub
             xlWb.Save()
         Catch ex As Exception
             MsgBox("Error formatting Excel output: " & ex.Message)
+            Exit Sub
         Finally
             ' The workbook was already saved, so closing without saving discards nothing written.
             xlWb.Close(False)
