@@ -373,6 +373,7 @@ Partial Public Class frmInvoiceNew
         subForm.Controls.Add(dgvSummary)
         subForm.Controls.Add(totalLabel)
         subForm.ShowDialog()
+        subForm.Dispose()
     End Sub
 
     Private Sub btnLoadInvoiceList_Click(sender As Object, e As EventArgs) Handles btnLoadInvoiceList.Click
@@ -419,6 +420,7 @@ Partial Public Class frmInvoiceNew
         AddHandler btnExportAll.Click, AddressOf BatchExportAction
 
         subForm.ShowDialog()
+        subForm.Dispose()
     End Sub
 
     Private Sub SetInvoiceHeaderUI(header As DatabaseManager.InvoiceHeader)
