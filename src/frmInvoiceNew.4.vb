@@ -293,8 +293,11 @@ Partial Public Class frmInvoiceNew
                     currentFeeDetails.Remove(k)
                 Next
                 RefreshGridAndSummary()
+            Else
+                MsgBox("Invoice " & finalInvoiceNo & " could not be saved.", MsgBoxStyle.Critical)
+                Exit Sub
             End If
-            ' The print step runs whether or not SaveInvoice returned True.
+            ' The print step runs only after SaveInvoice returned True.
             btnPrintHtml_Click(sender, e)
         Catch ex As Exception
             MsgBox("Error saving: " & ex.Message, MsgBoxStyle.Critical)
@@ -306,8 +309,9 @@ Partial Public Class frmInvoiceNew
             Dim customerName As String = cmbCustomer.Text ' Get name displayed in dropdown
 
             ' Open Settings Form
-            Dim frm As New frmInvoiceSettings(customerCode, customerName)
-            frm.ShowDialog()
+            Using frm As New frmInvoiceSettings(customerCode, customerName)
+                frm.ShowDialog()
+            End Using
         Else
             MsgBox("Please select a customer first.", MsgBoxStyle.Exclamation)
         End If
@@ -381,7 +385,11 @@ Partial Public Class frmInvoiceNew
                     AddHandler chkReady.CheckedChanged, AddressOf chkReady_CheckedChanged
                 Catch
                 End Try
-            Catch
+            Catch ex As Exception
+                RemoveHandler chkReady.CheckedChanged, AddressOf chkReady_CheckedChanged
+                chkReady.Checked = False
+                AddHandler chkReady.CheckedChanged, AddressOf chkReady_CheckedChanged
+                MsgBox("Error loading InvoiceReady status: " & ex.Message)
             End Try
 
 
