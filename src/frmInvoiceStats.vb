@@ -378,7 +378,7 @@ Public Class frmInvoiceStats
                             While reader.Read()
                                 ' Text fields are wrapped in double quotes so commas inside them
                                 ' stay in one column. Dates and amounts are written bare.
-                                writer.WriteLine($"""{reader("InvoiceNumber")}"",""{reader("CustomerID")}"",""{reader("CustomerName")}"",{reader("PeriodStart")},{reader("PeriodEnd")},{reader("TotalAmount"):F2},{reader("IssueDate")},""{reader("Status")}""")
+                                writer.WriteLine($"""{CsvText(reader("InvoiceNumber"))}"",""{CsvText(reader("CustomerID"))}"",""{CsvText(reader("CustomerName"))}"",{reader("PeriodStart")},{reader("PeriodEnd")},{reader("TotalAmount"):F2},{reader("IssueDate")},""{CsvText(reader("Status"))}""")
                             End While
                         End Using
                     End Using
@@ -390,6 +390,13 @@ Public Class frmInvoiceStats
             MessageBox.Show("Export error: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Returns the value as text with each double quote doubled, for use inside a quoted CSV field.
+    ''' </summary>
+    Private Function CsvText(value As Object) As String
+        Return Convert.ToString(value).Replace("""", """""")
+    End Function
 
     Private Sub chkSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles chkSelectAll.CheckedChanged
         ' Rows only appear through LoadCustomerDetail or btnSearch_Click, and both add chkSelect
