@@ -144,12 +144,12 @@ Public Class frmInvoicing
 
         '------------------------------INBOUND-----------------------------------------
         'Update inbound quantity into extracting inventory. 7/16/2019
-        cmd.CommandTimeout = 60
         ' RECV_QTY is pallets received after the period end. The bound is end date plus one day,
         ' and the test is a strict greater-than.
         strSQL = "UPDATE Settle_Inven SET RECV_QTY = ISNULL((SELECT SUM(B.Pallets) FROM Inbound A "
         strSQL &= " LEFT JOIN Inventory B ON B.Receive_ID = A.Pronumber WHERE A.OWNER = Settle_Inven.OWNER and A.Recv_date > @AfterDate),0)"
         cmd = New SqlClient.SqlCommand(strSQL, CONN)
+        cmd.CommandTimeout = 60
         cmd.Parameters.AddWithValue("@AfterDate", DTPicker2.Value.Date.AddDays(1))
         cmd.ExecuteNonQuery()
 
@@ -260,7 +260,7 @@ Public Class frmInvoicing
         Dim combo As ComboBox
         combo = sender
         Dim itemSelect As Object = combo.SelectedValue
-        lblCustomer.Text = itemSelect.ToString ' (You will get the predefined Value)
+        lblCustomer.Text = Convert.ToString(itemSelect) ' (You will get the predefined Value)
 
     End Sub
 
