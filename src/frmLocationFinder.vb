@@ -108,6 +108,7 @@ Public Class frmLocationFinder
     Private Sub btnFindLocation_Click(sender As Object, e As EventArgs) Handles btnFindLocation.Click
         dgvResult.Rows.Clear()
         ' One connection is opened and shared by every row's queries.
+        Try
         DBopen(False)
 
         For Each row As DataGridViewRow In dgvInput.Rows
@@ -203,8 +204,12 @@ Public Class frmLocationFinder
             End If
         Next
 
-        DBClose()
         MsgBox("Search Complete!")
+        Catch ex As Exception
+            MsgBox("Search Error: " & ex.Message)
+        Finally
+            DBClose()
+        End Try
     End Sub
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
