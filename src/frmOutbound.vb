@@ -18,7 +18,7 @@ Partial Public Class frmOutbound
 
             Dim result As String = CStr(Await apiClient.GetOrderCountAsync())
             Dim count As Integer = -1
-            Integer.TryParse(result, count)
+            If Not Integer.TryParse(result, count) Then count = -1
 
             ' Exactly -1 is shown as an API error and clears the highlight.
             If count = -1 Then
