@@ -151,6 +151,8 @@ Partial Public Class frmOutboundSub
             End Using
 
         Catch ex As Exception
+            MsgBox("Unable to read case pick settings: " & ex.Message, MsgBoxStyle.Exclamation, "Case Pick Validation")
+            Return Val(txtCasePick.Text)
         End Try
 
         ' ✅ Proceed to calculation
