@@ -29,7 +29,7 @@ Partial Public Class frmOutboundSub
 
             ' Val reads only the leading number, and empty text counts as 0. The quantity may not
             ' exceed what the stock line shows as available.
-            If Val(txtCQty.Text) <= Val(lblCQty.Text) Then
+            If Val(txtCQty.Text) > 0 AndAlso Val(txtCQty.Text) <= Val(lblCQty.Text) Then
 
                 DBopen(False)
                 strSQL = "INSERT INTO Ship_Item (Pronumber, Inventory_ID, Owner, QTY_ORDER, QTY, Item_Code, Lot_Num, Lot_Ext, Pallets, Enter_By, TimeStamp, Last_ModBy, Last_Mod)"
