@@ -3,6 +3,9 @@ Imports System.Threading
 Partial Public Class frmOutboundSub
     Inherits System.Windows.Forms.Form
 
+    Private _customerSearchBox As TextBox
+    Private _boldOutlierFont As Font
+
     Private Function PopulateDataGridView() As DataTable
         ' Results are capped at 200 customers ordered by name; a NULL @CName matches every
         ' name.
@@ -21,7 +24,7 @@ Partial Public Class frmOutboundSub
         End Select
         strSQL += " ORDER BY CName "
         Using cmd As New SqlClient.SqlCommand(strSQL, CONN)
-            cmd.Parameters.AddWithValue("@CName", If(String.IsNullOrEmpty(Me.Name), DBNull.Value, CName))
+            cmd.Parameters.AddWithValue("@CName", If(String.IsNullOrEmpty(CName), DBNull.Value, CName))
             Using adapter As New SqlClient.SqlDataAdapter(cmd)
                 Dim table As New DataTable()
                 adapter.Fill(table)
@@ -31,6 +34,7 @@ Partial Public Class frmOutboundSub
     End Function
 
     Private Sub dataGridView4_Paint(ByVal sender As Object, e As PaintEventArgs) Handles DataGridView4.Paint
+        If _customerSearchBox IsNot Nothing Then Return
         Dim ColmnNumber As Integer = 0
         ' Row index -1 returns the header cell, so the box sits on the header, 200 px right of
         ' column 0's left edge.
@@ -40,6 +44,7 @@ Partial Public Class frmOutboundSub
         MyTextBox.Width = 200
 
         AddHandler MyTextBox.TextChanged, AddressOf TextBox_Changed
+        _customerSearchBox = MyTextBox
         Me.DataGridView4.Controls.Add(MyTextBox)
         DataGridView4.Columns(0).Width = 400
     End Sub
@@ -48,6 +53,8 @@ Partial Public Class frmOutboundSub
         CName = TryCast(sender, TextBox).Text
         ' Every keystroke re-runs the customer query and rebinds the grid.
         DataGridView4.DataSource = PopulateDataGridView()
+        ' The rebound grid's first column gets back the width that the search box was placed for.
+        DataGridView4.Columns(0).Width = 400
         DataGridView4.ReadOnly = True
     End Sub
 
@@ -65,7 +72,8 @@ Partial Public Class frmOutboundSub
 
         ' 2. Qty-outlier: bold entire row
         If _qtyOutlierRows.Contains(e.RowIndex) Then
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+            If _boldOutlierFont Is Nothing Then _boldOutlierFont = New Font(e.CellStyle.Font, FontStyle.Bold)
+            e.CellStyle.Font = _boldOutlierFont
         End If
 
         ' 3. Location cell (column index 6): color by site
@@ -169,6 +177,7 @@ Partial Public Class frmOutboundSub
             frmOutboundSub_Load(sender, e)
             CheckStatus()
         Catch ex As Exception
+            MsgBox("PROBLEM LOADING NEXT OUTBOUND - " & ex.Message, vbOKOnly)
         End Try
     End Sub
 
@@ -193,6 +202,7 @@ Partial Public Class frmOutboundSub
             frmOutboundSub_Load(sender, e)
             CheckStatus()
         Catch ex As Exception
+            MsgBox("PROBLEM LOADING PREVIOUS OUTBOUND - " & ex.Message, vbOKOnly)
         End Try
     End Sub
 

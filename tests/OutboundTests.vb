@@ -82,6 +82,12 @@ Public Class OutboundTests
             Assert.Equal({"PAY15"}, ours(f.cmbPayor))
             Assert.Equal({"CAR15"}, ours(f.cmbCarrier))
             Assert.Equal({"FRZ-15"}, ours(f.cmbTemp))
+            ' The owner search grid gets one search box however often it paints.
+            f.btnOwnerS.PerformClick()
+            For i = 1 To 20 : f.DataGridView4.Refresh() : Application.DoEvents() : Next
+            Dim box = Assert.Single(f.DataGridView4.Controls.OfType(Of TextBox)())
+            box.Text = "OWN15"
+            Assert.Equal({"OWN15"}, f.DataGridView4.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value.ToString()))
         End Using
     End Sub
 
