@@ -183,8 +183,9 @@ Partial Public Class frmOutboundSub
             RefreshAttachments()
 
         Catch ex As Exception
-            ' Errors stop here and only reach debug output; the caller's Catch never sees them.
+            ' Errors stop here, going to debug output and a message to the user; the caller's Catch never sees them.
             Debug.WriteLine("LoadRecord Error: " & ex.Message)
+            MsgBox("Error loading data: " & ex.Message)
         End Try
     End Function
 
