@@ -345,13 +345,14 @@ Public Class frmPallet_Trans
                     User_Log("INS PT: " & Me.cmbOwner.Text & " / " & vDesc)
                 Else
                     ' Update existing record
-                    strSQL = "UPDATE Pallet_Trans SET Owner = @Owner, PoNumber = @PoNumber, Description = @Description, "
+                    strSQL = "UPDATE Pallet_Trans SET Owner = @Owner, PoNumber = ISNULL(PoNumber, @PoNumber), Description = @Description, "
                     strSQL &= "Regular = @Regular, Chep = @Chep, Note = @Note, TDate = @TDate, "
                     strSQL &= "Username = @Username, Station = @Station, Trans_Time = @Trans_Time "
                     strSQL &= "WHERE ID = @ID"
                     cmd = New SqlCommand(strSQL, CONN)
                     cmd.Parameters.Add("@Owner", SqlDbType.NVarChar, 50).Value = Me.cmbOwner.Text
-                    ' An update always writes an empty PoNumber and never changes Inbound_No.
+                    ' An update keeps the stored PoNumber, writing an empty one only where it is NULL,
+                    ' and never changes Inbound_No.
                     cmd.Parameters.Add("@PoNumber", SqlDbType.NVarChar, 50).Value = ""  ' No PO for manual
                     cmd.Parameters.Add("@Description", SqlDbType.NVarChar, 50).Value = Me.txtDescription.Text
                     cmd.Parameters.Add("@Regular", SqlDbType.Int).Value = Val(Me.txtnofRPallet.Text)

@@ -287,8 +287,13 @@ Public Class WarehouseTests
             RightClick(f.DataGridView1, 1)
             RightClick(f.DataGridView1, 0)
             Assert.Equal("Total REGULAR Pallets - [ 5 ] CHEP Pallets - [ 0 ]", f.lblPCount.Text)
+            ' Editing the invoice entry keeps its invoice number.
+            Raise(f.DataGridView1, "CellMouseDown", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+            f.txtnofRPallet.Text = "6"
+            f.btnSave.PerformClick()
         End Using
         Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM Pallet_Trans WHERE ID = @p0", manual)))
+        Assert.Equal("INV-9", db.Scalar("SELECT PONumber FROM Pallet_Trans WHERE Owner = 'WHDL' AND Regular = 6"))
     End Sub
 
     <Fact>
