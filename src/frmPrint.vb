@@ -14,13 +14,14 @@ Public Class frmPrint
     Dim myReport As New ReportDocument
     Dim pdffileattach As String
     Dim IsEmail As Boolean = False
+    Dim pdfExportFailed As Boolean = False
     Dim cmd As SqlCommand
     Dim EmailNotice As String = "<hr> <b> CONFIDENTIALITY NOTICE: </b>" & vbCrLf & "This message and any attachments are solely for the use of the individual or entity to which this message is addressed and contains information that is confidential. If the reader of this message is not the intended recipient, you are hereby notified that any review, re-transmission, disclosure, copying, distribution or the taking of any action in reliance on the contents of this communication by persons or entities other than the intended recipient is strictly prohibited. If you have received this message in error, please contact the sender and delete the material from any computer."
 
     Private Sub frmPrint_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' EmailCustomer preselects the owner when the form opens, so it is cleared on close.
         EmailCustomer = ""
-        myReport.Clone()
+        myReport.Close()
         myReport.Dispose()
     End Sub
 
@@ -127,6 +128,7 @@ Public Class frmPrint
     End Sub
 
     Public Sub ExportToPDF(filePath As String)
+        pdfExportFailed = False
         Try
             Dim diskOpts As New CrystalDecisions.Shared.DiskFileDestinationOptions()
             Dim exportOpts As CrystalDecisions.Shared.ExportOptions
@@ -146,6 +148,7 @@ Public Class frmPrint
 
         Catch ex As System.IO.IOException
             ' Handle file locked by another process (e.g., PDF open in viewer)
+            pdfExportFailed = True
             MsgBox("The PDF file is currently open or being used by another process." & vbCrLf &
                    "Please close the file and try again.", vbExclamation, "File In Use")
 
@@ -169,6 +172,7 @@ Public Class frmPrint
             If SFD.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
                 ExportToPDF(SFD.FileName)
+                If pdfExportFailed Then Return
                 ' When Export is called for e-mail, the saved path becomes the attachment and the
                 ' flag is reset. If the dialog is cancelled, IsEmail stays True and pdffileattach
                 ' keeps its earlier value.
@@ -212,9 +216,14 @@ Public Class frmPrint
         lblstatus.Text = "EXPORTING PDF....."
         Application.DoEvents()
         IsEmail = True
-        ' Export runs outside this Try and handles its own errors, so sending goes ahead even when
-        ' the export did not produce a file.
+        ' Export runs outside this Try and handles its own errors; sending stops when the export
+        ' did not produce a file.
         Export()
+        If IsEmail Then
+            IsEmail = False
+            lblstatus.Text = ""
+            Return
+        End If
         Try
             Dim eMessage As New MimeMessage()
             eMessage.From.Add(New MailboxAddress("BRARILIN ORDERDESK", "order@company.example"))
@@ -306,7 +315,7 @@ Public Class frmPrint
     End Sub
 
     Private Sub cmbOwner_Leave(sender As Object, e As EventArgs) Handles cmbOwner.Leave
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim strValue As String
 
         Try
@@ -345,6 +354,8 @@ Public Class frmPrint
             End If
         Catch ex As Exception
             ErrorLog("frmPrint_cmbOwner_Leave", ex.ToString)
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
+            CONN.Close()
             MsgBox("Error loading customer info: " & ex.Message)
 
         End Try
