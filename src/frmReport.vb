@@ -91,6 +91,15 @@ Public Class frmReport
         Next table
     End Sub
 
+    Private Sub frmReport_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Dim doc As ReportDocument = TryCast(CrystalReportViewer1.ReportSource, ReportDocument)
+        If doc IsNot Nothing Then
+            CrystalReportViewer1.ReportSource = Nothing
+            doc.Close()
+            doc.Dispose()
+        End If
+    End Sub
+
     Private Sub frmReport_Shown(sender As Object, e As EventArgs) Handles Me.Shown
     End Sub
 End Class
