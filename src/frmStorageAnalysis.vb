@@ -2,6 +2,7 @@ Imports System.IO
 
 Public Class frmStorageAnalysis
     Private _analysisData As List(Of AzureBlobHelper.StorageItemAnalysis)
+    Private _boldFont As Font
 
     Private Async Sub frmStorageAnalysis_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Await RunAnalysis()
@@ -48,8 +49,8 @@ Public Class frmStorageAnalysis
 
             If item.IsFolder Then
                 ' Use Bold font for folders
-                Dim f As New Font(Me.lvAnalysis.Font, FontStyle.Bold)
-                lvi.Font = f
+                If _boldFont Is Nothing Then _boldFont = New Font(Me.lvAnalysis.Font, FontStyle.Bold)
+                lvi.Font = _boldFont
                 lvi.SubItems.Add(Helper.FormatBytes(item.TotalBytes)) ' Total Size
                 lvi.SubItems.Add(item.FileCount.ToString() & " items") ' File Count
 
@@ -72,8 +73,8 @@ Public Class frmStorageAnalysis
     Private Async Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         If Me.lvAnalysis.SelectedItems.Count = 0 Then Return
 
-        ' This count includes folder rows, but only files are deleted below.
-        Dim count = Me.lvAnalysis.SelectedItems.Count
+        ' Only file rows are counted, since only files are deleted below.
+        Dim count = Me.lvAnalysis.SelectedItems.Cast(Of ListViewItem)().Count(Function(l) Not CType(l.Tag, AzureBlobHelper.StorageItemAnalysis).IsFolder)
         If MsgBox($"Are you sure you want to delete {count} selected file(s) from Azure?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Return
 
         Try
@@ -116,7 +117,7 @@ Public Class frmStorageAnalysis
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim i As Integer = 0
-            Dim total As Integer = Me.lvAnalysis.SelectedItems.Count
+            Dim total As Integer = Me.lvAnalysis.SelectedItems.Cast(Of ListViewItem)().Count(Function(l) Not CType(l.Tag, AzureBlobHelper.StorageItemAnalysis).IsFolder)
 
             For Each lvi As ListViewItem In Me.lvAnalysis.SelectedItems
                 Dim item = CType(lvi.Tag, AzureBlobHelper.StorageItemAnalysis)
@@ -128,7 +129,7 @@ Public Class frmStorageAnalysis
                 Await CompressAzureImageAsync(item.Path, pct)
 
                 ' Only files are counted. With 3 rows selected and one of them a folder, the
-                ' status shows 1/3 and 2/3, then reports 2 images processed.
+                ' status shows 1/2 and 2/2, then reports 2 images processed.
                 i += 1
             Next
 
@@ -160,12 +161,13 @@ Public Class frmStorageAnalysis
             Using img As Image = Image.FromFile(tempFile)
                 Dim jgpEncoder As System.Drawing.Imaging.ImageCodecInfo = GetEncoder(Imaging.ImageFormat.Jpeg)
                 Dim qualityEncoder As Imaging.Encoder = Imaging.Encoder.Quality
-                Dim encoderParams As Imaging.EncoderParameters = New Imaging.EncoderParameters(1)
-                ' pct is the JPEG quality level (for example 50), not a target size. The quality
-                ' parameter is passed as a Long.
-                Dim qualityParam As Imaging.EncoderParameter = New Imaging.EncoderParameter(qualityEncoder, CLng(pct))
-                encoderParams.Param(0) = qualityParam
-                img.Save(compFile, jgpEncoder, encoderParams)
+                Using encoderParams As Imaging.EncoderParameters = New Imaging.EncoderParameters(1)
+                    ' pct is the JPEG quality level (for example 50), not a target size. The quality
+                    ' parameter is passed as a Long.
+                    Dim qualityParam As Imaging.EncoderParameter = New Imaging.EncoderParameter(qualityEncoder, CLng(pct))
+                    encoderParams.Param(0) = qualityParam
+                    img.Save(compFile, jgpEncoder, encoderParams)
+                End Using
             End Using
 
             ' 3. Upload, overwriting in place
