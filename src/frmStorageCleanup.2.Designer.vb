@@ -201,7 +201,7 @@ Partial Class frmStorageCleanup
         '
         'pgBar
         '
-        Me.pgBar.Location = New System.Drawing.Point(204, -28)
+        Me.pgBar.Location = New System.Drawing.Point(204, 25)
         Me.pgBar.Name = "pgBar"
         Me.pgBar.Size = New System.Drawing.Size(246, 17)
         Me.pgBar.TabIndex = 6
