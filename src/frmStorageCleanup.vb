@@ -202,8 +202,9 @@ Public Class frmStorageCleanup
         Dim failedResponse As String = "False"
         Dim backupFolder As String = ""
 
+        Try
         If chkBackup.Checked Then
-            backupFolder = "C:\Backups".Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            backupFolder = System.IO.Path.Combine("C:\Backups", $"Delete_{DateTime.Now:yyyyMMdd_HHmmss}").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
 
             System.IO.Directory.CreateDirectory(backupFolder)
 
@@ -216,9 +217,10 @@ Public Class frmStorageCleanup
                                                                                  Me.lblStatus.Text = $"Backing up {counter} of {selectedItems.Count} - {item.Name} "
                                                                                  Me.pgBar.Value = counter
                                                                              End Sub)
-                                                                   ' Backups go flat into the backup folder by Name, so
-                                                                   ' items that share a Name share one local path.
+                                                                   ' Each delete run has its own subfolder. An item whose Name
+                                                                   ' is already taken there gets its count as a prefix.
                                                                    Dim localPath = System.IO.Path.Combine(backupFolder, item.Name)
+                                                                   If System.IO.File.Exists(localPath) Then localPath = System.IO.Path.Combine(backupFolder, $"{counter}_{item.Name}")
                                                                    Dim ok = Await AzureBlobHelper.DownloadFileAsync(item.CloudFile, localPath)
                                                                    If Not ok Then
                                                                        Return $"Backup failed for {item.Name}. Deletion aborted."
@@ -259,6 +261,9 @@ Public Class frmStorageCleanup
                                                   Return $"Delete complete"
                                               End Function)
         End If
+        Catch ex As Exception
+            failedResponse = $"Delete failed: {ex.Message}"
+        End Try
 
         pgBar.Value = 0
         pgBar.Visible = False

@@ -59,6 +59,7 @@ Public Class CloudTests
     <Fact>
     Public Sub StorageCleanup_FindsOlderFiles_AndDeletesTickedWithBackup()
         Upload("C3/old.txt", "old")
+        Upload("C4/old.txt", "old too")
         Using f As New frmStorageCleanup(), yes = Answer()
             f.Show()
             f.dtpCutoff.Value = Now.AddDays(-1)
@@ -68,15 +69,18 @@ Public Class CloudTests
             f.dtpCutoff.Value = Now.AddDays(2)
             f.btnSearch.PerformClick()
             WaitFor(Function() f.lblStatus.Text = "Ready" AndAlso f.lvFiles.Items.Count > 0)
-            Dim item = f.lvFiles.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(1).Text = "C3/old.txt")
-            item.Checked = True
+            ' Two ticked files of one name: each keeps its own backup.
+            For Each item In f.lvFiles.Items.Cast(Of ListViewItem)().Where(Function(i) i.SubItems(1).Text.EndsWith("/old.txt"))
+                item.Checked = True
+            Next
             f.chkBackup.Checked = True
             f.btnDelete.PerformClick()
             WaitFor(Function() f.lblStatus.Text.StartsWith("Ready") AndAlso f.btnSearch.Enabled AndAlso
-                        Not Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
+                        Not Sync(Function() AzureBlobHelper.BlobExistsAsync("C4/old.txt")))
         End Using
         Assert.False(Sync(Function() AzureBlobHelper.BlobExistsAsync("C3/old.txt")))
-        Assert.Equal("old", File.ReadAllText("C:/Backups/old.txt"))
+        Dim backup = Directory.GetDirectories("C:/Backups", "Delete_*").Max()
+        Assert.Equal({"old", "old too"}, Directory.GetFiles(backup).Select(Function(b) File.ReadAllText(b)).OrderBy(Function(t) t))
     End Sub
 
     <Fact>
