@@ -149,8 +149,8 @@ Public Class ApiClient
 
 
     ''' <summary>
-    ''' Returns the order count, or -1 when the request throws or the server answers with an error
-    ''' status.
+    ''' Returns the order count, or -1 when the request throws, the server answers with an error
+    ''' status or the body is not a number.
     ''' </summary>
     Public Shared Async Function GetOrderCountAsync() As Task(Of Integer)
         Try
@@ -162,13 +162,12 @@ Public Class ApiClient
 
                     ' 서버에서 받은 값을 숫자로 직접 처리
                     Dim parsedCount As Integer = -1
-                    ' On failure TryParse sets parsedCount to 0, so a body that is not a bare
-                    ' integer, such as a quoted "5", returns 0, while surrounding whitespace still
-                    ' parses. -1 comes only from an error status or an exception.
+                    ' A body that is not a bare integer, such as a quoted "5", returns -1 like an
+                    ' error status, while surrounding whitespace still parses.
                     Dim parseSuccess = Integer.TryParse(rawJson, parsedCount)
                     Debug.WriteLine($"TryParse Success: {parseSuccess.ToString()}, Parsed Count: {parsedCount.ToString()}")
 
-                    Return parsedCount
+                    Return If(parseSuccess, parsedCount, -1)
                 Else
                     Dim errorContent = Await response.Content.ReadAsStringAsync()
                     Debug.WriteLine($"API Error ({response.StatusCode}): {errorContent}")
