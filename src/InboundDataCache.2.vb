@@ -28,7 +28,7 @@ Partial Public Module InboundDataCache
         If IsCacheLoaded Then Return
 
         ' Start prefetch if not already running
-        If _loadingTask Is Nothing Then
+        If _loadingTask Is Nothing OrElse _loadingTask.IsCompleted Then
             StartPrefetch()
         End If
 
@@ -52,8 +52,9 @@ Partial Public Module InboundDataCache
     ''' Prefetches inbound data in the background without blocking the UI thread.
     ''' </summary>
     Public Sub StartPrefetch()
-        ' At most one load runs at a time; later calls while it is running start nothing new.
-        If IsCacheLoaded OrElse _loadingTask IsNot Nothing Then Return
+        ' At most one load runs at a time; later calls while it is running start nothing new, and
+        ' a load that failed is started again.
+        If IsCacheLoaded OrElse (_loadingTask IsNot Nothing AndAlso Not _loadingTask.IsCompleted) Then Return
         _loadingTask = LoadCachesAsync()
     End Sub
 
