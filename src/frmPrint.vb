@@ -251,7 +251,7 @@ Public Class frmPrint
                     Dim strTmp As String = ""
                     Dim strLen As Integer
 
-                    strTmp += str.Insert(0, "<p>")
+                    strTmp += System.Net.WebUtility.HtmlEncode(str).Insert(0, "<p>")
                     strLen = strTmp.Length
                     strTmp = strTmp.Insert(strLen, "</p>")
                     strGetMsg = strGetMsg + strTmp
