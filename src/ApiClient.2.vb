@@ -93,13 +93,12 @@ Public Class ApiClient
     End Function
 
     ' OnOrder 주문건 신규 입고 API 호출
-    Public Shared Async Function ImportOnOrderAsync(orderIds As List(Of Integer), xmpcs As String) As Task(Of Boolean)
-        ' xmpcs is sent as username. True only on a success status, False on an error status or
-        ' exception.
+    Public Shared Async Function ImportOnOrderAsync(orderIds As List(Of Integer), username As String) As Task(Of Boolean)
+        ' True only on a success status, False on an error status or exception.
         Try
             Dim requestObject = New With {
                 .orderIds = orderIds,
-                .username = xmpcs
+                .username = username
             }
             Dim json As String = JsonConvert.SerializeObject(requestObject)
 
