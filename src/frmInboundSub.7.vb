@@ -179,31 +179,31 @@ Partial Public Class frmInboundSub
     Private Async Sub btnTestExcelView_Click(sender As Object, e As EventArgs) Handles btnTestExcelView.Click
         Dim strSQL As String
         Dim ErrMessage As String
-        Dim xlsss As String
+        Dim attachName As String
 
         If rownumber > -1 Then
-            xlsss = ""
+            attachName = ""
             ' The value is concatenated into the SQL text, so quotes in it are escaped first.
             strSQL = "SELECT Attach FROM Attachments WHERE PID = '" & EscapeQuote(Convert.ToString(DataGridView1.Rows(rownumber).Cells(17).Value)) & "' AND PType = 'IN'"
             Dim operation As New AzureCall()
-            Dim res As String = Await operation.GetSasUriAsync(0, 1, 0, "", ErrMessage, xlsss, strSQL)
+            Dim res As String = Await operation.GetSasUriAsync(0, 1, 0, "", ErrMessage, attachName, strSQL)
             cmd = New SqlCommand(strSQL, CONN_A)
-            xlsss = cmd.ExecuteScalar()
+            attachName = cmd.ExecuteScalar()
 
-            If xlsss IsNot Nothing Then
+            If attachName IsNot Nothing Then
 
                 If Not Directory.Exists("c:\TelroTro\Temp") Then Directory.CreateDirectory("c:\TelroTro\Temp")
                 ' The stored name's extension is removed because ".pdf" is appended when the file
                 ' is opened below.
-                xlsss = xlsss.Replace(".jpg", "")
-                xlsss = xlsss.Replace(".xlsx", "")
+                attachName = attachName.Replace(".jpg", "")
+                attachName = attachName.Replace(".xlsx", "")
 
                 If Not Directory.Exists("c:\TelroTro\Temp") Then Directory.CreateDirectory("c:\TelroTro\Temp")
-                xlsss = xlsss.Replace(".jpg", "")
-                xlsss = xlsss.Replace(".pdf", "")
+                attachName = attachName.Replace(".jpg", "")
+                attachName = attachName.Replace(".pdf", "")
 
                 Dim ErrorMessage As String = ""
-                Dim FileName As String = "c:\TelroTro\Temp\" & xlsss
+                Dim FileName As String = "c:\TelroTro\Temp\" & attachName
                 strSQL = "SELECT Data FROM Attachments WHERE PID = '" & EscapeQuote(Convert.ToString(DataGridView1.Rows(rownumber).Cells(17).Value)) & "' AND PType = 'IN'"
                 Dim operation1 As New AzureCall()
                 Await operation1.DownloadBlobAsync(strSQL, FileName, ErrorMessage, 1, 0)
