@@ -57,7 +57,6 @@ Public Module OutboundDataCache
         Await Task.WhenAll(tskCusDt, tskOwners, tskConsign, tskPayor, tskCarrier)
 
         ' Assign results to static public properties
-        dtTemp = dtTemp  ' already set
         ' Every task has completed here, so Result does not block.
         dtOwner = tskOwners.Result
         dtConsign = FilterCustomerData(tskConsign.Result, "C")
