@@ -165,16 +165,9 @@ Public Class frmEmail
     Private Sub RemoveSelectedAttachment()
         If lstAttachments.SelectedIndex = -1 Then Return
 
-        Dim selectedIndex As Integer = lstAttachments.SelectedIndex
-        lstAttachments.Items.RemoveAt(selectedIndex)
-
-        ' Matches by list position, which follows the order of the stored paths.
-        For i As Integer = _attachmentPaths.Count - 1 To 0 Step -1
-            If i = selectedIndex Then
-                _attachmentPaths.RemoveAt(i)
-                Exit For
-            End If
-        Next
+        ' The list shows the stored paths in their order, so one position removes both.
+        _attachmentPaths.RemoveAt(lstAttachments.SelectedIndex)
+        lstAttachments.Items.RemoveAt(lstAttachments.SelectedIndex)
     End Sub
 
 End Class
