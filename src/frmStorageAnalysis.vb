@@ -70,11 +70,16 @@ Public Class frmStorageAnalysis
     End Sub
 
 
+    ''' <summary>The selected rows that are files; folder rows are skipped by delete and compress.</summary>
+    Private Function SelectedFileCount() As Integer
+        Return Me.lvAnalysis.SelectedItems.Cast(Of ListViewItem)().Count(Function(l) Not CType(l.Tag, AzureBlobHelper.StorageItemAnalysis).IsFolder)
+    End Function
+
     Private Async Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
         If Me.lvAnalysis.SelectedItems.Count = 0 Then Return
 
         ' Only file rows are counted, since only files are deleted below.
-        Dim count = Me.lvAnalysis.SelectedItems.Cast(Of ListViewItem)().Count(Function(l) Not CType(l.Tag, AzureBlobHelper.StorageItemAnalysis).IsFolder)
+        Dim count = SelectedFileCount()
         If MsgBox($"Are you sure you want to delete {count} selected file(s) from Azure?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) <> MsgBoxResult.Yes Then Return
 
         Try
@@ -117,7 +122,7 @@ Public Class frmStorageAnalysis
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim i As Integer = 0
-            Dim total As Integer = Me.lvAnalysis.SelectedItems.Cast(Of ListViewItem)().Count(Function(l) Not CType(l.Tag, AzureBlobHelper.StorageItemAnalysis).IsFolder)
+            Dim total As Integer = SelectedFileCount()
 
             For Each lvi As ListViewItem In Me.lvAnalysis.SelectedItems
                 Dim item = CType(lvi.Tag, AzureBlobHelper.StorageItemAnalysis)
