@@ -98,7 +98,7 @@ Public Class frmAzureStorageManager
         For Each blob As CloudBlockBlob In files
             ' With an empty prefix at the root, the full blob name is shown. Otherwise the name is
             ' shown relative to the selected folder.
-            Dim item As New ListViewItem(If(String.IsNullOrEmpty(prefix) OrElse Not blob.Name.StartsWith(prefix, StringComparison.Ordinal), blob.Name, blob.Name.Substring(prefix.Length)))
+            Dim item As New ListViewItem(RelativeName(blob.Name, prefix))
 
             item.SubItems.Add(FormatSize(blob.Properties.Length))
 
@@ -111,6 +111,11 @@ Public Class frmAzureStorageManager
             lvFiles.Items.Add(item)
         Next
         tssStatus.Text = $"{lvFiles.Items.Count} items"
+    End Function
+
+    ''' <summary>The blob's name below the folder prefix, or the whole name when it does not start with it.</summary>
+    Private Shared Function RelativeName(blobName As String, prefix As String) As String
+        Return If(String.IsNullOrEmpty(prefix) OrElse Not blobName.StartsWith(prefix, StringComparison.Ordinal), blobName, blobName.Substring(prefix.Length))
     End Function
 
     Public Function FormatSize(bytes As Long) As String
@@ -228,7 +233,7 @@ Public Class frmAzureStorageManager
             ' Keeps the name relative to the current folder and appends it to the destination. For
             ' example, with current "Screenshots/", blob "Screenshots/a.png" and destination
             ' "Archive/", the result is "Archive/a.png".
-            Dim newName = destinationPrefix & If(String.IsNullOrEmpty(_currentPrefix) OrElse Not blob.Name.StartsWith(_currentPrefix, StringComparison.Ordinal), blob.Name, blob.Name.Substring(_currentPrefix.Length)) ' File stays at root of new folder
+            Dim newName = destinationPrefix & RelativeName(blob.Name, _currentPrefix) ' File stays at root of new folder
             Await AzureBlobStorage.RenameFileEx(blob.Name, newName)
         Next
 
