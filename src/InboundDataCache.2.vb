@@ -28,9 +28,7 @@ Partial Public Module InboundDataCache
         If IsCacheLoaded Then Return
 
         ' Start prefetch if not already running
-        If _loadingTask Is Nothing OrElse _loadingTask.IsCompleted Then
-            StartPrefetch()
-        End If
+        StartPrefetch()
 
         ' Wait for background prefetch with timeout
         If _loadingTask IsNot Nothing Then

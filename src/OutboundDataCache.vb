@@ -17,9 +17,7 @@ Public Module OutboundDataCache
     End Sub
 
     Public Async Function EnsureCacheLoaded() As Task
-        If Not IsCacheLoaded Then
-            StartPrefetch()
-        End If
+        StartPrefetch()
         ' If loading was already started, this awaits that task; a completed task returns at once.
         Await _loadingTask
     End Function
