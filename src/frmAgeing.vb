@@ -176,7 +176,7 @@ Public Class frmAgeing
     Private Sub ApplyDaysFilter()
         ' With no rows, the pallet total is shown as zero and this returns.
         If ds.Tables.Count = 0 OrElse ds.Tables(0).Rows.Count = 0 Then
-            tsLblTotalPallets.Text = "Total Pallets: " & 0.ToString("#,##0")
+            tsLblTotalPallets.Text = "Total Pallets: 0"
             Exit Sub
         End If
         Dim dv As DataView = ds.Tables(0).DefaultView
