@@ -57,16 +57,7 @@ Public Class InboundTests
         Assert.Equal("In-Work", S.Scalar("SELECT Status FROM Inbound WHERE Pronumber = @p0", pro))
         ' A claim refused while another user works on the receipt writes none of its pallet lines.
         S.Scalar("UPDATE Inventory SET IsCrossD = 1 WHERE Receive_ID = @p0", pro)
-        Dim me1 = Username
-        Try
-            Username = "userB"
-            Using w As New DialogWatch()
-                b.btnSave.PerformClick()
-                Assert.Single(w.Messages)
-            End Using
-        Finally
-            Username = me1
-        End Try
+        Assert.Single(ClickAs("userB", b.btnSave))
         Assert.True(CBool(S.Scalar("SELECT IsCrossD FROM Inventory WHERE Receive_ID = @p0", pro)))
     End Sub
 

@@ -118,18 +118,8 @@ Public Class OutboundTests
         f.btnSave.PerformClick()
         Dim pro = CInt(f.txtOutboudNo.Text)
         Dim b = Open(pro)
-        Dim me1 = Username
-        Try
-            Username = "userA"
-            f.btnSave.PerformClick()
-            Username = "userB"
-            Using w As New DialogWatch()
-                b.btnSave.PerformClick()
-                Assert.Single(w.Messages)
-            End Using
-        Finally
-            Username = me1
-        End Try
+        Assert.Empty(ClickAs("userA", f.btnSave))
+        Assert.Single(ClickAs("userB", b.btnSave))
         Assert.Equal("Reserved", b.lblStatus.Text)
         Assert.Equal("userA", S.Scalar("SELECT Last_Modby FROM Shipping WHERE Pronumber = @p0", pro))
     End Sub

@@ -44,6 +44,20 @@ Public Module TestUtil
         Return t
     End Function
 
+    ''' <summary>Presses the button as the given user, then restores the user; returns the messages it showed.</summary>
+    Public Function ClickAs(user As String, button As Button) As List(Of String)
+        Dim own = Username
+        Try
+            Username = user
+            Using w As New DialogWatch()
+                button.PerformClick()
+                Return w.Messages
+            End Using
+        Finally
+            Username = own
+        End Try
+    End Function
+
     ''' <summary>Uploads a file (text, or a PNG when content is Nothing) through the program's upload.</summary>
     Public Sub Upload(blobName As String, Optional content As String = Nothing)
         Dim tmp = IO.Path.GetTempFileName()
