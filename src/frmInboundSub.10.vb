@@ -150,7 +150,7 @@ Partial Public Class frmInboundSub
                     cmd.Parameters.AddWithValue("@Pronumber", txtInboudNo.Text)
                     cmd.Parameters.AddWithValue("@Lot_No", LOT_NO)
                     cmd.Parameters.AddWithValue("@Item_Code", itemCode)
-                    cmd.Parameters.AddWithValue("@Item_Name", EscapeQuote(itemName))
+                    cmd.Parameters.AddWithValue("@Item_Name", itemName)
                     cmd.Parameters.AddWithValue("@Qty", expectedQtyDb)
                     cmd.Parameters.AddWithValue("@TiHi", "")
                     cmd.Parameters.AddWithValue("@Note", "")
@@ -170,7 +170,7 @@ Partial Public Class frmInboundSub
                         cmd.Parameters.AddWithValue("@Code", LOT_NO)
                         cmd.Parameters.AddWithValue("@LotExt", 0)
                         cmd.Parameters.AddWithValue("@PCode", itemCode)
-                        cmd.Parameters.AddWithValue("@PName", EscapeQuote(itemName))
+                        cmd.Parameters.AddWithValue("@PName", itemName)
                         cmd.Parameters.AddWithValue("@Qty", expectedQtyDb)
                         cmd.Parameters.AddWithValue("@Cust", cmbOwner.Text)
                         cmd.Parameters.AddWithValue("@User", User_ID)
@@ -194,7 +194,7 @@ Partial Public Class frmInboundSub
                         cmd = New SqlClient.SqlCommand(strSQL, CONN)
                         cmd.Parameters.AddWithValue("@Owner", cmbOwner.Text)
                         cmd.Parameters.AddWithValue("@ItemNo", itemCode)
-                        cmd.Parameters.AddWithValue("@Description", EscapeQuote(itemName))
+                        cmd.Parameters.AddWithValue("@Description", itemName)
                         cmd.ExecuteNonQuery()
                     End If
 

@@ -142,7 +142,7 @@ Partial Public Class frmInboundSub
         Return "DRY"
     End Function
 
-    ''' <summary>Doubles single quotes, as the text is stored.</summary>
+    ''' <summary>Doubles single quotes for a quoted literal in SQL text.</summary>
     Private Function EscapeQuote(text As String) As String
         Return If(text, "").Replace("'", "''")
     End Function

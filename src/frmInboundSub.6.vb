@@ -105,7 +105,7 @@ Partial Public Class frmInboundSub
                     ' become 4711-05, 4711-06 and 4711-07, and that is also the barcode.
                     cmd.Parameters.Add("@LOT_Ext", SqlDbType.NVarChar, 50).Value = LotExt.ToString("00")
                     cmd.Parameters.Add("@Item_Code", SqlDbType.NVarChar, 50).Value = txt_Code.Text
-                    cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = EscapeQuote(txt_PName.Text)
+                    cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = txt_PName.Text
                     cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = txt_UQTY.Text
                     cmd.Parameters.Add("@Current_Qty", SqlDbType.Float).Value = txt_UQTY.Text
                     cmd.Parameters.Add("@Customer_ID", SqlDbType.NVarChar).Value = cmbOwner.Text
@@ -120,7 +120,7 @@ Partial Public Class frmInboundSub
                     cmd.Parameters.Add("@Ship_Date", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
                     cmd.Parameters.Add("@Expire_Date", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
                     cmd.Parameters.Add("@Create_Date", SqlDbType.SmallDateTime).Value = Now.ToString("yyyy-MM-dd HH:mm:ss")
-                    cmd.Parameters.Add("@Location", SqlDbType.NVarChar, 50).Value = EscapeQuote(cmbLocation.Text)
+                    cmd.Parameters.Add("@Location", SqlDbType.NVarChar, 50).Value = cmbLocation.Text
 
                     cmd.Parameters.Add("@Building", SqlDbType.NVarChar, 50).Value = Building()
                     cmd.Parameters.Add("@Aisle", SqlDbType.NVarChar, 50).Value = Aisle
@@ -150,7 +150,7 @@ Partial Public Class frmInboundSub
                 ' 7.
                 cmd.Parameters.Add("@LotExt", SqlDbType.Int).Value = LotExt - 1
                 cmd.Parameters.Add("@PCode", SqlDbType.NVarChar, 50).Value = txt_Code.Text
-                cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = EscapeQuote(txt_PName.Text)
+                cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = txt_PName.Text
                 cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = txt_UQTY.Text
                 cmd.Parameters.Add("@Cust", SqlDbType.NVarChar).Value = ""
                 cmd.Parameters.Add("@User", SqlDbType.Int).Value = User_ID

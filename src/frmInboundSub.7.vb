@@ -348,8 +348,8 @@ Partial Public Class frmInboundSub
                     cmd.Parameters.Add("@Pronumber", SqlDbType.Int).Value = txtInboudNo.Text
                     cmd.Parameters.Add("@Lot_No", SqlDbType.NVarChar, 50).Value = LotNum
                     cmd.Parameters.Add("@Item_Code", SqlDbType.NVarChar, 50).Value = myStudentArray(0)
-                    cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = EscapeQuote(token)
-                    If myStudentArray.Length > 9 Then
+                    cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = token
+                    If myStudentArray.Length > 10 Then
                         cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = myStudentArray(10)
                     Else
                         cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = 0
@@ -368,8 +368,8 @@ Partial Public Class frmInboundSub
                     cmd.Parameters.Add("@Code", SqlDbType.NVarChar, 50).Value = LotNum
                     cmd.Parameters.Add("@LotExt", SqlDbType.Int).Value = 0
                     cmd.Parameters.Add("@PCode", SqlDbType.NVarChar, 50).Value = myStudentArray(0)
-                    cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = EscapeQuote(token)
-                    If myStudentArray.Length > 9 Then
+                    cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = token
+                    If myStudentArray.Length > 10 Then
                         cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = myStudentArray(10)
                     Else
                         cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = 0

@@ -150,7 +150,7 @@ Partial Public Class frmInboundSub
             cmd.Parameters.Add("@Pronumber", SqlDbType.Int).Value = txtInboudNo.Text
             cmd.Parameters.Add("@Lot_No", SqlDbType.NVarChar, 50).Value = txtckLot_No.Text
             cmd.Parameters.Add("@Item_Code", SqlDbType.NVarChar, 50).Value = txtckItemCode.Text
-            cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = EscapeQuote(txtckItemName.Text)
+            cmd.Parameters.Add("@Item_Name", SqlDbType.NVarChar, 50).Value = txtckItemName.Text
             cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = txtckQty.Text
             cmd.Parameters.Add("@TiHi", SqlDbType.NVarChar, 50).Value = txtTIHI.Text
             cmd.Parameters.Add("@Note", SqlDbType.NVarChar, 200).Value = RtxtckNote.Text
@@ -167,7 +167,7 @@ Partial Public Class frmInboundSub
             cmd.Parameters.Add("@Code", SqlDbType.NVarChar, 50).Value = txtckLot_No.Text
             cmd.Parameters.Add("@LotExt", SqlDbType.Int).Value = 0
             cmd.Parameters.Add("@PCode", SqlDbType.NVarChar, 50).Value = txtckItemCode.Text
-            cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = EscapeQuote(txtckItemName.Text)
+            cmd.Parameters.Add("@PName", SqlDbType.NVarChar, 50).Value = txtckItemName.Text
             cmd.Parameters.Add("@Qty", SqlDbType.Float).Value = txtckQty.Text
             cmd.Parameters.Add("@Cust", SqlDbType.NVarChar, 50).Value = cmbOwner.Text
             cmd.Parameters.Add("@User", SqlDbType.Int).Value = User_ID

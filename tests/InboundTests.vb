@@ -288,25 +288,30 @@ Public Class InboundTests
         f.btnChkList.PerformClick()
         f.txtckItemCode.Text = "ck1"
         Raise(f.txtckItemCode, "Leave", EventArgs.Empty)
-        f.txtckItemName.Text = "Cheese" : f.txtckQty.Text = "12" : f.txtTIHI.Text = "4x3"
+        f.txtckItemName.Text = "Cheese d'Or" : f.txtckQty.Text = "12" : f.txtTIHI.Text = "4x3"
         f.BtnAddList.PerformClick()
-        Assert.Equal("CK1|Cheese|4x3", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0001"))
-        Assert.Equal("Cheese", S.Scalar("SELECT Description FROM TSProduct WHERE Owner = 'INB8' AND Item_Num = 'CK1'"))
-        Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0001'")))
+        Assert.Equal("CK1|Cheese d'Or|4x3", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0001"))
+        Assert.Equal("Cheese d'Or", S.Scalar("SELECT Description FROM TSProduct WHERE Owner = 'INB8' AND Item_Num = 'CK1'"))
+        Assert.Equal(1, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0001' AND Lot_PName = 'Cheese d''Or'")))
         Raise(f.DGVChkList, "CellMouseDown", LeftClick(0))
         f.EDITToolStripMenuItem.PerformClick()
         f.txtckQty.Text = "20"
         f.BtnAddList.PerformClick()
         Assert.Equal(20.0, CDbl(q("SELECT Qty", "KB0001")))
         f.btnNoPAdd.PerformClick() ' a new item first received through the no-label add
-        f.txt_Lot.Text = "L800" : f.txt_Code.Text = "CK4" : f.txt_PName.Text = "Zucchini" : f.txt_UQTY.Text = "30" : f.cmbLocation.Text = "DOCK"
+        f.txt_Lot.Text = "L800" : f.txt_Code.Text = "CK4" : f.txt_PName.Text = "Zucchini's" : f.txt_UQTY.Text = "30" : f.cmbLocation.Text = "DOCK"
         f.btnAddNoLabel.PerformClick()
-        ' Sheet rows: item code first, quantity in the 11th column.
-        Clipboard.SetText("CK2" & New String(CChar(vbTab), 10) & "30" & vbCrLf & "CK4" & New String(CChar(vbTab), 10) & "12")
-        f.btnPaste.PerformClick()
+        ' Sheet rows: item code first, quantity in the 11th column; a row of ten columns has none.
+        Clipboard.SetText("CK2" & New String(CChar(vbTab), 10) & "30" & vbCrLf & "CK4" & New String(CChar(vbTab), 10) & "12" & vbCrLf & "CK2" & New String(CChar(vbTab), 9) & "x")
+        Using w As New DialogWatch()
+            f.btnPaste.PerformClick()
+            Assert.Empty(w.Messages)
+        End Using
         Assert.Equal("CK2|5x5", q("SELECT Item_Code + '|' + TiHi", "KB0002"))
-        Assert.Equal("CK4|Zucchini|", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0003"))
+        Assert.Equal("Zucchini's", S.Scalar("SELECT Item_Name FROM Inventory WHERE LOT_No = 'L800'"))
+        Assert.Equal("CK4|Zucchini's|", q("SELECT Item_Code + '|' + Item_Name + '|' + TiHi", "KB0003"))
         Assert.Equal(30.0, CDbl(q("SELECT Qty", "KB0002")))
+        Assert.Equal(0.0, CDbl(q("SELECT Qty", "KB0004")))
         S.Scalar("INSERT INTO Inventory (LOT_No, LOT_Ext, Item_Code, Qty, Receive_ID, Comment) VALUES ('KB0002', '00', 'CK2', 24, @p0, 'crushed')", pro)
         f.SYNCToolStripMenuItem.PerformClick()
         Assert.Equal("crushed", q("SELECT Comment", "KB0002"))
@@ -318,13 +323,13 @@ Public Class InboundTests
         End Using
         Assert.Equal(0, CInt(q("SELECT COUNT(*)", "KB0002")))
         Assert.Equal(0, CInt(S.Scalar("SELECT COUNT(*) FROM LOT WHERE LOT_Code = 'KB0002'")))
-        Assert.Equal(2, f.DGVChkList.Rows.Count)
+        Assert.Equal(3, f.DGVChkList.Rows.Count)
         f.txtckItemCode.Text = "ck3"
         Raise(f.txtckItemCode, "Leave", EventArgs.Empty)
         Assert.Equal({"Crumbs", ""}, {f.txtckItemName.Text, f.txtTIHI.Text})
         f.txtckQty.Text = "7"
         f.BtnAddList.PerformClick()
-        Assert.Equal("CK3|Crumbs", q("SELECT Item_Code + '|' + Item_Name", "KB0004"))
+        Assert.Equal("CK3|Crumbs", q("SELECT Item_Code + '|' + Item_Name", "KB0005"))
         f.txtckItemCode.Text = "CK1" : f.txtckLot_No.Text = "KB0001" : f.txtckQty.Text = "5"
         Using Answer()
             f.BtnAddList.PerformClick() ' the same lot again for the same item, answered Yes
