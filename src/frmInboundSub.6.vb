@@ -271,6 +271,7 @@ Partial Public Class frmInboundSub
     End Sub
 
     Private Sub DataGridView3_CellMouseDoubleClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView3.CellMouseDoubleClick
+        If e.RowIndex < 0 Then Return
         rownumber = e.RowIndex
         ' Column 0 holds the note text.
         RtxtInComment.Text = DataGridView3.Rows(rownumber).Cells(0).Value

@@ -452,7 +452,7 @@ Partial Public Class frmInboundSub
             ds3.Clear()
             LoadChklist()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         '  *** END ***
     End Sub

@@ -368,6 +368,7 @@ Partial Public Class frmInboundSub
             frmInboundSub_Load(sender, e)
             CheckStatus()
         Catch ex As Exception
+            MsgBox("PROBLEM LOADING NEXT INBOUND - " & ex.Message, vbOKOnly)
         End Try
     End Sub
 
@@ -397,6 +398,7 @@ Partial Public Class frmInboundSub
             frmInboundSub_Load(sender, e)
             CheckStatus()
         Catch ex As Exception
+            MsgBox("PROBLEM LOADING PREVIOUS INBOUND - " & ex.Message, vbOKOnly)
         End Try
     End Sub
 
