@@ -552,6 +552,10 @@ Partial Public Class frmInboundSub
 
     Private Async Sub btnZipLink_Click(sender As Object, e As EventArgs) Handles btnZipLink.Click
         Dim record = GetAzureSearchRecord(lblzipName.Text).Content?.CurrentSharedFolder
+        If record Is Nothing Then
+            MsgBox("No shared link found for " & lblzipName.Text, MsgBoxStyle.Exclamation)
+            Return
+        End If
         Process.Start(record)
     End Sub
 

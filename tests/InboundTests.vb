@@ -395,6 +395,10 @@ Public Class InboundTests
             WaitFor(Function() f.lblFileCount.Text = "1 Files")
         End Using
         Assert.Equal({prefix & "c.txt"}, Task.Run(Function() AzureBlobHelper.ListFilesAsync(prefix)).Result)
+        Using w As New DialogWatch()
+            f.btnZipLink.PerformClick() ' no zip downloaded yet
+            Assert.Single(w.Messages)
+        End Using
     End Sub
 
     <Fact>
