@@ -196,7 +196,8 @@ Public Class frmUserHistory
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        If e.RowIndex < 0 Then Exit Sub
+        ' The table-size and user-log views have no log details to show.
+        If e.RowIndex < 0 OrElse Not DataGridView1.Columns.Contains("Module") Then Exit Sub
 
         Dim row As DataGridViewRow = DataGridView1.Rows(e.RowIndex)
         Dim msg As String = ""

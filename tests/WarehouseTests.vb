@@ -211,6 +211,7 @@ Public Class WarehouseTests
             Dim log = CType(f.DataGridView1.DataSource, DataTable)
             Assert.Equal("WH scan", log.Rows(0)("Action"))
             Assert.False(log.Columns.Contains("TableName"))
+            Raise(f.DataGridView1, "CellDoubleClick", New DataGridViewCellEventArgs(0, 0)) ' no details in this view
         End Using
     End Sub
 
