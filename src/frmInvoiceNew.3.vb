@@ -512,10 +512,10 @@ Partial Public Class frmInvoiceNew
         Try
             currentFeeDetails = GetCalculatedDetailsFromDB(header.CustomerID, header.BillingPeriodStart, header.BillingPeriodEnd)
 
-            ' After a view change, manualFeeDetails can be the same list object as
-            ' manualFeeDetailsMain or manualFeeDetailsUnloading, so this Clear and the Adds below
-            ' act on that list.
-            manualFeeDetails.Clear()
+            ' The loaded manual rows replace both views' lists; manualFeeDetails is the one of the
+            ' chosen view.
+            manualFeeDetailsMain.Clear()
+            manualFeeDetailsUnloading.Clear()
             Dim manualItemsToMove As New List(Of CalculatedFeeDetail)()
             For Each item In currentFeeDetails
                 ' A row counts as manual when FeeType is ManualAdjustment, or ReferenceNumber is
@@ -525,7 +525,7 @@ Partial Public Class frmInvoiceNew
                (item.ReferenceNumber IsNot Nothing AndAlso
                 (item.ReferenceNumber = "Manual" OrElse item.ReferenceNumber.StartsWith("PendingCharge-"))) Then
 
-                    manualFeeDetails.Add(item)
+                    If item.FeeCategory = "Unloading" Then manualFeeDetailsUnloading.Add(item) Else manualFeeDetailsMain.Add(item)
                     manualItemsToMove.Add(item)
                 End If
             Next

@@ -290,7 +290,11 @@ Public Class BillingTests
                                                  grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("InvoiceNumber").Value = "BL-2901").Cells(0)
                                                  Click(dlg, "Load Selected")
                                              End Sub)
+            f.txtManualDesc.Text = "Relabel" : f.txtManualQty.Text = "1" : f.txtManualRate.Text = "5"
+            f.btnAddManual.PerformClick() ' a line of the main view that the loaded invoice replaces
+            f.cboInvoiceView.SelectedIndex = 2
             f.btnLoadInvoiceList.PerformClick()
+            f.cboInvoiceView.SelectedIndex = 0
             Assert.EndsWith("2 invoice(s) exported as PDF to C:\TelroTro\PDF.", Assert.Single(watch.Messages))
             For Each m In {1, 2}
                 Assert.Contains("Sorting month " & m, IO.File.ReadAllText($"C:\TelroTro\PDF\Invoice_BL_BL-290{m}_{Now:yyyyMMdd}.pdf"))
