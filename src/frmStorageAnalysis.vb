@@ -149,8 +149,8 @@ Public Class frmStorageAnalysis
     End Function
 
     ''' <summary>
-    ''' Downloads the blob, re-encodes it as JPEG and uploads it back under the same path, whatever
-    ''' the source format was.
+    ''' Downloads the blob and, when it is a JPEG, re-encodes it at the given quality and uploads it
+    ''' back under the same path; an image of another format is left as it is.
     ''' </summary>
     Private Async Function CompressAzureImageAsync(blobPath As String, pct As Integer) As Task
         ' GUID names keep temp files from clashing between calls. The source keeps the blob's
@@ -164,6 +164,7 @@ Public Class frmStorageAnalysis
 
             ' 2. Compress
             Using img As Image = Image.FromFile(tempFile)
+                If Not img.RawFormat.Equals(Imaging.ImageFormat.Jpeg) Then Return
                 Dim jgpEncoder As System.Drawing.Imaging.ImageCodecInfo = GetEncoder(Imaging.ImageFormat.Jpeg)
                 Dim qualityEncoder As Imaging.Encoder = Imaging.Encoder.Quality
                 Using encoderParams As Imaging.EncoderParameters = New Imaging.EncoderParameters(1)

@@ -36,24 +36,37 @@ Public Class CloudTests
     End Sub
 
     <Fact>
-    Public Sub StorageAnalysis_TotalsFolders_AndRecompressesAsJpeg()
+    Public Sub StorageAnalysis_TotalsFolders_AndRecompressesJpegs_LeavingOtherImages()
         Upload("C2/img/p.png")
         Upload("C2/t.txt", "12345")
-        Dim png = New FileInfo(Path.GetTempFileName())
+        Dim jpg = Path.GetTempFileName()
+        Using b As New System.Drawing.Bitmap(120, 80)
+            b.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Task.Run(Function() AzureBlobHelper.UploadFileAsync(jpg, "C2/img/q.jpg")).Wait()
+        Dim download = Function(blob As String)
+                           Dim local = Path.GetTempFileName()
+                           Sync(Function() AzureBlobHelper.DownloadFileAsync(blob, local))
+                           Return File.ReadAllBytes(local)
+                       End Function
+        Dim png = download("C2/img/p.png")
         Using f As New frmStorageAnalysis(), w As New DialogWatch()
             f.Show()
             WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete"))
             Dim row = Function(p As String) f.lvAnalysis.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = p)
-            Dim size = CType(row("C2/img/p.png").Tag, AzureBlobHelper.StorageItemAnalysis).SizeBytes
-            Assert.Equal("2 items", row("C2/").SubItems(2).Text)
-            Assert.Equal(Helper.FormatBytes(size + 5), row("C2/").SubItems(1).Text)
+            Dim size = Function(p As String) CType(row(p).Tag, AzureBlobHelper.StorageItemAnalysis).SizeBytes
+            Assert.Equal("3 items", row("C2/").SubItems(2).Text)
+            Assert.Equal(Helper.FormatBytes(size("C2/img/p.png") + size("C2/img/q.jpg") + 5), row("C2/").SubItems(1).Text)
             row("C2/img/p.png").Selected = True
+            row("C2/img/q.jpg").Selected = True
             f.btnCompress50.PerformClick()
             WaitFor(Function() f.lblStatus.Text.StartsWith("Analysis Complete"))
             Assert.Empty(w.Messages)
         End Using
-        Sync(Function() AzureBlobHelper.DownloadFileAsync("C2/img/p.png", png.FullName))
-        Assert.Equal({&HFF, &HD8}, File.ReadAllBytes(png.FullName).Take(2).Select(Function(b) CInt(b)))
+        Assert.Equal(png, download("C2/img/p.png"))
+        Dim recompressed = download("C2/img/q.jpg")
+        Assert.Equal({&HFF, &HD8}, recompressed.Take(2).Select(Function(b) CInt(b)))
+        Assert.NotEqual(File.ReadAllBytes(jpg), recompressed)
     End Sub
 
     <Fact>
