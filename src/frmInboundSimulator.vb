@@ -200,8 +200,9 @@ Public Class frmInboundSimulator
 
                 Dim newWb As Object = Nothing
                 ' The copy's name comes from the PO digits, so two sources that reduce to the same
-                ' digits share one path.
-                Dim tempFilePath As String = Path.Combine(Path.GetTempPath(), cleanPO & "_simulated.xlsm")
+                ' digits share one path; it keeps the dropped file's extension, which Excel checks
+                ' against the format.
+                Dim tempFilePath As String = Path.Combine(Path.GetTempPath(), cleanPO & "_simulated" & Path.GetExtension(filePath))
 
                 Try
                     ' Only the temp copy is opened and saved, so the dropped file itself is left

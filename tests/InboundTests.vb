@@ -138,6 +138,7 @@ Public Class InboundTests
             Assert.Equal({"900001 (Simulated)", "TNT", "5512", "4", "+4.0 C"}, header.ItemArray.Take(6).Where(Function(v, i) i <> 3).Select(Function(v) v.ToString()))
             Dim line = CType(f.dgvCheckList.DataSource, DataTable).Rows(0)
             Assert.Equal({"SM0042", "130", "10x5"}, {line("Simulated_Lot").ToString(), line("Qty_Expected").ToString(), line("TiHi").ToString()})
+            Assert.EndsWith("5512_simulated.xlsx", header("Local_SimPath").ToString()) ' the copy keeps the workbook's format
             Using wb As New ClosedXML.Excel.XLWorkbook(header("Local_SimPath").ToString())
                 Dim ws = wb.Worksheet(1)
                 ' Two full pallets of 10 x 5, then a pallet holding the remaining 30, then the totals.
