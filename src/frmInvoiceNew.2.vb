@@ -19,8 +19,8 @@ Partial Public Class frmInvoiceNew
         shippedOutBuildings.Add("CL", 0)
         shippedOutBuildings.Add("FZ", 0)
 
-        ' Any failure (connection, timeout, conversion) is caught here. The caller then receives
-        ' all zeros, which looks the same as a period with no shipments.
+        ' Any failure (connection, timeout, conversion) is caught here and shown, since the zeros
+        ' the caller then receives look the same as a period with no shipments.
         Try
             ' MUST filter by S.OWNER to match customer and EXCLUDE CrossD (IsCrossD=1)
             Dim query As String = " SELECT " &
@@ -44,8 +44,8 @@ Partial Public Class frmInvoiceNew
             Using dtaConnection As New SqlClient.SqlConnection(My.Settings.TORTEVANConnectionString)
                 dtaConnection.Open()
                 Using dtaCommand As New SqlClient.SqlCommand(query, dtaConnection)
-                    ' A query running longer than 60 seconds throws, and the Catch below turns
-                    ' that into zero totals.
+                    ' A query running longer than 60 seconds throws, and the Catch below shows
+                    ' that and returns zero totals.
                     dtaCommand.CommandTimeout = 60
                     ' A Nothing customer ID becomes an empty string, so only shipments whose OWNER
                     ' is empty would match.
@@ -69,8 +69,7 @@ Partial Public Class frmInvoiceNew
             End Using
 
         Catch ex As Exception
-            ' This error only goes to the console and is not shown on the form.
-            Console.WriteLine("GetShippedOutDuringPeriod error: " & ex.Message)
+            MsgBox("Shipped-out pallets could not be read: " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
         Return shippedOutBuildings
