@@ -134,7 +134,7 @@ Public Class frmEmail
                 ' Port 465 with SslOnConnect starts TLS immediately instead of upgrading with
                 ' STARTTLS.
                 smtp.Connect(My.Settings.SmtpHost, My.Settings.SmtpPort, MailKit.Security.SecureSocketOptions.SslOnConnect)
-                smtp.Authenticate("order@company.example", "YOUR_SMTP_PASSWORD")
+                smtp.Authenticate(My.Settings.SmtpUser, My.Settings.SmtpPassword)
                 smtp.Send(emailMessage)
                 smtp.Disconnect(True)
             End Using

@@ -416,13 +416,14 @@ Partial Public Class frmInboundSub
             rpt.Load(pathRpt)
 
             ' Each report table carries its own connection details, so every table is given the
-            ' logon, not just the first.
+            ' logon, not just the first: the server, user and password of the connection string.
+            Dim logon As New SqlClient.SqlConnectionStringBuilder(My.Settings.TORTEVANConnectionString)
             For Each tbl As CrystalDecisions.CrystalReports.Engine.Table In rpt.Database.Tables
                 Dim logonInfo As TableLogOnInfo = tbl.LogOnInfo
-                logonInfo.ConnectionInfo.ServerName = "10.114.2.10"
+                logonInfo.ConnectionInfo.ServerName = logon.DataSource
                 logonInfo.ConnectionInfo.DatabaseName = "TORTEVAN"
-                logonInfo.ConnectionInfo.UserID = "brarilin"
-                logonInfo.ConnectionInfo.Password = "YOUR_DB_PASSWORD"
+                logonInfo.ConnectionInfo.UserID = logon.UserID
+                logonInfo.ConnectionInfo.Password = logon.Password
                 tbl.ApplyLogOnInfo(logonInfo)
             Next
 

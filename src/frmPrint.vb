@@ -275,7 +275,7 @@ Public Class frmPrint
                 ' errors, so any certificate problem aborts Connect and lands in the Catch below.
                 clnt.ServerCertificateValidationCallback = Function(s, certificate, chain, sslPolicyErrors) sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
                 clnt.Connect(My.Settings.SmtpHost, My.Settings.SmtpPort, MailKit.Security.SecureSocketOptions.SslOnConnect)
-                clnt.Authenticate("order@company.example", "<SMTP_PASSWORD>")
+                clnt.Authenticate(My.Settings.SmtpUser, My.Settings.SmtpPassword)
 
                 lblstatus.Text = "SENDING EMAIL....."
                 Application.DoEvents()

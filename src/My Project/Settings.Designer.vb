@@ -38,6 +38,23 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("order@company.example")>
+        Public ReadOnly Property SmtpUser() As String
+            Get
+                Return CType(Me("SmtpUser"), String)
+            End Get
+        End Property
+
+        ' The password has no default here: it is read from the App.config beside the program.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public ReadOnly Property SmtpPassword() As String
+            Get
+                Return CType(Me("SmtpPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("UseDevelopmentStorage=true")>
         Public ReadOnly Property AzureStorageConnectionString() As String
             Get
